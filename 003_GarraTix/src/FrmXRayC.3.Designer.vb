@@ -1,0 +1,4 @@
+Partial Class FrmXRayC
+    Inherits System.Windows.Forms.Form
+
+End Class

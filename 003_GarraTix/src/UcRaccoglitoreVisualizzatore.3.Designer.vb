@@ -1,0 +1,4 @@
+Partial Class UcRaccoglitoreVisualizzatore
+    Inherits System.Windows.Forms.UserControl
+
+End Class
