@@ -42,6 +42,16 @@ Namespace My
                 Return defaultInstance
             End Get
         End Property
+        
+        <Global.System.Configuration.ApplicationScopedSettingAttribute(),  _
+         Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
+         Global.System.Configuration.SpecialSettingAttribute(Global.System.Configuration.SpecialSetting.WebServiceUrl),  _
+         Global.System.Configuration.DefaultSettingValueAttribute("http://127.0.0.1:8731/FrancobollinoServices.asmx")>  _
+        Public ReadOnly Property GarraTix_WebReference_FrancobollinoServices() As String
+            Get
+                Return CType(Me("GarraTix_WebReference_FrancobollinoServices"),String)
+            End Get
+        End Property
     End Class
 End Namespace
 

@@ -51,9 +51,8 @@ Namespace WebReference
         
         Public Sub New()
             MyBase.New
-            Me.Url = "https://ws.stampservice.example/FrancobollinoWebServices/FrancobollinoServices.a"& _
-                "smx"
-            ' The built-in address is a remote https host, so this branch marks the credential
+            Me.Url = Global.GarraTix.My.MySettings.Default.GarraTix_WebReference_FrancobollinoServices
+            ' The setting's address (127.0.0.1, not localhost) is not a local one, so this branch marks the credential
             ' choice as explicit. Later Url changes then never switch default credentials off.
             If (Me.IsLocalFileSystemWebService(Me.Url) = true) Then
                 Me.UseDefaultCredentials = true
