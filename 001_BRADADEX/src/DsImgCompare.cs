@@ -86,15 +86,17 @@ namespace BRADADEX
         }
 
         /// <summary>
-        /// The outline being traced, one row per pixel in step order (ID). YMin holds X+Y and
-        /// XMin holds Y−X, so their smallest values fall on the top-left and top-right corners.
+        /// The outline being traced, one row per pixel with its step number (ID). Y comes first,
+        /// as the line fit reads riga[0] as Y and riga[1] as X. YMin holds X+Y and XMin Y−X, so
+        /// the smallest YMin is the top-left corner and the smallest and largest XMin are the
+        /// top-right and bottom-left ones.
         /// </summary>
         public class DtCorniceDataTable : TypedTable<DtCorniceRow>
         {
             public DtCorniceDataTable() : base("DtCornice")
             {
-                Col("X", typeof(int), 0);
                 Col("Y", typeof(int), 0);
+                Col("X", typeof(int), 0);
                 Col("YMin", typeof(int), 0);
                 Col("XMin", typeof(int), 0);
                 Col("ID", typeof(int), 0);

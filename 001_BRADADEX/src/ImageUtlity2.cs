@@ -333,7 +333,8 @@ namespace BRADADEX
             byte Kkk = 0;
             // Pixels with 2 to 7 foreground neighbours are kept. This drops isolated specks (0–1
             // neighbours) and interior pixels (all 8), leaving roughly the outlines to trace.
-            foreach (DataRow rigaImg in _dtImmagine.Select(string.Empty, "X DESC, Y ASC"))
+            // Largest X+Y first, so each trace starts at the bottom-right corner of an outline.
+            foreach (DataRow rigaImg in _dtImmagine.Select(string.Empty, "XY DESC"))
             {
                 DsImgCompare.DtImmagineRow ImgRigaAttuale = (DsImgCompare.DtImmagineRow)rigaImg;
                 Kkk = 0;
@@ -440,7 +441,8 @@ namespace BRADADEX
         {
             Matrix mtrxAll = new Matrix();
             // The matrix moves the centre to the origin and then rotates. The output transform
-            // moves the origin back to the centre of the new canvas.
+            // moves the points back to the centre of the new canvas (libgdiplus ignores a
+            // Graphics transform when drawing to three points).
             mtrxAll.Translate(bmpSrc.Width / -2, bmpSrc.Height / -2, MatrixOrder.Append);
             mtrxAll.RotateAt(angle, new Point(0, 0), MatrixOrder.Append);
             //Punti di Trasferimento
@@ -464,7 +466,7 @@ namespace BRADADEX
                 {
                     Matrix mtrxTransform = new Matrix();
                     mtrxTransform.Translate((float)(bmpRet.Width / 2), (float)(bmpRet.Height / 2), MatrixOrder.Append);
-                    grxRet.Transform = mtrxTransform;
+                    mtrxTransform.TransformPoints(pntDest);
                     grxRet.InterpolationMode = InterpolationMode.HighQualityBicubic;
                     grxRet.Clear(bmpSrc.GetPixel(0, 0));
                     grxRet.DrawImage(bmpSrc, pntDest);
@@ -550,7 +552,7 @@ namespace BRADADEX
             Bitmap ImgRes = ImgA;
             Int16 LngX = (Int16)ImgA.Width;
             Int16 LngY = (Int16)ImgA.Height;
-            PixelFormat ColorFormat = PixelFormat.Format32bppArgb;
+            PixelFormat ColorFormat = PixelFormat.Format32bppPArgb;
             pixelSize = Image.GetPixelFormatSize(ColorFormat) / 8;
             iBarre = LngX * pixelSize;
             int offsetDiMargine = iBarre % 4;
@@ -744,7 +746,7 @@ namespace BRADADEX
                         if (!CurrentPoint.AggiuntoInLista)
                         {
                             CurrentPoint.AggiuntoInLista = true;
-                            _dtCorniceDataTable.Rows.Add(CurrentPoint.X, CurrentPoint.Y, CurrentPoint.XY, CurrentPoint.XY2, CurrentPoint.ID);
+                            _dtCorniceDataTable.Rows.Add(CurrentPoint.Y, CurrentPoint.X, CurrentPoint.XY, CurrentPoint.XY2, CurrentPoint.ID);
                             Aggiunti += 1;
                             MaxY = MaxY > (Int16)CurrentPoint.Y ? MaxY : (Int16)CurrentPoint.Y;
                             MaxX = MaxX > (Int16)CurrentPoint.X ? MaxX : (Int16)CurrentPoint.X;
@@ -806,11 +808,11 @@ namespace BRADADEX
                     Point OffsetSeed = new Point(0, 0);
 
 
-                    // The sides are split by the first and last step and by the rows sorted by
-                    // YMin and XMin. Their IDs mark the corner boundaries used to select four ID
-                    // ranges.
+                    // From the bottom-right corner (first step) the trace runs clockwise to the
+                    // bottom-left (largest Y−X, XMin), top-left (smallest X+Y, YMin) and top-right
+                    // (smallest Y−X) corners. Their IDs split the outline into its four sides.
                     DsImgCompare.DtCorniceRow row1 = (DsImgCompare.DtCorniceRow)_dtCorniceDataTable.Select(string.Empty, "ID")[0];
-                    DsImgCompare.DtCorniceRow row2 = (DsImgCompare.DtCorniceRow)_dtCorniceDataTable.Select(string.Empty, "ID DESC")[0];
+                    DsImgCompare.DtCorniceRow row2 = (DsImgCompare.DtCorniceRow)_dtCorniceDataTable.Select(string.Empty, "XMin DESC")[0];
                     DsImgCompare.DtCorniceRow row3 = (DsImgCompare.DtCorniceRow)_dtCorniceDataTable.Select(string.Empty, "YMin")[0];
                     DsImgCompare.DtCorniceRow row4 = (DsImgCompare.DtCorniceRow)_dtCorniceDataTable.Select(string.Empty, "XMin")[0];
 
@@ -844,12 +846,12 @@ namespace BRADADEX
 
 
                         // Any side with fewer than 10 points makes the fit unreliable. The start
-                        // pixel and all unvisited candidates are then discarded.
+                        // pixel and the visited candidates are then discarded.
                         if (rows1.Length < 10 | rows2.Length < 10 | rows3.Length < 10 | rows4.Length < 10)
                         {
                             CurrentPoint.Delete();
 
-                            foreach (DataRow riga in _dtImmagine.Select("Esaminato = False"))
+                            foreach (DataRow riga in _dtImmagine.Select("Esaminato = True"))
                             {
                                 DsImgCompare.DtImmagineRow ImgRigaAttuale = (DsImgCompare.DtImmagineRow)riga;
                                 ImgRigaAttuale.Delete();
@@ -1057,11 +1059,12 @@ namespace BRADADEX
                 }
                 else
                 {
-                    // The outline was too short. Its start pixel and every candidate not visited
-                    // are removed, so the next pass begins on a new blob.
+                    // The outline was too short, or already reported so that its second pass
+                    // added nothing. Its start pixel and every visited candidate are removed, so
+                    // the next pass begins on a new blob.
                     CurrentPoint.Delete();
 
-                    foreach (DataRow riga in _dtImmagine.Select("Esaminato = False"))
+                    foreach (DataRow riga in _dtImmagine.Select("Esaminato = True"))
                     {
                         DsImgCompare.DtImmagineRow ImgRigaAttuale = (DsImgCompare.DtImmagineRow)riga;
                         ImgRigaAttuale.Delete();
