@@ -211,7 +211,7 @@ Public Class FrmRaccoglitore
         Dim doc As New iTextSharp.text.Document(reader.GetPageSizeWithRotation(1))
 
         Dim writer As iTextSharp.text.pdf.PdfWriter = iTextSharp.text.pdf.PdfWriter.GetInstance(doc, st1)
-        writer.SetPdfVersion(iTextSharp.text.pdf.PdfWriter.PDF_VERSION_1_4) 'VERY IMPORTANT STEP TO BE DONE
+        writer.SetPdfVersion(iTextSharp.text.pdf.PdfWriter.PdfVersion14) 'VERY IMPORTANT STEP TO BE DONE
         doc.Open()
 
         Dim cb As iTextSharp.text.pdf.PdfContentByte = writer.DirectContent
@@ -717,7 +717,7 @@ Public Class FrmRaccoglitore
             ' zero and no stale pages remain.
             For Each FoE In Directory.GetFiles(Mod1.PercorsoRaccoglitori & "\Grandi\Interno\", Row("ID").ToString & "_*")
                 Try
-                    IO.File.Delete(FoE)
+                    File.Delete(FoE)
                 Catch ex As Exception
                 End Try
             Next

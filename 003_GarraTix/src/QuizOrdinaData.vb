@@ -272,7 +272,7 @@ Public Class quizOrdinaData
         Next
 
         For Each f As Francobollo In _soluzione
-            b = New Bitmap(f.Base * W / H, f.Altezza * W / H)
+            b = New Bitmap(CInt(f.Base * W / H), CInt(f.Altezza * W / H))
 
             Using g As Graphics = Graphics.FromImage(b)
                 g.Clear(Color.White)

@@ -98,9 +98,9 @@ Partial Public Class UcRaccoglitoreVisualizzatore
             End If
 
             If Not offelenco = 0 AndAlso RowRaccoglitore("ReportElencoVisibile") Then
-                Gr.FillRectangle(Brushes.White, (Img.Width / 2), 0, (Img.Width / 2), Img.Height)
+                Gr.FillRectangle(Brushes.White, (Img.Width \ 2), 0, (Img.Width \ 2), Img.Height)
                 Gr.DrawImage(RptGDIElencoFrancobolli.GetImgReport(_idRaccoglitore, paginaNumero - RowRaccoglitore("Pagine") - 2, _numeroPagineReportElenco, getOrdinamentoReport, _
-                                                                (Img.Width / 2), Img.Height), (Img.Width / 2), 0, (Img.Width / 2), Img.Height)
+                                                                (Img.Width \ 2), Img.Height), (Img.Width \ 2), 0, (Img.Width \ 2), Img.Height)
             Else
                 ' The right half has no listing page, so the inner background must also be painted
                 ' there.
@@ -158,14 +158,14 @@ Partial Public Class UcRaccoglitoreVisualizzatore
 
             ''''' Report elenco lato larghette '''''
             If paginaNumero > RowRaccoglitore("Pagine") + 2 AndAlso paginaNumero - RowRaccoglitore("Pagine") - 3 < _numeroPagineReportElenco AndAlso RowRaccoglitore("ReportElencoVisibile") Then
-                Gr.FillRectangle(Brushes.White, 0, 0, (Img.Width / 2), Img.Height)
+                Gr.FillRectangle(Brushes.White, 0, 0, (Img.Width \ 2), Img.Height)
                 Gr.DrawImage(RptGDIElencoFrancobolli.GetImgReport(_idRaccoglitore, paginaNumero - RowRaccoglitore("Pagine") - 3, _numeroPagineReportElenco, getOrdinamentoReport, _
-                                                                   (Img.Width / 2), Img.Height), 0, 0, (Img.Width / 2), Img.Height)
+                                                                   (Img.Width \ 2), Img.Height), 0, 0, (Img.Width \ 2), Img.Height)
             ElseIf paginaNumero = 2 AndAlso RowRaccoglitore("ReportGraficiVisibile") Then
                 ' -> Carico pagina report
                 Dim ReportElenco As Image = Mod1.ResizeImageContorno(RptGDIElencoFrancobolli.GetImgReportGraph(_idRaccoglitore), (Img.Width / 2), Img.Height, False)
                 ' -> Stampo pagina report
-                Gr.FillRectangle(Brushes.White, 0, 0, (Img.Width / 2), Img.Height)
+                Gr.FillRectangle(Brushes.White, 0, 0, (Img.Width \ 2), Img.Height)
                 Gr.DrawImage(ReportElenco, 0, 0)
             Else
                 riempbrush = True

@@ -109,7 +109,8 @@ Partial Public Class UcRaccoglitoreVisualizzatore
                     Pdf.Pages(Pdf.Pages.Count - 1).Width = fWPdf
                     Pdf.Pages(Pdf.Pages.Count - 1).Height = fHPdf
                     gfxPdf = PdfSharp.Drawing.XGraphics.FromPdfPage(Pdf.Pages(Pdf.Pages.Count - 1))
-                    Dim xPdf As PdfSharp.Drawing.XImage = PdfSharp.Drawing.XImage.FromGdiPlusImage(ImgPdf)
+                    Dim msPdf As New IO.MemoryStream : ImgPdf.Save(msPdf, Imaging.ImageFormat.Png)
+                    Dim xPdf As PdfSharp.Drawing.XImage = PdfSharp.Drawing.XImage.FromStream(msPdf)
                     gfxPdf.DrawImage(xPdf, 0, 0)
                     gfxPdf.Dispose()
                     '--- PARTE DESTRA
@@ -125,7 +126,8 @@ Partial Public Class UcRaccoglitoreVisualizzatore
                 Pdf.Pages(Pdf.Pages.Count - 1).Height = fHPdf
 
                 gfxPdf = PdfSharp.Drawing.XGraphics.FromPdfPage(Pdf.Pages(Pdf.Pages.Count - 1))
-                Dim xPdf2 As PdfSharp.Drawing.XImage = PdfSharp.Drawing.XImage.FromGdiPlusImage(ImgPdf)
+                Dim msPdf2 As New IO.MemoryStream : ImgPdf.Save(msPdf2, Imaging.ImageFormat.Png)
+                Dim xPdf2 As PdfSharp.Drawing.XImage = PdfSharp.Drawing.XImage.FromStream(msPdf2)
                 gfxPdf.DrawImage(xPdf2, 0, 0)
                 gfxPdf.Dispose()
                 Frm.Valore += 1

@@ -1,0 +1,24 @@
+' Stand-in for the TWAIN scanner (a device that cannot be had here). A "scan" takes the image
+' files with the given extension from the folder named by the CartellaScanner setting in the
+' program's .config file, copies each into Dir (the temp folder when Dir is empty) as a new file,
+' and returns the copies' paths. No setting or no files means nothing was scanned.
+Namespace Utilità.Scanner
+
+    Public Class TwainHandler
+        Public Shared Function ScanImages(ByVal Dir As String, ByVal Ext As String) As Collection
+            Dim scansioni As New Collection
+            Dim cartella As String = System.Configuration.ConfigurationManager.AppSettings("CartellaScanner")
+            If String.IsNullOrEmpty(cartella) OrElse Not IO.Directory.Exists(cartella) Then Return scansioni
+            If Dir = "" Then Dir = IO.Path.GetTempPath
+            Dim fogli As String() = IO.Directory.GetFiles(cartella, "*." & Ext)
+            Array.Sort(fogli)
+            For Each foglio As String In fogli
+                Dim copia As String = IO.Path.Combine(Dir, Guid.NewGuid.ToString & "." & Ext)
+                IO.File.Copy(foglio, copia)
+                scansioni.Add(copia)
+            Next
+            Return scansioni
+        End Function
+    End Class
+
+End Namespace
