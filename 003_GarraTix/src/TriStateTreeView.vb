@@ -32,12 +32,10 @@ Public Class TriStateTreeView
         Return Nodo.StateImageIndex
     End Function
 
-    Protected Overrides Sub OnNodeMouseClick(ByVal e As TreeNodeMouseClickEventArgs)
-        ' The state image sits just left of the node's text.
-        If e.Button = MouseButtons.Left AndAlso e.X < e.Node.Bounds.Left AndAlso e.X >= e.Node.Bounds.Left - StateImageList.ImageSize.Width Then
-            CambiaStato(e.Node)
-        End If
-        MyBase.OnNodeMouseClick(e)
+    Protected Overrides Sub OnMouseDown(ByVal e As MouseEventArgs)
+        Dim info As TreeViewHitTestInfo = HitTest(e.Location)
+        If e.Button = MouseButtons.Left AndAlso info.Location = TreeViewHitTestLocations.StateImage Then CambiaStato(info.Node)
+        MyBase.OnMouseDown(e)
     End Sub
 
     Protected Overrides Sub OnKeyDown(ByVal e As KeyEventArgs)
