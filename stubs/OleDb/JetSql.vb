@@ -82,6 +82,8 @@ Namespace Global.System.Data.OleDb
                     Case ")"
                         If limiti.ContainsKey(livello) Then t(i) = " LIMIT " & limiti(livello) & ")" : limiti.Remove(livello)
                         livello -= 1
+                    Case "@"
+                        t(i) = "?" : t(i + 1) = ""
                     Case "null"
                         If k(n + 1) = "as" AndAlso binari IsNot Nothing Then binari.Add(t(s(n + 2)).Trim("["c, "]"c))
                     Case Else
@@ -155,13 +157,22 @@ Namespace Global.System.Data.OleDb
             Return tipi
         End Function
 
+        ' The SQLite command for a Jet command: its text rewritten, its parameters bound in order.
+        Friend Function Comando(ByVal jet As OleDbCommand, ByVal binari As HashSet(Of String)) As Mono.Data.Sqlite.SqliteCommand
+            Dim cmd As New Mono.Data.Sqlite.SqliteCommand(Traduci(jet.CommandText, jet.Conn, binari), jet.Conn.Sqlite)
+            For Each p As OleDbParameter In jet.Parameters
+                cmd.Parameters.Add(New Mono.Data.Sqlite.SqliteParameter With {.Value = If(TypeOf p.Value Is DateTime, CDate(p.Value).ToString(FormatoData, Globalization.CultureInfo.InvariantCulture), If(TypeOf p.Value Is Boolean, If(CBool(p.Value), -1, 0), p.Value))})
+            Next
+            Return cmd
+        End Function
+
         ' Runs a query and loads its rows into dt, typing each column as Jet would: from the column's
         ' declared type, else from the values (sortable date text is a date, "null as X" is binary).
-        Friend Function Riempi(ByVal conn As OleDbConnection, ByVal sql As String, ByVal dt As DataTable) As Integer
+        Friend Function Riempi(ByVal jet As OleDbCommand, ByVal dt As DataTable) As Integer
             Dim binari As New HashSet(Of String)(StringComparer.OrdinalIgnoreCase)
             Dim righe As New List(Of Object())
             Dim dichiarati As New List(Of String)
-            Using cmd As New Mono.Data.Sqlite.SqliteCommand(Traduci(sql, conn, binari), conn.Sqlite), r = cmd.ExecuteReader()
+            Using cmd As Mono.Data.Sqlite.SqliteCommand = Comando(jet, binari), r = cmd.ExecuteReader()
                 Dim espressione As Integer = 1000
                 For i As Integer = 0 To r.FieldCount - 1
                     Dim nome As String = r.GetName(i)
@@ -181,7 +192,8 @@ Namespace Global.System.Data.OleDb
                 End While
             End Using
             For i As Integer = 0 To dt.Columns.Count - 1
-                dt.Columns(i).DataType = TipoColonna(dichiarati(i), righe.Select(Function(v) v(i)))
+                Dim c As Integer = i
+                dt.Columns(i).DataType = TipoColonna(dichiarati(i), righe.Select(Function(v) v(c)))
             Next
             dt.BeginLoadData()
             For Each v As Object() In righe

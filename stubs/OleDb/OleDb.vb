@@ -68,17 +68,19 @@ Namespace Global.System.Data.OleDb
 
     Public Class OleDbCommand
         Implements IDisposable
-        Private ReadOnly _conn As OleDbConnection
+        Friend ReadOnly Conn As OleDbConnection
 
         Public Sub New(ByVal cmdText As String, ByVal connection As OleDbConnection)
             CommandText = cmdText
-            _conn = connection
+            Conn = connection
         End Sub
 
         Public Property CommandText As String
+        ' Bound by position, as Jet binds them, to the ? or @name marks in the text.
+        Public ReadOnly Property Parameters As New OleDbParameterCollection
 
         Public Function ExecuteNonQuery() As Integer
-            Using cmd As New Mono.Data.Sqlite.SqliteCommand(JetSql.Traduci(CommandText, _conn, Nothing), _conn.Sqlite)
+            Using cmd As Mono.Data.Sqlite.SqliteCommand = JetSql.Comando(Me, Nothing)
                 Return cmd.ExecuteNonQuery()
             End Using
         End Function
@@ -86,14 +88,14 @@ Namespace Global.System.Data.OleDb
         ' First column of the first row, or Nothing when there is no row.
         Public Function ExecuteScalar() As Object
             Dim dt As New DataTable
-            JetSql.Riempi(_conn, CommandText, dt)
+            JetSql.Riempi(Me, dt)
             If dt.Rows.Count = 0 Then Return Nothing
             Return dt.Rows(0)(0)
         End Function
 
         Public Function ExecuteReader() As OleDbDataReader
             Dim dt As New DataTable
-            JetSql.Riempi(_conn, CommandText, dt)
+            JetSql.Riempi(Me, dt)
             Return New OleDbDataReader(dt)
         End Function
 
@@ -101,18 +103,39 @@ Namespace Global.System.Data.OleDb
         End Sub
     End Class
 
+    Public Class OleDbParameter
+        Public Property ParameterName As String
+        Public Property Value As Object
+    End Class
+
+    Public Class OleDbParameterCollection
+        Inherits List(Of OleDbParameter)
+
+        Public Function AddWithValue(ByVal parameterName As String, ByVal value As Object) As OleDbParameter
+            Dim p As New OleDbParameter With {.ParameterName = parameterName, .Value = value}
+            Add(p)
+            Return p
+        End Function
+    End Class
+
     Public Class OleDbDataAdapter
-        Private ReadOnly _sql As String
-        Private ReadOnly _conn As OleDbConnection
+        Implements IDisposable
+        Private ReadOnly _cmd As OleDbCommand
 
         Public Sub New(ByVal selectCommandText As String, ByVal selectConnection As OleDbConnection)
-            _sql = selectCommandText
-            _conn = selectConnection
+            _cmd = New OleDbCommand(selectCommandText, selectConnection)
+        End Sub
+
+        Public Sub New(ByVal selectCommand As OleDbCommand)
+            _cmd = selectCommand
         End Sub
 
         Public Function Fill(ByVal dataTable As DataTable) As Integer
-            Return JetSql.Riempi(_conn, _sql, dataTable)
+            Return JetSql.Riempi(_cmd, dataTable)
         End Function
+
+        Public Sub Dispose() Implements IDisposable.Dispose
+        End Sub
     End Class
 
     ' Reads forward through the rows the command returned.
