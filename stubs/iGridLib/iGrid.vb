@@ -753,7 +753,7 @@ Namespace TenTec.Windows.iGridLib
         Private Sub Editor_Leave(sender As Object, e As EventArgs)
             If IsHandleCreated Then BeginInvoke(New MethodInvoker(
                 Sub()
-                    If _editRow Is Nothing OrElse _committing OrElse TextBox.Focused OrElse (_dropDown IsNot Nothing AndAlso _dropDown.ContainsFocus) Then Return
+                    If IsDisposed OrElse _editRow Is Nothing OrElse _committing OrElse TextBox.Focused OrElse (_dropDown IsNot Nothing AndAlso _dropDown.ContainsFocus) Then Return
                     CommitEditCurCell()
                 End Sub))
         End Sub
