@@ -49,7 +49,7 @@ Partial Public Class FrmXRayC
                 Sqlx = Sqlx & "                            Select " & Token.Length.ToString & " as Voto," & vbCrLf
                 Sqlx = Sqlx & "                                        ID" & vbCrLf
                 Sqlx = Sqlx & "                            from        Intestazioni" & vbCrLf
-                Sqlx = Sqlx & "                            where       (Ricerca like '%" & Replace(Token, "'", "''") & "%')" & vbCrLf
+                Sqlx = Sqlx & "                            where       (Ricerca like '%" & Token & "%')" & vbCrLf
                 Sqlx = Sqlx & "                            union" & vbCrLf
 
             Next
@@ -74,7 +74,7 @@ Partial Public Class FrmXRayC
         Sqlx = Sqlx & "                                                                    where       (Intestazioni.Cancellazione = 0) and " & vbCrLf
 
         If ValutaNome <> "" Then
-            Sqlx = Sqlx & "                                                       (Valuta like '%" & Replace(ValutaNome, "'", "''") & "%') and " & vbCrLf
+            Sqlx = Sqlx & "                                                       (Valuta like '%" & ValutaNome & "%') and " & vbCrLf
         End If
 
         If Valore <> "" Then
@@ -82,27 +82,27 @@ Partial Public Class FrmXRayC
         End If
 
         If Colore <> "" Then
-            Sqlx = Sqlx & "                                                           (Colore like '%" & Replace(Colore, "'", "''") & "%') and " & vbCrLf
+            Sqlx = Sqlx & "                                                           (Colore like '%" & Colore & "%') and " & vbCrLf
         End If
 
         If Nazione <> "" Then
-            Sqlx = Sqlx & "                                                          (Nazione like '%" & Replace(Nazione, "'", "''") & "%') and " & vbCrLf
+            Sqlx = Sqlx & "                                                          (Nazione like '%" & Nazione & "%') and " & vbCrLf
         End If
 
         If Periodo <> "" Then
-            Sqlx = Sqlx & "                                                          (Periodo like '%" & Replace(Periodo, "'", "''") & "%') and" & vbCrLf
+            Sqlx = Sqlx & "                                                          (Periodo like '%" & Periodo & "%') and" & vbCrLf
         End If
 
         If PeriodoDettaglio <> "" Then
-            Sqlx = Sqlx & "                                                 (PeriodoDettaglio like '%" & Replace(PeriodoDettaglio, "'", "''") & "%') and" & vbCrLf
+            Sqlx = Sqlx & "                                                 (PeriodoDettaglio like '%" & PeriodoDettaglio & "%') and" & vbCrLf
         End If
 
         If Dentellatura <> "" Then
-            Sqlx = Sqlx & "                                                     (Dentellatura like '%" & Replace(Dentellatura, "'", "''") & "%') and" & vbCrLf
+            Sqlx = Sqlx & "                                                     (Dentellatura like '%" & Dentellatura & "%') and" & vbCrLf
         End If
 
         If Filigrana <> "" Then
-            Sqlx = Sqlx & "                                                        (Filigrana like '%" & Replace(Filigrana, "'", "''") & "%') and" & vbCrLf
+            Sqlx = Sqlx & "                                                        (Filigrana like '%" & Filigrana & "%') and" & vbCrLf
         End If
 
 
@@ -122,16 +122,16 @@ Partial Public Class FrmXRayC
         End If
 
         If CatalogoNumero <> "" Then
-            Sqlx = Sqlx & vbTab & vbTab & vbTab & vbTab & vbTab & vbTab & vbTab & vbTab & vbTab & vbTab & "                                    (IntestazioniCataloghi.Catalogo = '" & Replace(CatalogoNome, "'", "''") & "') and " & vbCrLf
+            Sqlx = Sqlx & vbTab & vbTab & vbTab & vbTab & vbTab & vbTab & vbTab & vbTab & vbTab & vbTab & "                                    (IntestazioniCataloghi.Catalogo = '" & CatalogoNome & "') and " & vbCrLf
             Sqlx = Sqlx & vbTab & vbTab & vbTab & vbTab & vbTab & vbTab & vbTab & "                                    " & vbTab & vbTab & vbTab & "(IntestazioniCataloghi.Numero = '" & Replace(CatalogoNumero, "'", "''") & "') and " & vbCrLf
 
         End If
         If RaccoglitoriOn Then
             If IdRaccoglitori <> "" Then
                 Sqlx = Sqlx & vbTab & vbTab & vbTab & vbTab & vbTab & vbTab & "                                        " & vbTab & vbTab & vbTab & "(ABFR.IdRaccoglitore in (" & IdRaccoglitori & "))" & vbCrLf
-                Sqlx = Sqlx & "                                                                and         (ABFR.Tag like '%" & Replace(Tag, "'", "''") & "%')" & vbCrLf
+                Sqlx = Sqlx & "                                                                and         (ABFR.Tag like '%" & Tag & "%')" & vbCrLf
             Else
-                Sqlx = Sqlx & "                                                                             (ABFR.Tag like '%" & Replace(Tag, "'", "''") & "%')" & vbCrLf
+                Sqlx = Sqlx & "                                                                             (ABFR.Tag like '%" & Tag & "%')" & vbCrLf
             End If
 
             Sqlx = Sqlx & "                                                                and " & vbCrLf

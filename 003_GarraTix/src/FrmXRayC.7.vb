@@ -98,7 +98,7 @@ Partial Public Class FrmXRayC
                 Sql = Sql & "                                                                                            Select " & p.Length.ToString & " as Voto," & vbCrLf
                 Sql = Sql & "                                                                                                        ID" & vbCrLf
                 Sql = Sql & "                                                                                            from        Intestazioni" & vbCrLf
-                Sql = Sql & "                                                                                            where       (Ricerca like '%" & Replace(p, "'", "''") & "%')" & vbCrLf
+                Sql = Sql & "                                                                                            where       (Ricerca like '%" & p & "%')" & vbCrLf
                 Sql = Sql & "                                                                                            union all" & vbCrLf
                 ' Title hits score length/len(Titolo)*length. For example, "rosa" in an
                 ' 8-character title gives 4/8*4 = 2, on top of the 4 from the Ricerca match.
@@ -106,7 +106,7 @@ Partial Public Class FrmXRayC
                 Sql = Sql & "                                                                                            Select " & p.Length.ToString & "/len(Titolo) *" & p.Length.ToString & " as Voto," & vbCrLf
                 Sql = Sql & "                                                                                                        ID" & vbCrLf
                 Sql = Sql & "                                                                                            from        Intestazioni" & vbCrLf
-                Sql = Sql & "                                                                                            where       (Titolo like '%" & Replace(p, "'", "''") & "%')" & vbCrLf
+                Sql = Sql & "                                                                                            where       (Titolo like '%" & p & "%')" & vbCrLf
                 Sql = Sql & "                                                                                            union all" & vbCrLf
             Next
 
@@ -139,19 +139,19 @@ Partial Public Class FrmXRayC
         Sql = Sql & "and Intestazioni.Cancellazione = 0 and " & vbCrLf
 
         ' Filtro per ricerca libera "virgolette"
-        If Virgolette Then Sql += "                                                       (' ' + Ricerca like '% " & Replace(Mid(Obj.RicercaLibera, 2, Obj.RicercaLibera.Length - 2), "'", "''") & "[ ?!,;.:()#""]%') and " & vbCrLf
+        If Virgolette Then Sql += "                                                       (' ' + Ricerca like '% " & Mid(Obj.RicercaLibera, 2, Obj.RicercaLibera.Length - 2) & "[ ?!,;.:()#""]%') and " & vbCrLf
 
-        If Not Obj.Valuta = "" Then Sql += "                                                       (Valuta like '%" & Replace(Obj.Valuta, "'", "''") & "%') and " & vbCrLf
+        If Not Obj.Valuta = "" Then Sql += "                                                       (Valuta like '%" & Obj.Valuta & "%') and " & vbCrLf
         ' Only a sign and a "." decimal point are accepted. Anything else throws. The value is
         ' written back with "." regardless of the user's culture.
         If Not Obj.Valore = "" Then Sql += "                                                           (Valore = " & Decimal.Parse(Obj.Valore.Trim(), NumberStyles.AllowLeadingSign Or NumberStyles.AllowDecimalPoint, CultureInfo.InvariantCulture).ToString(CultureInfo.InvariantCulture) & ") and " & vbCrLf
-        If Not Obj.Colore = "" Then Sql += "                                                           (Colore like '%" & Replace(Obj.Colore, "'", "''") & "%') and " & vbCrLf
-        If Not Obj.Serie = "" Then Sql += "                                                            (Serie like '%" & Replace(Obj.Serie, "'", "''") & "%') and " & vbCrLf
-        If Not Obj.Nazione = "" Then Sql += "                                                          (Nazione like '%" & Replace(Obj.Nazione, "'", "''") & "%') and " & vbCrLf
-        If Not Obj.Periodo = "" Then Sql += "                                                          (Periodo like '%" & Replace(Obj.Periodo, "'", "''") & "%') and" & vbCrLf
-        If Not Obj.PeriodoDettaglio = "" Then Sql += "                                                 (PeriodoDettaglio like '%" & Replace(Obj.PeriodoDettaglio, "'", "''") & "%') and" & vbCrLf
-        If Not Obj.Dentellatura = "" Then Sql += "                                                     (Dentellatura like '%" & Replace(Obj.Dentellatura, "'", "''") & "%') and" & vbCrLf
-        If Not Obj.Filigrana = "" Then Sql += "                                                        (Filigrana like '%" & Replace(Obj.Filigrana, "'", "''") & "%') and" & vbCrLf
+        If Not Obj.Colore = "" Then Sql += "                                                           (Colore like '%" & Obj.Colore & "%') and " & vbCrLf
+        If Not Obj.Serie = "" Then Sql += "                                                            (Serie like '%" & Obj.Serie & "%') and " & vbCrLf
+        If Not Obj.Nazione = "" Then Sql += "                                                          (Nazione like '%" & Obj.Nazione & "%') and " & vbCrLf
+        If Not Obj.Periodo = "" Then Sql += "                                                          (Periodo like '%" & Obj.Periodo & "%') and" & vbCrLf
+        If Not Obj.PeriodoDettaglio = "" Then Sql += "                                                 (PeriodoDettaglio like '%" & Obj.PeriodoDettaglio & "%') and" & vbCrLf
+        If Not Obj.Dentellatura = "" Then Sql += "                                                     (Dentellatura like '%" & Obj.Dentellatura & "%') and" & vbCrLf
+        If Not Obj.Filigrana = "" Then Sql += "                                                        (Filigrana like '%" & Obj.Filigrana & "%') and" & vbCrLf
         ' Allows a tolerance of 3 mm either side, inclusive. For example, 25 becomes "between 22
         ' and 28". CInt throws on non-numeric text.
         If Not Obj.BaseMm = "" Then Sql += "                                                           (Intestazioni.Base between " & (CInt(Obj.BaseMm) - 3).ToString & " and " & (CInt(Obj.BaseMm) + 3).ToString & ") and " & vbCrLf
@@ -159,15 +159,15 @@ Partial Public Class FrmXRayC
         If Obj.ChkCondivisione = False Then Sql += "                                                    (Intestazioni.Utente='Unificato' or Intestazioni.Utente=" & Dbl.FixSql(Dbl.CondivisioneUtente, False, False) & ") and " & vbCrLf
         If Not Obj.Utente = "" Then Sql += "                                                           (Intestazioni.Utente = " & Dbl.FixSql(Obj.Utente, False, False) & ") and" & vbCrLf
         If Not Obj.CatalogoNumero = "" Then
-            Sql += "										                                    (IntestazioniCataloghi.Catalogo = '" & Replace(Obj.CatalogoNome, "'", "''") & "') and " & vbCrLf
+            Sql += "										                                    (IntestazioniCataloghi.Catalogo = '" & Obj.CatalogoNome & "') and " & vbCrLf
             Sql += "							                                    			(IntestazioniCataloghi.Numero = " & Dbl.FixSql(Obj.CatalogoNumero, False, False) & ") and " & vbCrLf
         End If
         If Obj.RaccoglitoriOn Then
             If Obj.IdRaccoglitori <> "" Then
                 Sql += "						                                        			(ABFR.IdRaccoglitore in (" & ElencoId(Obj.IdRaccoglitori) & "))" & vbCrLf
-                Sql += "                                                                and         (iif(isnull(ABFR.Tag),'',ABFR.Tag) like '%" & Replace(Obj.MioTag, "'", "''") & "%')" & vbCrLf
+                Sql += "                                                                and         (iif(isnull(ABFR.Tag),'',ABFR.Tag) like '%" & Obj.MioTag & "%')" & vbCrLf
             Else
-                Sql += "                                                                             (iif(isnull(ABFR.Tag),'',ABFR.Tag) like '%" & Replace(Obj.MioTag, "'", "''") & "%')" & vbCrLf
+                Sql += "                                                                             (iif(isnull(ABFR.Tag),'',ABFR.Tag) like '%" & Obj.MioTag & "%')" & vbCrLf
             End If
             Sql += "                                                                and " & vbCrLf
         End If

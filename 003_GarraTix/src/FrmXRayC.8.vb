@@ -217,7 +217,7 @@ Partial Public Class FrmXRayC
             End If
         End If
 
-        Ordinamento += ",ID ASC"
+        Ordinamento += If(Ordinamento = "", "", ",") & "ID ASC"
         Ordinamento = Replace(Ordinamento, "Emissione", "DataOrdinamento")
         _filtro0 = Replace(Replace(Replace(Ordinamento, "ASC", "*#*"), "DESC", "ASC"), "*#*", "DESC")
 

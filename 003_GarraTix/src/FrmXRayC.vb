@@ -19,10 +19,10 @@ Partial Public Class FrmXRayC
     ''' </summary>
     Friend Paginazione As New List(Of Byte)
     ''' <summary>
-    ''' Results start on the first page with 100 rows per page. _PageIndex counts from 1, not 0.
+    ''' Results start on the first page with 100 rows per page. _PageIndex counts from 0, as BsPaginazione.Position.
     ''' </summary>
     Private _PageSize As Integer = 100
-    Private _PageIndex As Integer = 1
+    Private _PageIndex As Integer = 0
     Public IdRaccoglitori As String = ""
 
 

@@ -1,0 +1,63 @@
+' Tests begin behind the licence check (the QLM stand-in always refuses): they set up the program as
+' FrmInizio.Step1 and AvviaProgramma do, on a new data folder, and drive the windows it then opens.
+Public Module DatabaseDiProva
+    ''' <summary>
+    ''' A new data folder as the setup installs it: DB\Francobollino.mdb made from the shipped
+    ''' script by sqlite3, and empty Immagini\72, Immagini\300 and Raccoglitori folders. Returns
+    ''' the folder with a trailing separator, ready for PercorsoBase.
+    ''' </summary>
+    Public Function NuovaCartellaDati() As String
+        Dim cartella As String = Path.Combine(Path.GetTempPath(), "Francobollino" & Guid.NewGuid().ToString("N")) & "/"
+        For Each d As String In {"DB", "Immagini/72", "Immagini/300", "Raccoglitori"}
+            Directory.CreateDirectory(cartella & d)
+        Next
+        Dim script As String = Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "Francobollino.sql")
+        Using p As Diagnostics.Process = Diagnostics.Process.Start(New Diagnostics.ProcessStartInfo("sqlite3", """" & cartella & "DB/Francobollino.mdb"" "".read '" & script & "'""") With {.UseShellExecute = False})
+            p.WaitForExit()
+        End Using
+        Return cartella
+    End Function
+End Module
+
+Public Module Programma
+
+    ''' <summary>The paths, database, user name and scores as the start sets them, on a new data folder.</summary>
+    Public Sub Avvia(Optional utente As String = "Mario")
+        GarraTix.Mod1.PercorsoBase = NuovaCartellaDati()
+        GarraTix.Mod1.PercorsoRaccoglitori = GarraTix.Mod1.PercorsoBase & "Raccoglitori"
+        GarraTix.Mod1.PercorsoTmp = Path.GetTempPath & "Francobollino"
+        GarraTix.Mod1.PercorsoImmagini = GarraTix.Mod1.PercorsoBase & "Immagini\"
+        GarraTix.Mod1.PercorsoImmagini72 = GarraTix.Mod1.PercorsoBase & "Immagini\72\"
+        GarraTix.Mod1.PercorsoImmagini300 = GarraTix.Mod1.PercorsoBase & "Immagini\300\"
+        GarraTix.Mod1.Dbl = New GarraTix.DbLayer
+        GarraTix.Mod1.Dbl.CondivisioneUtente = utente
+        ' This version's news already seen, so FrmMain opens without its dialog.
+        GarraTix.Mod1.Dbl.ExecuteCmd("Insert into Voci (Tipo,Voce,SottoVoce) values ('VersioneNovità','" & GarraTix.My.MyProject.Application.Info.Version.ToString & "','-')")
+        GarraTix.Mod1.Punteggi.Clear()
+        For i = 0 To 7 : GarraTix.Mod1.Punteggi.Add(0) : Next
+    End Sub
+
+    ''' <summary>
+    ''' Hands each modal window (a dialog or a MessageBox) that opens from now on to the next
+    ''' action, which answers or closes it; stops when the actions run out. Dispose it after the job.
+    ''' </summary>
+    Public Function Dialoghi(ParamArray azioni() As Action(Of Form)) As Timer
+        Dim coda As New Queue(Of Action(Of Form))(azioni)
+        Dim visti As New HashSet(Of Form)
+        Dim t As New Timer With {.Interval = 50}
+        AddHandler t.Tick, Sub()
+                               Dim f = Application.OpenForms.Cast(Of Form).LastOrDefault(Function(x) x.Modal AndAlso x.Visible AndAlso Not visti.Contains(x))
+                               If f Is Nothing OrElse coda.Count = 0 Then Exit Sub
+                               visti.Add(f)
+                               coda.Dequeue()(f)
+                           End Sub
+        t.Start()
+        Return t
+    End Function
+
+    ''' <summary>The text of a MessageBox window (Mono's MessageBoxForm keeps it in msgbox_text).</summary>
+    Public Function TestoMessaggio(f As Form) As String
+        Dim campo = f.GetType.GetField("msgbox_text", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
+        Return If(campo Is Nothing, f.Text, CStr(campo.GetValue(f)))
+    End Function
+End Module
