@@ -38,14 +38,14 @@ Partial Class FrmInizio
         'LnkNome
         '
         Me.LnkNome.BackColor = System.Drawing.Color.Transparent
-        Me.LnkNome.ImageAlign = System.Drawing.ContentAlignment.MiddleLeft
+        Me.LnkNome.ImageAlign = System.Drawing.ContentAlignment.MiddleRight
         Me.LnkNome.LinkArea = New System.Windows.Forms.LinkArea(0, 0)
         Me.LnkNome.Location = New System.Drawing.Point(12, 228)
         Me.LnkNome.Name = "LnkNome"
         Me.LnkNome.Size = New System.Drawing.Size(555, 21)
         Me.LnkNome.TabIndex = 7
         Me.LnkNome.Text = "Controllo nome utente"
-        Me.LnkNome.TextAlign = System.Drawing.ContentAlignment.MiddleRight
+        Me.LnkNome.TextAlign = System.Drawing.ContentAlignment.MiddleLeft
         '
         'LblSincronizzazione
         '
@@ -72,14 +72,14 @@ Partial Class FrmInizio
         'LnkLicenza
         '
         Me.LnkLicenza.BackColor = System.Drawing.Color.Transparent
-        Me.LnkLicenza.ImageAlign = System.Drawing.ContentAlignment.MiddleLeft
+        Me.LnkLicenza.ImageAlign = System.Drawing.ContentAlignment.MiddleRight
         Me.LnkLicenza.LinkArea = New System.Windows.Forms.LinkArea(0, 0)
         Me.LnkLicenza.Location = New System.Drawing.Point(12, 186)
         Me.LnkLicenza.Name = "LnkLicenza"
         Me.LnkLicenza.Size = New System.Drawing.Size(555, 21)
         Me.LnkLicenza.TabIndex = 17
         Me.LnkLicenza.Text = "Verifica licenza"
-        Me.LnkLicenza.TextAlign = System.Drawing.ContentAlignment.MiddleRight
+        Me.LnkLicenza.TextAlign = System.Drawing.ContentAlignment.MiddleLeft
         '
         'LnkLink
         '
@@ -106,14 +106,14 @@ Partial Class FrmInizio
         'LnkDb
         '
         Me.LnkDb.BackColor = System.Drawing.Color.Transparent
-        Me.LnkDb.ImageAlign = System.Drawing.ContentAlignment.MiddleLeft
+        Me.LnkDb.ImageAlign = System.Drawing.ContentAlignment.MiddleRight
         Me.LnkDb.LinkArea = New System.Windows.Forms.LinkArea(0, 0)
         Me.LnkDb.Location = New System.Drawing.Point(12, 207)
         Me.LnkDb.Name = "LnkDb"
         Me.LnkDb.Size = New System.Drawing.Size(555, 21)
         Me.LnkDb.TabIndex = 21
         Me.LnkDb.Text = "Verifica database"
-        Me.LnkDb.TextAlign = System.Drawing.ContentAlignment.MiddleRight
+        Me.LnkDb.TextAlign = System.Drawing.ContentAlignment.MiddleLeft
         '
         'LblVersione
         '
