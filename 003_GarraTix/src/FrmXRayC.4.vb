@@ -190,7 +190,7 @@ Partial Public Class FrmXRayC
 
     End Function
 
-    Private Sub BtnAvanzamentoInterrompi_Click()
+    Private Sub BtnAvanzamentoInterrompi_Click() Handles BtnAvanzamentoInterrompi.Click
         interrompi = True
     End Sub
 
@@ -241,7 +241,7 @@ Partial Public Class FrmXRayC
             Else
                 Msg = "Il francobollo sarà collegato alla scheda corrente, confermate l'operazione ?"
             End If
-            Collega()
+            If MessageBox.Show(Msg, "Avviso", MessageBoxButtons.YesNo, MessageBoxIcon.Question) = Windows.Forms.DialogResult.Yes Then Collega()
         Else
             If MessageBox.Show("Il francobollo sarà scollegato dalla scheda corrente, confermate l'operazione ?", "Avviso", MessageBoxButtons.YesNo, MessageBoxIcon.Question) = Windows.Forms.DialogResult.Yes Then
                 Scollega()

@@ -159,7 +159,7 @@ Partial Public Class FrmXRayC
                     Dr = Dt.Rows(0)
                     ' Each Add builds a new row from the array, so N copies of the same photo
                     ' become N separate rows.
-                    Dbl.DtFrancobolliTagliati.Rows.Add({Dr("ID"), Nothing, Dr("IdIntestazione"), 0, 0, 0, "", Dr("Base"), Dr("Altezza"), "Non specificato", Dr("DpiH"), Dr("DpiW"), False, -1, True, Dr("DataAcquisizione"), Nothing, Dr("Rapporto"), Dr("Foto"), Dr("Utente"), Dr("UltimaModifica")})
+                    Dbl.DtFrancobolliTagliati.Rows.Add({Dr("ID"), Nothing, Dr("IdIntestazione"), 0, "", Dr("Base"), Dr("Altezza"), "Non specificato", Dr("DpiH"), Dr("DpiW"), False, -1, True, Dr("DataAcquisizione"), Nothing, Dr("Rapporto"), Dr("Foto"), Dr("Utente"), Dr("UltimaModifica")})
                 Next
             End With
         End If

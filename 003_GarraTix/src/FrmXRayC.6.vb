@@ -44,17 +44,19 @@ Partial Public Class FrmXRayC
     End Sub
     Private Sub DtVociAfterChange()
 
-        ' Puts back the text of the last search filter into each combo.
-        CmbColore.Text = ObjFiltro.Colore
-        CmbSerie.Text = ObjFiltro.Serie
-        CmbNazione.Text = ObjFiltro.Nazione
-        CmbPeriodo.Text = ObjFiltro.Periodo
-        CmbPeriodoDettaglio.Text = ObjFiltro.PeriodoDettaglio
-        CmbDentellatura.Text = ObjFiltro.Dentellatura
-        CmbFiligrana.Text = ObjFiltro.Filigrana
-        CmbValuta.Text = ObjFiltro.Valuta
-        CmbCatalogo.Text = ObjFiltro.CatalogoNome
-        CmbTag.Text = ObjFiltro.MioTag
+        ' Binds the lists again to Dbl.DtVoci, which DtVociRefresh replaces, then puts back the
+        ' text of the last search filter into each combo (the filter keeps it escaped for SQL).
+        InitBs()
+        CmbColore.Text = Replace(ObjFiltro.Colore, "''", "'")
+        CmbSerie.Text = Replace(ObjFiltro.Serie, "''", "'")
+        CmbNazione.Text = Replace(ObjFiltro.Nazione, "''", "'")
+        CmbPeriodo.Text = Replace(ObjFiltro.Periodo, "''", "'")
+        CmbPeriodoDettaglio.Text = Replace(ObjFiltro.PeriodoDettaglio, "''", "'")
+        CmbDentellatura.Text = Replace(ObjFiltro.Dentellatura, "''", "'")
+        CmbFiligrana.Text = Replace(ObjFiltro.Filigrana, "''", "'")
+        CmbValuta.Text = Replace(ObjFiltro.Valuta, "''", "'")
+        CmbCatalogo.Text = Replace(ObjFiltro.CatalogoNome, "''", "'")
+        CmbTag.Text = Replace(ObjFiltro.MioTag, "''", "'")
         CmbUtente.Text = ObjFiltro.Utente
     End Sub
     Private Sub SchedaEliminata(ByVal IdIntestazione As Long)
@@ -149,9 +151,9 @@ Partial Public Class FrmXRayC
 #Region "Ricerca"
 
     Private Sub UcTrova_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
-        ' If the grid already holds results, a repeated Load leaves the filters and grids as they
-        ' are.
-        If GrdDati.Rows.Count > 0 Then Exit Sub
+        ' A repeated Load (the filter is set at the end of the first) leaves the filters and grids
+        ' as they are. The grid may already hold a known source's card from Me_Load.
+        If ObjFiltro IsNot Nothing Then Exit Sub
         GrdRaccoglitori.SortObject.Add("Raccoglitore", iGSortOrder.Ascending)
         CaricaRaccoglitoriNomi()
         ' ObjFiltro is still Nothing at this point, so the page-size handler this may trigger

@@ -49,7 +49,8 @@ Public Module Programma
                                Dim f = Application.OpenForms.Cast(Of Form).LastOrDefault(Function(x) x.Modal AndAlso x.Visible AndAlso Not visti.Contains(x))
                                If f Is Nothing OrElse coda.Count = 0 Then Exit Sub
                                visti.Add(f)
-                               coda.Dequeue()(f)
+                               ' Later, so that a window the action opens in turn is met by the next tick.
+                               f.BeginInvoke(coda.Dequeue(), f)
                            End Sub
         t.Start()
         Return t
