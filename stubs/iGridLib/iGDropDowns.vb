@@ -1,5 +1,5 @@
 ' Stands in for the 10Tec iGrid.NET control (TenTec.Windows.iGridLib), which cannot be had here:
-' the drop-downs a cell style can hold (a list filled from data, a calendar) and the manager that
+' the drop-downs a cell style can hold (a list filled from data, a date picker) and the manager that
 ' turns cells into links.
 
 Namespace TenTec.Windows.iGridLib
@@ -50,15 +50,16 @@ Namespace TenTec.Windows.iGridLib
         End Function
     End Class
 
-    ''' <summary>A month calendar to pick a cell's date from.</summary>
+    ''' <summary>A date picker for a cell's date: Enter, or a day picked from its calendar, sets it.</summary>
     Public Class DropDownCalendar
         Implements IiGDropDown
 
         Private Function CreateControl(value As Object, pick As Action(Of Object)) As Control Implements IiGDropDown.CreateControl
-            Dim cal As New MonthCalendar With {.MaxSelectionCount = 1}
-            If TypeOf value Is Date Then cal.SetDate(CDate(value))
-            AddHandler cal.DateSelected, Sub(s, e) pick(e.Start)
-            Return cal
+            Dim dtp As New DateTimePicker With {.Format = DateTimePickerFormat.Short}
+            If TypeOf value Is Date Then dtp.Value = CDate(value)
+            AddHandler dtp.CloseUp, Sub() pick(dtp.Value.Date)
+            AddHandler dtp.KeyDown, Sub(s, e) If e.KeyCode = Keys.Enter Then pick(dtp.Value.Date)
+            Return dtp
         End Function
     End Class
 

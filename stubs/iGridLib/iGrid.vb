@@ -62,6 +62,7 @@ Namespace TenTec.Windows.iGridLib
         Private _editRow As iGRow
         Private _editCol As iGCol
         Private _editText As String
+        Private _textEdit As Boolean
         Private _dropDown As Control
         Private _committing As Boolean
         Private _painting As Boolean
@@ -632,8 +633,8 @@ Namespace TenTec.Windows.iGridLib
         End Function
 
         ''' <summary>
-        ''' Edits a cell: a text box over it, and the style's drop-down under it. A drop-down alone
-        ''' (no text box) unless the style's TypeFlags prefer a combo.
+        ''' Edits a cell: a text box over it, and the style's drop-down under it; or, unless the
+        ''' style's TypeFlags prefer a combo, the drop-down alone over the cell.
         ''' </summary>
         Private Sub BeginEdit(row As iGRow, col As iGCol)
             If _editRow IsNot Nothing OrElse IsReadOnly(row, col) Then Return
@@ -648,7 +649,8 @@ Namespace TenTec.Windows.iGridLib
             Dim v = row.CellAt(col.Index).Value
             _editText = If(v Is Nothing OrElse v Is DBNull.Value, "", Convert.ToString(v))
             Dim dd = TryCast(st.DropDownControl, IiGDropDown)
-            If dd Is Nothing OrElse (st.TypeFlags And iGCellTypeFlags.ComboPreferred) <> 0 Then
+            _textEdit = dd Is Nothing OrElse (st.TypeFlags And iGCellTypeFlags.ComboPreferred) <> 0
+            If _textEdit Then
                 TextBox.Multiline = (st.TypeFlags And iGCellTypeFlags.TextMultiLine) <> 0
                 TextBox.Font = If(st.Font, Font)
                 TextBox.Text = _editText
@@ -661,13 +663,14 @@ Namespace TenTec.Windows.iGridLib
             If dd IsNot Nothing Then
                 _dropDown = dd.CreateControl(v, AddressOf DropDownPicked)
                 _dropDown.Width = Math.Max(_dropDown.Width, r.Width)
-                Dim y = If(r.Bottom + _dropDown.Height > ClientSize.Height AndAlso r.Top - _dropDown.Height >= 0, r.Top - _dropDown.Height, r.Bottom)
+                Dim y = If(_textEdit, r.Bottom, r.Top)
+                If y + _dropDown.Height > ClientSize.Height AndAlso r.Top - _dropDown.Height >= 0 Then y = If(_textEdit, r.Top, r.Bottom) - _dropDown.Height
                 _dropDown.Location = New Point(Math.Max(0, Math.Min(r.X, ClientSize.Width - _dropDown.Width)), y)
                 AddHandler _dropDown.Leave, AddressOf Editor_Leave
                 AddHandler _dropDown.KeyDown, Sub(s, e) If e.KeyCode = Keys.Escape Then EndEdit()
                 Controls.Add(_dropDown)
                 _dropDown.BringToFront()
-                If Not TextBox.Visible Then _dropDown.Focus()
+                If Not _textEdit Then _dropDown.Focus()
             End If
         End Sub
 
@@ -690,7 +693,7 @@ Namespace TenTec.Windows.iGridLib
         ''' </summary>
         Public Function CommitEditCurCell() As Boolean
             If _editRow Is Nothing OrElse _committing Then Return True
-            If Not TextBox.Visible OrElse TextBox.Text = _editText Then
+            If Not _textEdit OrElse TextBox.Text = _editText Then
                 EndEdit()
                 Return True
             End If
