@@ -581,17 +581,17 @@ Module Mod1
         pb1.Value = 0
 
         For Each StrCampo In ListAgg
-            ExecuteCmd("Insert into Voci(Tipo,Voce,SottoVoce) Select distinct " & FixSql(StrCampo) & "," & StrCampo & ",'-' from Intestazioni where UltimaModifica >= #" & Format(Now, "dd/MM/yyyy") & "# and " & _
+            ExecuteCmd("Insert into Voci(Tipo,Voce,SottoVoce) Select distinct " & FixSql(StrCampo) & "," & StrCampo & ",'-' from Intestazioni where UltimaModifica >= #" & Format(Now, "MM/dd/yyyy") & "# and " & _
                        StrCampo & " is not null and " & StrCampo & " <> '' and " & StrCampo & " not in (Select Voce from Voci where Tipo='" & StrCampo & "')")
             pb1.Value += 1
             Application.DoEvents()
         Next
 
-        ExecuteCmd("Insert into Voci(Tipo,Voce,SottoVoce) Select distinct 'NazionePeriodo',Nazione,Periodo from Intestazioni where UltimaModifica >= #" & Format(Now, "dd/MM/yyyy") & "# and " & _
+        ExecuteCmd("Insert into Voci(Tipo,Voce,SottoVoce) Select distinct 'NazionePeriodo',Nazione,Periodo from Intestazioni where UltimaModifica >= #" & Format(Now, "MM/dd/yyyy") & "# and " & _
                     "Nazione is not null and Periodo is not null and Nazione <>'' and Periodo <>'' and Nazione+'#'+Periodo not in (Select Voce+'#'+SottoVoce from Voci where Tipo='NazionePeriodo')")
         pb1.Value += 1
         Application.DoEvents()
-        ExecuteCmd("Insert into Voci(Tipo,Voce,SottoVoce) Select distinct 'PeriodoPeriodoDettaglio',Periodo,PeriodoDettaglio from Intestazioni where UltimaModifica >= #" & Format(Now, "dd/MM/yyyy") & "# and " & _
+        ExecuteCmd("Insert into Voci(Tipo,Voce,SottoVoce) Select distinct 'PeriodoPeriodoDettaglio',Periodo,PeriodoDettaglio from Intestazioni where UltimaModifica >= #" & Format(Now, "MM/dd/yyyy") & "# and " & _
                     "Periodo is not null and PeriodoDettaglio is not null and Periodo <>'' and PeriodoDettaglio <>'' and Periodo+'#'+PeriodoDettaglio not in (Select Voce+'#'+SottoVoce from Voci where Tipo='PeriodoPeriodoDettaglio')")
         pb1.Value += 1
         Application.DoEvents()

@@ -638,14 +638,14 @@ Module Mod1
         Pb1.Maximum = CL.Count + 4
         Pb1.Value = 0
         For Each s As String In CL
-            Dbl.ExecuteCmd("Insert into Voci(Tipo,Voce,SottoVoce) Select distinct " & Dbl.FixSql(s, False, False) & "," & s & ",'-' from Intestazioni where UltimaModifica >= #" & Format(Now, "dd/MM/yyyy") & "# and " & s & " is not null and " & s & " <> '' and " & s & " not in (Select Voce from Voci where Tipo='" & s & "')", False)
+            Dbl.ExecuteCmd("Insert into Voci(Tipo,Voce,SottoVoce) Select distinct " & Dbl.FixSql(s, False, False) & "," & s & ",'-' from Intestazioni where UltimaModifica >= #" & Format(Now, "MM/dd/yyyy") & "# and " & s & " is not null and " & s & " <> '' and " & s & " not in (Select Voce from Voci where Tipo='" & s & "')", False)
             Pb1.Value += 1
             Application.DoEvents()
         Next
-        Dbl.ExecuteCmd("Insert into Voci(Tipo,Voce,SottoVoce) Select distinct 'NazionePeriodo',Nazione,Periodo from Intestazioni where UltimaModifica >= #" & Format(Now, "dd/MM/yyyy") & "# and Nazione is not null and Periodo is not null and Nazione <>'' and Periodo <>'' and Nazione+'#'+Periodo not in (Select Voce+'#'+SottoVoce from Voci where Tipo='NazionePeriodo')", False)
+        Dbl.ExecuteCmd("Insert into Voci(Tipo,Voce,SottoVoce) Select distinct 'NazionePeriodo',Nazione,Periodo from Intestazioni where UltimaModifica >= #" & Format(Now, "MM/dd/yyyy") & "# and Nazione is not null and Periodo is not null and Nazione <>'' and Periodo <>'' and Nazione+'#'+Periodo not in (Select Voce+'#'+SottoVoce from Voci where Tipo='NazionePeriodo')", False)
         Pb1.Value += 1
         Application.DoEvents()
-        Dbl.ExecuteCmd("Insert into Voci(Tipo,Voce,SottoVoce) Select distinct 'PeriodoPeriodoDettaglio',Periodo,PeriodoDettaglio from Intestazioni where UltimaModifica >= #" & Format(Now, "dd/MM/yyyy") & "# and Periodo is not null and PeriodoDettaglio is not null and Periodo <>'' and PeriodoDettaglio <>'' and Periodo+'#'+PeriodoDettaglio not in (Select Voce+'#'+SottoVoce from Voci where Tipo='PeriodoPeriodoDettaglio')", False)
+        Dbl.ExecuteCmd("Insert into Voci(Tipo,Voce,SottoVoce) Select distinct 'PeriodoPeriodoDettaglio',Periodo,PeriodoDettaglio from Intestazioni where UltimaModifica >= #" & Format(Now, "MM/dd/yyyy") & "# and Periodo is not null and PeriodoDettaglio is not null and Periodo <>'' and PeriodoDettaglio <>'' and Periodo+'#'+PeriodoDettaglio not in (Select Voce+'#'+SottoVoce from Voci where Tipo='PeriodoPeriodoDettaglio')", False)
         Pb1.Value += 1
         Application.DoEvents()
         If Dbl.DtVoci.GetChanges IsNot Nothing Then

@@ -170,7 +170,7 @@ Public Class RptGDIElencoFrancobolli
                         "Intestazioni.Valore, Intestazioni.Valuta, IIf(IsNull(Intestazioni.Emissione), " & _
                         "Intestazioni.EmissioneAnno, YEAR(Intestazioni.Emissione)) AS Anno,(Select Numero from IntestazioniCataloghi where IntestazioniCataloghi.IdIntestazione = Intestazioni.ID and Catalogo =" & Dbl.FixSql(Catalogo, False, False) & " and Cancellazione <> -1) as Catalogo,  ArchivioBasiFotoRaccoglitori.Pagina, ArchivioBasiFotoRaccoglitori.OffX, ArchivioBasiFotoRaccoglitori.OffY, " & _
                         " ArchivioBasiFotoRaccoglitori.StatoUso, ArchivioBasiFotoRaccoglitori.Posseduto,ArchivioBasiFotoRaccoglitori.IdArchivioBasiFoto,ArchivioBasiFoto.IdIntestazione as IdIntestazione2," & _
-                        "(Select top 1 format(Quotazione,'fixed') from IntestazioniQuotazioni where IdIntestazione = Intestazioni.ID and StatoUso = ArchivioBasiFotoRaccoglitori.StatoUso order by format(Data,'dd/MM/yyyy') desc, ID) as Quotazione" & _
+                        "(Select top 1 format(Quotazione,'fixed') from IntestazioniQuotazioni where IdIntestazione = Intestazioni.ID and StatoUso = ArchivioBasiFotoRaccoglitori.StatoUso order by Data desc, ID) as Quotazione" & _
                         " FROM            (Intestazioni RIGHT OUTER JOIN (ArchivioBasiFoto RIGHT OUTER JOIN" & _
                         " ArchivioBasiFotoRaccoglitori ON ArchivioBasiFoto.ID = ArchivioBasiFotoRaccoglitori.IdArchivioBasiFoto) ON Intestazioni.ID = ArchivioBasiFoto.IdIntestazione)" & _
                         " WHERE        (ArchivioBasiFotoRaccoglitori.IdRaccoglitore = " & IdRaccoglitore.ToString & "))" & _
@@ -276,7 +276,7 @@ Public Class RptGDIElencoFrancobolli
                             "ABFR1.StatoUso, " & _
                             "iif((iif(Intestazioni.ID is null, iif((Select count(ID) from ArchivioBasiFotoRaccoglitori as ABFR2 WHERE ABFR2.IdArchivioBasiFoto = ABFR1.IdArchivioBasiFoto and ABFR2.Posseduto=-1 and ABFR2.StatoUso = ABFR1.StatoUso)>0,-1,0), iif((Select count(ABFR.ID) from ArchivioBasiFotoRaccoglitori as ABFR inner join ArchivioBasiFoto as ABF on ABF.ID = ABFR.IdArchivioBasiFoto where ABF.IdIntestazione = Intestazioni.ID and ABFR.Posseduto =-1 and ABFR.StatoUso = ABFR1.StatoUso)>0,-1,0)))=-1,'Sì','No') as PG, " & _
                             " iif(ABFR1.Posseduto,'Sì','No') as PL, " & _
-                            "(Select top 1 format(Quotazione,'fixed') from IntestazioniQuotazioni where Cancellazione <> -1 and IdIntestazione = Intestazioni.ID and StatoUso = ABFR1.StatoUso order by format(Data,'dd/MM/yyyy') desc, ID) as Quotazione," & _
+                            "(Select top 1 format(Quotazione,'fixed') from IntestazioniQuotazioni where Cancellazione <> -1 and IdIntestazione = Intestazioni.ID and StatoUso = ABFR1.StatoUso order by Data desc, ID) as Quotazione," & _
                             "IIf(IsNull(Intestazioni.Emissione),Intestazioni.EmissioneAnno, YEAR(Intestazioni.Emissione)) AS Anno, (Select Numero from IntestazioniCataloghi where Cancellazione <> -1 and IntestazioniCataloghi.IdIntestazione = Intestazioni.ID and Catalogo =" & Dbl.FixSql(Catalogo, False, False) & " ) as Catalogo " & _
                             "FROM Intestazioni RIGHT JOIN (ArchivioBasiFoto as ABF1 RIGHT JOIN ArchivioBasiFotoRaccoglitori as ABFR1 ON ABF1.ID = ABFR1.IdArchivioBasiFoto)" & _
                             "ON Intestazioni.ID = ABF1.IdIntestazione " & _

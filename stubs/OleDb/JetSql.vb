@@ -176,11 +176,13 @@ Namespace Global.System.Data.OleDb
                 Dim espressione As Integer = 1000
                 For i As Integer = 0 To r.FieldCount - 1
                     Dim nome As String = r.GetName(i)
+                    If Text.RegularExpressions.Regex.IsMatch(nome, "^[\w\[\]]+\.\w+$") Then nome = nome.Substring(nome.LastIndexOf("."c) + 1)
                     If Not Text.RegularExpressions.Regex.IsMatch(nome, "^\w+$") Then nome = "Expr" & espressione : espressione += 1
                     Dim tipo As String = r.GetDataTypeName(i).Split(" "c, "("c)(0).ToUpperInvariant()
+                    Dim base As String = nome
                     Dim conta As Integer = 1
                     While dt.Columns.Contains(nome)
-                        nome = r.GetName(i) & conta : conta += 1
+                        nome = base & conta : conta += 1
                     End While
                     dt.Columns.Add(nome)
                     dichiarati.Add(If(tipo = "" AndAlso binari.Contains(nome), "BINARY", tipo))
