@@ -65,7 +65,7 @@ Namespace TenTec.Windows.iGridLib
         Private _textEdit As Boolean
         Private _dropDown As Control
         Private _committing As Boolean
-        Private _painting As Boolean
+        Private _quiet As Boolean
 
         Private Shared ReadOnly NoCellStyle As New iGCellStyle(True)
         Private Shared ReadOnly NoHdrStyle As New iGColHdrStyle(True)
@@ -150,18 +150,23 @@ Namespace TenTec.Windows.iGridLib
                 End If
             Next
             Rows.Clear()
-            For Each drv As DataRowView In view
-                Dim row = Rows.NewRow()
-                For Each m In map
-                    row.CellAt(m.Value).Value = drv(m.Key)
+            _quiet = True
+            Try
+                For Each drv As DataRowView In view
+                    Dim row = Rows.NewRow()
+                    For Each m In map
+                        row.CellAt(m.Value).Value = drv(m.Key)
+                    Next
                 Next
-            Next
+            Finally
+                _quiet = False
+            End Try
             Changed()
         End Sub
 
         ''' <summary>
         ''' Orders the rows by the SortObject's columns, leaving out those whose SortType is None.
-        ''' Texts that read as numbers or dates compare as such; empty values come first.
+        ''' Texts that read as numbers or dates (written with digits) compare as such; empty values come first.
         ''' </summary>
         Public Sub Sort()
             Dim items = SortObject.Items.FindAll(Function(i) i.ColIndex < Cols.List.Count AndAlso Cols.List(i.ColIndex).SortType <> iGSortType.None)
@@ -189,7 +194,7 @@ Namespace TenTec.Windows.iGridLib
             Dim da, db As Double
             If Double.TryParse(sa, da) AndAlso Double.TryParse(sb, db) Then Return da.CompareTo(db)
             Dim ta, tb As Date
-            If Date.TryParse(sa, ta) AndAlso Date.TryParse(sb, tb) Then Return ta.CompareTo(tb)
+            If Date.TryParse(sa, ta) AndAlso Date.TryParse(sb, tb) AndAlso Char.IsDigit(sa(0)) AndAlso Char.IsDigit(sb(0)) Then Return ta.CompareTo(tb)
             Return String.Compare(sa, sb, StringComparison.CurrentCultureIgnoreCase)
         End Function
 
@@ -255,7 +260,7 @@ Namespace TenTec.Windows.iGridLib
         End Sub
 
         Friend Sub CellChanged()
-            If Not _painting Then Invalidate()
+            If Not _quiet Then Invalidate()
         End Sub
 
         Private ReadOnly Property HeaderHeight As Integer
@@ -405,7 +410,7 @@ Namespace TenTec.Windows.iGridLib
         End Sub
 
         Protected Overrides Sub OnPaint(e As PaintEventArgs)
-            _painting = True
+            _quiet = True
             Try
                 Dim g = e.Graphics
                 Dim spans = ColSpans()
@@ -426,7 +431,7 @@ Namespace TenTec.Windows.iGridLib
                 If hh > 0 Then DrawHeader(g, spans, hh)
                 If BorderStyle <> iGBorderStyle.None Then ControlPaint.DrawBorder(g, ClientRectangle, SystemColors.ControlDark, ButtonBorderStyle.Solid)
             Finally
-                _painting = False
+                _quiet = False
             End Try
             MyBase.OnPaint(e)
         End Sub

@@ -196,18 +196,28 @@ Namespace TenTec.Windows.iGridLib
         Public Property CellStyle As iGCellStyle
     End Class
 
-    Public Class iGBeforeCommitEditEventArgs
+    ''' <summary>The cell an event is about.</summary>
+    Public MustInherit Class iGCellEventArgs
         Inherits EventArgs
 
-        Friend Sub New(rowIndex As Integer, colIndex As Integer, newText As String, newValue As Object)
+        Friend Sub New(rowIndex As Integer, colIndex As Integer)
             Me.RowIndex = rowIndex
             Me.ColIndex = colIndex
-            Me.NewText = newText
-            Me.NewValue = newValue
         End Sub
 
         Public ReadOnly Property RowIndex As Integer
         Public ReadOnly Property ColIndex As Integer
+    End Class
+
+    Public Class iGBeforeCommitEditEventArgs
+        Inherits iGCellEventArgs
+
+        Friend Sub New(rowIndex As Integer, colIndex As Integer, newText As String, newValue As Object)
+            MyBase.New(rowIndex, colIndex)
+            Me.NewText = newText
+            Me.NewValue = newValue
+        End Sub
+
         ''' <summary>Nothing when a check cell is toggled.</summary>
         Public ReadOnly Property NewText As String
         Public ReadOnly Property NewValue As Object
@@ -215,55 +225,40 @@ Namespace TenTec.Windows.iGridLib
     End Class
 
     Public Class iGAfterCommitEditEventArgs
-        Inherits EventArgs
+        Inherits iGCellEventArgs
 
         Friend Sub New(rowIndex As Integer, colIndex As Integer)
-            Me.RowIndex = rowIndex
-            Me.ColIndex = colIndex
+            MyBase.New(rowIndex, colIndex)
         End Sub
-
-        Public ReadOnly Property RowIndex As Integer
-        Public ReadOnly Property ColIndex As Integer
     End Class
 
     Public Class iGCellClickEventArgs
-        Inherits EventArgs
+        Inherits iGCellEventArgs
 
         Friend Sub New(rowIndex As Integer, colIndex As Integer)
-            Me.RowIndex = rowIndex
-            Me.ColIndex = colIndex
+            MyBase.New(rowIndex, colIndex)
         End Sub
-
-        Public ReadOnly Property RowIndex As Integer
-        Public ReadOnly Property ColIndex As Integer
     End Class
 
     Public Class iGCellDoubleClickEventArgs
-        Inherits EventArgs
+        Inherits iGCellEventArgs
 
         Friend Sub New(rowIndex As Integer, colIndex As Integer)
-            Me.RowIndex = rowIndex
-            Me.ColIndex = colIndex
+            MyBase.New(rowIndex, colIndex)
         End Sub
-
-        Public ReadOnly Property RowIndex As Integer
-        Public ReadOnly Property ColIndex As Integer
     End Class
 
     Public Class iGCustomDrawCellEventArgs
-        Inherits EventArgs
+        Inherits iGCellEventArgs
 
         Friend Sub New(graphics As Graphics, bounds As Rectangle, rowIndex As Integer, colIndex As Integer)
+            MyBase.New(rowIndex, colIndex)
             Me.Graphics = graphics
             Me.Bounds = bounds
-            Me.RowIndex = rowIndex
-            Me.ColIndex = colIndex
         End Sub
 
         Public ReadOnly Property Graphics As Graphics
         Public ReadOnly Property Bounds As Rectangle
-        Public ReadOnly Property RowIndex As Integer
-        Public ReadOnly Property ColIndex As Integer
     End Class
 
     ''' <summary>Setting Char to Nothing (ChrW(0)) drops the typed character.</summary>
