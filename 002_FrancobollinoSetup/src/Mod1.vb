@@ -228,13 +228,13 @@ Module Mod1
 
                 'GestisciPalette
                 If ExecuteCmd("Select count(*) from ArchivioBasiPalette where IdArchivioBasiFoto = " & IdAggiornato.ToString, True) = 11 Then
-                    For Each DRow As DataRow In GetPaletteJpg(Image.FromFile(PercorsoImmagini300 & IdAggiornato.ToString & ".jpg"))
+                    For Each DRow As DataRow In GetPaletteJpg(Image.FromStream(File.OpenRead(PercorsoImmagini300 & IdAggiornato.ToString & ".jpg")))
                         ExecuteCmd("Update ArchivioBasiPalette Set Valore = " & Replace(DRow("Valore").ToString, ",", ".") & ", UltimaModifica = now() where IdArchivioBasiFoto = " & IdAggiornato.ToString & " and X = " _
                                    & DRow("X").ToString, False)
                     Next
 
                 Else
-                    For Each DRow As DataRow In GetPaletteJpg(Image.FromFile(PercorsoImmagini300 & IdAggiornato.ToString & ".jpg"))
+                    For Each DRow As DataRow In GetPaletteJpg(Image.FromStream(File.OpenRead(PercorsoImmagini300 & IdAggiornato.ToString & ".jpg")))
                         ExecuteCmd("Insert into ArchivioBasiPalette (IdArchivioBasiFoto,X,Valore) values (" & IdAggiornato.ToString & "," & DRow("X").ToString & "," & Replace(DRow("Valore").ToString, ",", ".") & ")", False)
                     Next
                 End If
@@ -581,17 +581,17 @@ Module Mod1
         pb1.Value = 0
 
         For Each StrCampo In ListAgg
-            ExecuteCmd("Insert into Voci(Tipo,Voce,SottoVoce) Select distinct " & FixSql(StrCampo) & "," & StrCampo & ",'-' from Intestazioni where UltimaModifica >= #" & Format(Now, "dd/MM/yyyy") & "# and " & _
+            ExecuteCmd("Insert into Voci(Tipo,Voce,SottoVoce) Select distinct " & FixSql(StrCampo) & "," & StrCampo & ",'-' from Intestazioni where UltimaModifica >= #" & Format(Now, "MM/dd/yyyy") & "# and " & _
                        StrCampo & " is not null and " & StrCampo & " <> '' and " & StrCampo & " not in (Select Voce from Voci where Tipo='" & StrCampo & "')")
             pb1.Value += 1
             Application.DoEvents()
         Next
 
-        ExecuteCmd("Insert into Voci(Tipo,Voce,SottoVoce) Select distinct 'NazionePeriodo',Nazione,Periodo from Intestazioni where UltimaModifica >= #" & Format(Now, "dd/MM/yyyy") & "# and " & _
+        ExecuteCmd("Insert into Voci(Tipo,Voce,SottoVoce) Select distinct 'NazionePeriodo',Nazione,Periodo from Intestazioni where UltimaModifica >= #" & Format(Now, "MM/dd/yyyy") & "# and " & _
                     "Nazione is not null and Periodo is not null and Nazione <>'' and Periodo <>'' and Nazione+'#'+Periodo not in (Select Voce+'#'+SottoVoce from Voci where Tipo='NazionePeriodo')")
         pb1.Value += 1
         Application.DoEvents()
-        ExecuteCmd("Insert into Voci(Tipo,Voce,SottoVoce) Select distinct 'PeriodoPeriodoDettaglio',Periodo,PeriodoDettaglio from Intestazioni where UltimaModifica >= #" & Format(Now, "dd/MM/yyyy") & "# and " & _
+        ExecuteCmd("Insert into Voci(Tipo,Voce,SottoVoce) Select distinct 'PeriodoPeriodoDettaglio',Periodo,PeriodoDettaglio from Intestazioni where UltimaModifica >= #" & Format(Now, "MM/dd/yyyy") & "# and " & _
                     "Periodo is not null and PeriodoDettaglio is not null and Periodo <>'' and PeriodoDettaglio <>'' and Periodo+'#'+PeriodoDettaglio not in (Select Voce+'#'+SottoVoce from Voci where Tipo='PeriodoPeriodoDettaglio')")
         pb1.Value += 1
         Application.DoEvents()

@@ -1,0 +1,165 @@
+' The installer's jobs, run from its start as its exe runs them (FrmMain, its forms and Mod1), on the
+' data folder $HOME/Francobollino/: HOME must be a temporary folder. A timer answers the dialogs it
+' opens, in turn, as a user would.
+<Collection("Program")>
+Public Class InstallerTests
+    Implements IDisposable
+
+    Private ReadOnly _dati As String = Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.MyDocuments), "Francobollino")
+    Private ReadOnly _setup As String = Path.Combine(Path.GetTempPath(), "setup" & Guid.NewGuid.ToString("N"))
+    Private ReadOnly _visti As New List(Of String)
+    Private ReadOnly _gestiti As New List(Of Form)
+    Private _passi As Queue(Of Action(Of Form))
+
+    Sub New()
+        Assert.True(_dati.StartsWith(Path.GetTempPath()), "HOME must be a temporary folder: the tests delete " & _dati)
+        If Directory.Exists(_dati) Then Directory.Delete(_dati, True)
+        ' A copy of the installer's payload, as its build makes it, with the bootstrapper stand-in but
+        ' not the program (so it starts nothing).
+        Dim bin = AppDomain.CurrentDomain.BaseDirectory
+        Dim build = Path.GetFullPath(Path.Combine(bin, "..", "..", "..", "..", "..", "002_FrancobollinoSetup", "src", "bin", New DirectoryInfo(bin).Parent.Name, "net48", "Data"))
+        FileIO.FileSystem.CopyDirectory(Path.Combine(build, "Francobollino"), Path.Combine(_setup, "Data", "Francobollino"))
+        FileIO.FileSystem.CopyFile(Path.Combine(build, "Programma", "Setup.exe"), Path.Combine(_setup, "Data", "Programma", "Setup.exe"))
+    End Sub
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        If FrancobollinoSetup.Mod1.OleConn IsNot Nothing Then FrancobollinoSetup.Mod1.OleConn.Close()
+        Directory.Delete(_setup, True)
+        If Directory.Exists(_dati) Then Directory.Delete(_dati, True)
+    End Sub
+
+    ' Runs the installer until its main window closes. Each step handles the next window that opens
+    ' (FrmMain, the licence, a message box, named in _visti by its name or text).
+    Private Sub Avvia(ParamArray passi As Action(Of Form)())
+        _passi = New Queue(Of Action(Of Form))(passi)
+        Using t As New Timer With {.Interval = 50}
+            AddHandler t.Tick, AddressOf Rispondi
+            t.Start()
+            Application.Run(New FrancobollinoSetup.FrmMain)
+        End Using
+    End Sub
+
+    Private Sub Rispondi(sender As Object, e As EventArgs)
+        Dim f = Application.OpenForms.Cast(Of Form).LastOrDefault(Function(x) x.Visible AndAlso Not _gestiti.Contains(x) AndAlso Not TypeOf x Is FrancobollinoSetup.FrmAvanzamento)
+        If f Is Nothing OrElse _passi.Count = 0 Then Return
+        _gestiti.Add(f)
+        Dim testo = f.GetType.GetField("msgbox_text", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
+        _visti.Add(If(testo Is Nothing, f.Name, CStr(testo.GetValue(f))))
+        ' The installer reads its payload beside its exe (PercorsoSetup, set at Load): here, the copy.
+        FrancobollinoSetup.Mod1.PercorsoSetup = _setup & Path.DirectorySeparatorChar
+        f.BeginInvoke(_passi.Dequeue(), f)
+    End Sub
+
+    Private Shared Function Clic(pannello As String) As Action(Of Form)
+        Return Sub(f) GetType(Control).GetMethod("OnClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(f.Controls.Find(pannello, True)(0), {EventArgs.Empty})
+    End Function
+
+    ' A message box gets the answer; the licence is accepted with OK and refused otherwise.
+    Private Shared Function Risposta(r As DialogResult) As Action(Of Form)
+        Return Sub(f)
+                   Dim licenza = TryCast(f, FrancobollinoSetup.FrmLicenza)
+                   If licenza Is Nothing Then
+                       f.DialogResult = r
+                   Else
+                       If r = DialogResult.OK Then licenza.BtnAccetta.PerformClick() Else licenza.BtnNonAccetto.PerformClick()
+                   End If
+               End Sub
+    End Function
+
+    Private Function Conta(sql As String) As Long
+        Using c As New Mono.Data.Sqlite.SqliteConnection("Data Source=" & Path.Combine(_dati, "DB", "Francobollino.mdb")), cmd = c.CreateCommand()
+            c.Open()
+            cmd.CommandText = sql
+            Return CLng(cmd.ExecuteScalar())
+        End Using
+    End Function
+
+    Private Const Avviso = "Attenzione: procedendo con una nuova installazione verranno cancellati eventuali dati esistenti!" & vbCrLf & vbCrLf & "Confermi l'operazione ?"
+
+    <Fact>
+    Sub NuovaInstallazione_SenzaDatiVecchi_VaAllaLicenzaECopiaIlDatabase()
+        Avvia(Risposta(DialogResult.OK))
+
+        Assert.Equal({"FrmLicenza"}, _visti)
+        Assert.True(Directory.Exists(Path.Combine(_dati, "Immagini", "300")))
+        ' The database the program opens, with the rows its start reads.
+        FrancobollinoSetup.Mod1.ImpostaConn()
+        Assert.Single(FrancobollinoSetup.Mod1.DtVoci.Select("Tipo = 'CondivisioneUtente'"))
+    End Sub
+
+    <Fact>
+    Sub NuovaInstallazione_ConDatiVecchi_ChiedeConfermaECancellaIVecchiDati()
+        FileIO.FileSystem.CopyDirectory(Path.Combine(_setup, "Data", "Francobollino"), _dati)
+        File.WriteAllText(Path.Combine(_dati, "Raccoglitori", "vecchio.txt"), "")
+
+        Avvia(Clic("PnlNuovaInstallazione"), Risposta(DialogResult.Yes), Risposta(DialogResult.OK))
+
+        Assert.Equal({"FrmMain", Avviso, "FrmLicenza"}, _visti)
+        Assert.False(File.Exists(Path.Combine(_dati, "Raccoglitori", "vecchio.txt")))
+        Assert.True(File.Exists(Path.Combine(_dati, "DB", "Francobollino.mdb")))
+    End Sub
+
+    <Fact>
+    Sub NuovaInstallazione_ConfermaOLicenzaRifiutate_AnnullaELasciaIDati()
+        FileIO.FileSystem.CopyDirectory(Path.Combine(_setup, "Data", "Francobollino"), _dati)
+        File.WriteAllText(Path.Combine(_dati, "Raccoglitori", "vecchio.txt"), "")
+        Dim chiudi As Action(Of Form) = Sub(f) f.Close()
+
+        Avvia(Clic("PnlNuovaInstallazione"), Risposta(DialogResult.No), Risposta(DialogResult.OK), chiudi)
+        Avvia(Clic("PnlNuovaInstallazione"), Risposta(DialogResult.Yes), Risposta(DialogResult.No), Risposta(DialogResult.OK), chiudi)
+
+        Assert.Equal({"FrmMain", Avviso, "Installazione annullata", "FrmMain", Avviso, "FrmLicenza", "Installazione annullata"}, _visti)
+        Assert.True(File.Exists(Path.Combine(_dati, "Raccoglitori", "vecchio.txt")))
+    End Sub
+
+    ' A service pack as inventory-E §5 describes it: a card, its quote, catalogue number and photo.
+    Private Sub ScriviServicePack()
+        Dim jpg = Function(w As Integer, h As Integer)
+                      Using b As New Bitmap(w, h), g = Graphics.FromImage(b), ms As New MemoryStream
+                          g.Clear(Color.Red)
+                          b.Save(ms, Imaging.ImageFormat.Jpeg)
+                          Return Convert.ToBase64String(ms.ToArray())
+                      End Using
+                  End Function
+        Directory.CreateDirectory(Path.Combine(_setup, "Data", "SP"))
+        File.WriteAllLines(Path.Combine(_setup, "Data", "SP", "SP7.spf"), {
+            "<SP ID=""7"" Nome=""SP 7"" COUNT=""4"">",
+            "<R Tabella=""Intestazioni"" ID=""1001"" Titolo=""Italia turrita"" Nazione=""Italia"" Periodo=""Repubblica"" Serie=""Turrita"" SerieDescrizione=""Serie ordinaria"" EmissioneAnno=""1950"" Valore=""20"" Utente=""Unificato""/>",
+            "<R Tabella=""IntestazioniQuotazioni"" ID=""2001"" IdIntestazione=""1001"" Quotazione=""12,5"" StatoUso=""Usato""/>",
+            "<R Tabella=""IntestazioniCataloghi"" ID=""3001"" IdIntestazione=""1001"" Catalogo=""Unificato"" Numero=""640""/>",
+            "<R Tabella=""ArchivioBasiFoto"" ID=""4001"" IdIntestazione=""1001"" Principale=""True"" Base=""40"" Altezza=""30"" Utente=""Unificato"" img300=""" & jpg(40, 30) & """ img72=""" & jpg(10, 8) & """/>"})
+    End Sub
+
+    <Fact>
+    Sub Aggiornamento_ApplicaIlServicePackUnaVoltaEAggiornaLeVoci()
+        FileIO.FileSystem.CopyDirectory(Path.Combine(_setup, "Data", "Francobollino"), _dati)
+        ScriviServicePack()
+        Dim lancio = "Aggiornamento completato. Vuoi lanciare Francobollino adesso ?"
+
+        Avvia(Clic("PnlAggiornamento"), Risposta(DialogResult.No))
+
+        Assert.Equal({"FrmMain", lancio}, _visti)
+        ' Each row refers to the card's local ID, not its web ID.
+        Assert.Equal(1, Conta("select count(*) from Intestazioni where IdIntestazioneWeb = 1001 and Titolo = 'Italia turrita'"))
+        Dim id = Conta("select ID from Intestazioni where IdIntestazioneWeb = 1001")
+        Assert.Equal(1, Conta("select count(*) from IntestazioniQuotazioni where IdIntestazioneWeb = 2001 and Quotazione = 12.5 and IdIntestazione = " & id))
+        Assert.Equal(1, Conta("select count(*) from IntestazioniCataloghi where IdIntestazioneWeb = 3001 and Numero = '640' and IdIntestazione = " & id))
+        Dim foto = Conta("select ID from ArchivioBasiFoto where IdIntestazioneWeb = 4001 and IdIntestazione = " & id)
+        Assert.True(File.Exists(Path.Combine(_dati, "Immagini", "300", foto & ".jpg")))
+        Assert.True(File.Exists(Path.Combine(_dati, "Immagini", "72", foto & ".jpg")))
+        ' The photo's palette: all red.
+        Assert.Equal(11, Conta("select count(*) from ArchivioBasiPalette where IdArchivioBasiFoto = " & foto))
+        Assert.Equal(100, Conta("select round(Valore) from ArchivioBasiPalette where X = 2 and IdArchivioBasiFoto = " & foto))
+        ' The pack is recorded, the lookup lists hold the card's values.
+        Assert.Equal(1, Conta("select count(*) from Voci where Tipo = 'ServicePack' and Voce = '7'"))
+        Assert.Equal(1, Conta("select count(*) from Voci where Tipo = 'Serie' and Voce = 'Turrita' and SottoVoce = 'Serie ordinaria'"))
+        Assert.Equal(1, Conta("select count(*) from Voci where Tipo = 'Nazione' and Voce = 'Italia'"))
+        Assert.Equal(1, Conta("select count(*) from Voci where Tipo = 'NazionePeriodo' and Voce = 'Italia' and SottoVoce = 'Repubblica'"))
+
+        ' A second update adds nothing.
+        Dim conteggi = Function() {"Intestazioni", "IntestazioniQuotazioni", "IntestazioniCataloghi", "ArchivioBasiFoto", "ArchivioBasiPalette", "Voci"}.Select(Function(t) Conta("select count(*) from " & t)).ToList()
+        Dim prima = conteggi()
+        Avvia(Clic("PnlAggiornamento"), Risposta(DialogResult.No))
+        Assert.Equal(prima, conteggi())
+    End Sub
+End Class
