@@ -32,7 +32,7 @@ Public Class FrmAvanzamento
             If System.IO.File.Exists(PercorsoSetup & "Data\Programma\Setup.exe") Then
                 If MessageBox.Show("Aggiornamento completato. Vuoi lanciare Francobollino adesso ?", _
                      "Avviso", MessageBoxButtons.YesNo, MessageBoxIcon.Information) = Windows.Forms.DialogResult.Yes Then
-                    Shell("""" & PercorsoSetup & "Data\Programma\Setup.exe""")
+                    Shell("""" & (PercorsoSetup & "Data\Programma\Setup.exe").Replace("\", IO.Path.DirectorySeparatorChar) & """")
                 End If
             End If
         Else
@@ -53,7 +53,8 @@ Public Class FrmAvanzamento
             Me.LblInfo.Text = "Copia dei file in corso..."
             CopyDirectory(PercorsoSetup & "Data\Francobollino", PercorsoBase, Me.Pb1)
             ' The quotes keep a path with spaces as one command; Shell returns without waiting.
-            Shell("""" & PercorsoSetup & "Data\Programma\Setup.exe""")
+            ' Mono starts an exe named with "\" but gives it a wrong folder: the system's separators.
+            Shell("""" & (PercorsoSetup & "Data\Programma\Setup.exe").Replace("\", IO.Path.DirectorySeparatorChar) & """")
         End If
         Me.Close()
     End Sub

@@ -1,6 +1,6 @@
 ' The installer's jobs, run from its start as its exe runs them (FrmMain, its forms and Mod1), on the
-' data folder $HOME/Francobollino/: HOME must be a temporary folder. A timer answers the dialogs it
-' opens, in turn, as a user would.
+' data folder $HOME/Francobollino/ (deleted: if it holds data, HOME must be a temporary folder). A
+' timer answers the dialogs it opens, in turn, as a user would.
 <Collection("Program")>
 Public Class InstallerTests
     Implements IDisposable
@@ -8,11 +8,12 @@ Public Class InstallerTests
     Private ReadOnly _dati As String = Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.MyDocuments), "Francobollino")
     Private ReadOnly _setup As String = Path.Combine(Path.GetTempPath(), "setup" & Guid.NewGuid.ToString("N"))
     Private ReadOnly _visti As New List(Of String)
-    Private ReadOnly _gestiti As New List(Of Form)
+    Private _ultimo As Form
     Private _passi As Queue(Of Action(Of Form))
+    Private _scadenza As Date
 
     Sub New()
-        Assert.True(_dati.StartsWith(Path.GetTempPath()), "HOME must be a temporary folder: the tests delete " & _dati)
+        Assert.True(Not Directory.Exists(_dati) OrElse _dati.StartsWith(Path.GetTempPath()), "HOME must be a temporary folder: the tests delete " & _dati)
         If Directory.Exists(_dati) Then Directory.Delete(_dati, True)
         ' A copy of the installer's payload, as its build makes it, with the bootstrapper stand-in but
         ' not the program (so it starts nothing).
@@ -28,10 +29,11 @@ Public Class InstallerTests
         If Directory.Exists(_dati) Then Directory.Delete(_dati, True)
     End Sub
 
-    ' Runs the installer until its main window closes. Each step handles the next window that opens
-    ' (FrmMain, the licence, a message box, named in _visti by its name or text).
+    ' Runs the installer until its main window closes. Each step handles the window on top when it
+    ' changes (FrmMain, the licence, a message box, named in _visti by its name or text).
     Private Sub Avvia(ParamArray passi As Action(Of Form)())
         _passi = New Queue(Of Action(Of Form))(passi)
+        _scadenza = Now.AddSeconds(60)
         Using t As New Timer With {.Interval = 50}
             AddHandler t.Tick, AddressOf Rispondi
             t.Start()
@@ -40,9 +42,11 @@ Public Class InstallerTests
     End Sub
 
     Private Sub Rispondi(sender As Object, e As EventArgs)
-        Dim f = Application.OpenForms.Cast(Of Form).LastOrDefault(Function(x) x.Visible AndAlso Not _gestiti.Contains(x) AndAlso Not TypeOf x Is FrancobollinoSetup.FrmAvanzamento)
-        If f Is Nothing OrElse _passi.Count = 0 Then Return
-        _gestiti.Add(f)
+        ' A run that waits for a step never planned ends, and the test fails.
+        If Now > _scadenza Then Application.ExitThread()
+        Dim f = Application.OpenForms.Cast(Of Form).LastOrDefault(Function(x) x.Visible AndAlso Not TypeOf x Is FrancobollinoSetup.FrmAvanzamento)
+        If f Is Nothing OrElse f Is _ultimo OrElse _passi.Count = 0 Then Return
+        _ultimo = f
         Dim testo = f.GetType.GetField("msgbox_text", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
         _visti.Add(If(testo Is Nothing, f.Name, CStr(testo.GetValue(f))))
         ' The installer reads its payload beside its exe (PercorsoSetup, set at Load): here, the copy.
@@ -82,9 +86,11 @@ Public Class InstallerTests
 
         Assert.Equal({"FrmLicenza"}, _visti)
         Assert.True(Directory.Exists(Path.Combine(_dati, "Immagini", "300")))
-        ' The database the program opens, with the rows its start reads.
-        FrancobollinoSetup.Mod1.ImpostaConn()
-        Assert.Single(FrancobollinoSetup.Mod1.DtVoci.Select("Tipo = 'CondivisioneUtente'"))
+        ' The program opens the database as its start does (FrmInizio.Step1, Step2) and reads its rows.
+        GarraTix.Mod1.PercorsoBase = FrancobollinoSetup.Mod1.PercorsoBase
+        Dim dbl As New GarraTix.DbLayer
+        Assert.Equal("Demo", dbl.DtVoci.Select("Tipo = 'CondivisioneUtente'")(0)("Voce"))
+        dbl.OleConn.Close()
     End Sub
 
     <Fact>
@@ -108,7 +114,7 @@ Public Class InstallerTests
         Avvia(Clic("PnlNuovaInstallazione"), Risposta(DialogResult.No), Risposta(DialogResult.OK), chiudi)
         Avvia(Clic("PnlNuovaInstallazione"), Risposta(DialogResult.Yes), Risposta(DialogResult.No), Risposta(DialogResult.OK), chiudi)
 
-        Assert.Equal({"FrmMain", Avviso, "Installazione annullata", "FrmMain", Avviso, "FrmLicenza", "Installazione annullata"}, _visti)
+        Assert.Equal({"FrmMain", Avviso, "Installazione annullata", "FrmMain", "FrmMain", Avviso, "FrmLicenza", "Installazione annullata", "FrmMain"}, _visti)
         Assert.True(File.Exists(Path.Combine(_dati, "Raccoglitori", "vecchio.txt")))
     End Sub
 
@@ -140,21 +146,21 @@ Public Class InstallerTests
 
         Assert.Equal({"FrmMain", lancio}, _visti)
         ' Each row refers to the card's local ID, not its web ID.
-        Assert.Equal(1, Conta("select count(*) from Intestazioni where IdIntestazioneWeb = 1001 and Titolo = 'Italia turrita'"))
+        Assert.Equal(1L, Conta("select count(*) from Intestazioni where IdIntestazioneWeb = 1001 and Titolo = 'Italia turrita'"))
         Dim id = Conta("select ID from Intestazioni where IdIntestazioneWeb = 1001")
-        Assert.Equal(1, Conta("select count(*) from IntestazioniQuotazioni where IdIntestazioneWeb = 2001 and Quotazione = 12.5 and IdIntestazione = " & id))
-        Assert.Equal(1, Conta("select count(*) from IntestazioniCataloghi where IdIntestazioneWeb = 3001 and Numero = '640' and IdIntestazione = " & id))
+        Assert.Equal(1L, Conta("select count(*) from IntestazioniQuotazioni where IdIntestazioneWeb = 2001 and Quotazione = 12.5 and IdIntestazione = " & id))
+        Assert.Equal(1L, Conta("select count(*) from IntestazioniCataloghi where IdIntestazioneWeb = 3001 and Numero = '640' and IdIntestazione = " & id))
         Dim foto = Conta("select ID from ArchivioBasiFoto where IdIntestazioneWeb = 4001 and IdIntestazione = " & id)
         Assert.True(File.Exists(Path.Combine(_dati, "Immagini", "300", foto & ".jpg")))
         Assert.True(File.Exists(Path.Combine(_dati, "Immagini", "72", foto & ".jpg")))
         ' The photo's palette: all red.
-        Assert.Equal(11, Conta("select count(*) from ArchivioBasiPalette where IdArchivioBasiFoto = " & foto))
-        Assert.Equal(100, Conta("select round(Valore) from ArchivioBasiPalette where X = 2 and IdArchivioBasiFoto = " & foto))
+        Assert.Equal(11L, Conta("select count(*) from ArchivioBasiPalette where IdArchivioBasiFoto = " & foto))
+        Assert.Equal(100L, Conta("select round(Valore) from ArchivioBasiPalette where X = 2 and IdArchivioBasiFoto = " & foto))
         ' The pack is recorded, the lookup lists hold the card's values.
-        Assert.Equal(1, Conta("select count(*) from Voci where Tipo = 'ServicePack' and Voce = '7'"))
-        Assert.Equal(1, Conta("select count(*) from Voci where Tipo = 'Serie' and Voce = 'Turrita' and SottoVoce = 'Serie ordinaria'"))
-        Assert.Equal(1, Conta("select count(*) from Voci where Tipo = 'Nazione' and Voce = 'Italia'"))
-        Assert.Equal(1, Conta("select count(*) from Voci where Tipo = 'NazionePeriodo' and Voce = 'Italia' and SottoVoce = 'Repubblica'"))
+        Assert.Equal(1L, Conta("select count(*) from Voci where Tipo = 'ServicePack' and Voce = '7'"))
+        Assert.Equal(1L, Conta("select count(*) from Voci where Tipo = 'Serie' and Voce = 'Turrita' and SottoVoce = 'Serie ordinaria'"))
+        Assert.Equal(1L, Conta("select count(*) from Voci where Tipo = 'Nazione' and Voce = 'Italia'"))
+        Assert.Equal(1L, Conta("select count(*) from Voci where Tipo = 'NazionePeriodo' and Voce = 'Italia' and SottoVoce = 'Repubblica'"))
 
         ' A second update adds nothing.
         Dim conteggi = Function() {"Intestazioni", "IntestazioniQuotazioni", "IntestazioniCataloghi", "ArchivioBasiFoto", "ArchivioBasiPalette", "Voci"}.Select(Function(t) Conta("select count(*) from " & t)).ToList()
