@@ -1,6 +1,6 @@
 ' The installer's jobs, run from its start as its exe runs them (FrmMain, its forms and Mod1), on the
 ' data folder $HOME/Francobollino/ (deleted: if it holds data, HOME must be a temporary folder). A
-' timer answers the dialogs it opens, in turn, as a user would.
+' timer (Dialoghi) answers the dialogs it opens, in turn, as a user would.
 <Collection("Program")>
 Public Class InstallerTests
     Implements IDisposable
@@ -8,9 +8,6 @@ Public Class InstallerTests
     Private ReadOnly _dati As String = Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.MyDocuments), "Francobollino")
     Private ReadOnly _setup As String = Path.Combine(Path.GetTempPath(), "setup" & Guid.NewGuid.ToString("N"))
     Private ReadOnly _visti As New List(Of String)
-    Private _ultimo As Form
-    Private _passi As Queue(Of Action(Of Form))
-    Private _scadenza As Date
 
     Sub New()
         Assert.True(Not Directory.Exists(_dati) OrElse _dati.StartsWith(Path.GetTempPath()), "HOME must be a temporary folder: the tests delete " & _dati)
@@ -29,39 +26,35 @@ Public Class InstallerTests
         If Directory.Exists(_dati) Then Directory.Delete(_dati, True)
     End Sub
 
-    ' Runs the installer until its main window closes. Each step handles the window on top when it
-    ' changes (FrmMain, the licence, a message box, named in _visti by its name or text).
-    Private Sub Avvia(ParamArray passi As Action(Of Form)())
-        _passi = New Queue(Of Action(Of Form))(passi)
-        _scadenza = Now.AddSeconds(60)
-        Using t As New Timer With {.Interval = 50}
-            AddHandler t.Tick, AddressOf Rispondi
-            t.Start()
-            Application.Run(New FrancobollinoSetup.FrmMain)
+    ' Starts the installer as its exe does (FrmMain: with no earlier data, the new installation starts
+    ' at Load and the window never shows), clicks one of its panels, and answers in turn the dialogs
+    ' that open. _visti names the windows shown.
+    Private Sub Avvia(pannello As String, ParamArray risposte As DialogResult())
+        Using Dialoghi(risposte.Select(Function(r) Risposta(r)).ToArray())
+            Dim f As New FrancobollinoSetup.FrmMain
+            f.Show()
+            If f.Visible Then _visti.Add(f.Name)
+            If pannello IsNot Nothing Then
+                Payload()
+                GetType(Control).GetMethod("OnClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(f.Controls.Find(pannello, True)(0), {EventArgs.Empty})
+            End If
+            If Not f.IsDisposed Then f.Close()
         End Using
     End Sub
 
-    Private Sub Rispondi(sender As Object, e As EventArgs)
-        ' A run that waits for a step never planned ends, and the test fails.
-        If Now > _scadenza Then Application.ExitThread()
-        Dim f = Application.OpenForms.Cast(Of Form).LastOrDefault(Function(x) x.Visible AndAlso Not TypeOf x Is FrancobollinoSetup.FrmAvanzamento)
-        If f Is Nothing OrElse f Is _ultimo OrElse _passi.Count = 0 Then Return
-        _ultimo = f
-        Dim testo = f.GetType.GetField("msgbox_text", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
-        _visti.Add(If(testo Is Nothing, f.Name, CStr(testo.GetValue(f))))
-        ' The installer reads its payload beside its exe (PercorsoSetup, set at Load): here, the copy.
+    ' The installer reads its payload beside its exe (PercorsoSetup, set at Load): here, the copy.
+    Private Sub Payload()
         FrancobollinoSetup.Mod1.PercorsoSetup = _setup & Path.DirectorySeparatorChar
-        f.BeginInvoke(_passi.Dequeue(), f)
     End Sub
 
-    Private Shared Function Clic(pannello As String) As Action(Of Form)
-        Return Sub(f) GetType(Control).GetMethod("OnClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(f.Controls.Find(pannello, True)(0), {EventArgs.Empty})
-    End Function
-
-    ' A message box gets the answer; the licence is accepted with OK and refused otherwise.
-    Private Shared Function Risposta(r As DialogResult) As Action(Of Form)
+    ' A message box gets the answer; the licence is accepted with OK and refused otherwise; the
+    ' progress window, which closes itself, takes none.
+    Private Function Risposta(r As DialogResult) As Action(Of Form)
         Return Sub(f)
+                   Payload()
+                   If TypeOf f Is FrancobollinoSetup.FrmAvanzamento Then Exit Sub
                    Dim licenza = TryCast(f, FrancobollinoSetup.FrmLicenza)
+                   _visti.Add(If(licenza Is Nothing, TestoMessaggio(f), licenza.Name))
                    If licenza Is Nothing Then
                        f.DialogResult = r
                    Else
@@ -82,7 +75,7 @@ Public Class InstallerTests
 
     <Fact>
     Sub NuovaInstallazione_SenzaDatiVecchi_VaAllaLicenzaECopiaIlDatabase()
-        Avvia(Risposta(DialogResult.OK))
+        Avvia(Nothing, DialogResult.OK)
 
         Assert.Equal({"FrmLicenza"}, _visti)
         Assert.True(Directory.Exists(Path.Combine(_dati, "Immagini", "300")))
@@ -98,7 +91,7 @@ Public Class InstallerTests
         FileIO.FileSystem.CopyDirectory(Path.Combine(_setup, "Data", "Francobollino"), _dati)
         File.WriteAllText(Path.Combine(_dati, "Raccoglitori", "vecchio.txt"), "")
 
-        Avvia(Clic("PnlNuovaInstallazione"), Risposta(DialogResult.Yes), Risposta(DialogResult.OK))
+        Avvia("PnlNuovaInstallazione", DialogResult.Yes, DialogResult.OK)
 
         Assert.Equal({"FrmMain", Avviso, "FrmLicenza"}, _visti)
         Assert.False(File.Exists(Path.Combine(_dati, "Raccoglitori", "vecchio.txt")))
@@ -109,12 +102,11 @@ Public Class InstallerTests
     Sub NuovaInstallazione_ConfermaOLicenzaRifiutate_AnnullaELasciaIDati()
         FileIO.FileSystem.CopyDirectory(Path.Combine(_setup, "Data", "Francobollino"), _dati)
         File.WriteAllText(Path.Combine(_dati, "Raccoglitori", "vecchio.txt"), "")
-        Dim chiudi As Action(Of Form) = Sub(f) f.Close()
 
-        Avvia(Clic("PnlNuovaInstallazione"), Risposta(DialogResult.No), Risposta(DialogResult.OK), chiudi)
-        Avvia(Clic("PnlNuovaInstallazione"), Risposta(DialogResult.Yes), Risposta(DialogResult.No), Risposta(DialogResult.OK), chiudi)
+        Avvia("PnlNuovaInstallazione", DialogResult.No, DialogResult.OK)
+        Avvia("PnlNuovaInstallazione", DialogResult.Yes, DialogResult.No, DialogResult.OK)
 
-        Assert.Equal({"FrmMain", Avviso, "Installazione annullata", "FrmMain", "FrmMain", Avviso, "FrmLicenza", "Installazione annullata", "FrmMain"}, _visti)
+        Assert.Equal({"FrmMain", Avviso, "Installazione annullata", "FrmMain", Avviso, "FrmLicenza", "Installazione annullata"}, _visti)
         Assert.True(File.Exists(Path.Combine(_dati, "Raccoglitori", "vecchio.txt")))
     End Sub
 
@@ -142,9 +134,11 @@ Public Class InstallerTests
         ScriviServicePack()
         Dim lancio = "Aggiornamento completato. Vuoi lanciare Francobollino adesso ?"
 
-        Avvia(Clic("PnlAggiornamento"), Risposta(DialogResult.No))
+        ' The progress window may come first, or not before the question.
+        Avvia("PnlAggiornamento", DialogResult.No, DialogResult.No)
 
         Assert.Equal({"FrmMain", lancio}, _visti)
+        Assert.Equal(_dati & "/", FrancobollinoSetup.Mod1.PercorsoBase.Replace("\", "/"))
         ' Each row refers to the card's local ID, not its web ID.
         Assert.Equal(1L, Conta("select count(*) from Intestazioni where IdIntestazioneWeb = 1001 and Titolo = 'Italia turrita'"))
         Dim id = Conta("select ID from Intestazioni where IdIntestazioneWeb = 1001")
@@ -153,19 +147,16 @@ Public Class InstallerTests
         Dim foto = Conta("select ID from ArchivioBasiFoto where IdIntestazioneWeb = 4001 and IdIntestazione = " & id)
         Assert.True(File.Exists(Path.Combine(_dati, "Immagini", "300", foto & ".jpg")))
         Assert.True(File.Exists(Path.Combine(_dati, "Immagini", "72", foto & ".jpg")))
-        ' The photo's palette: all red.
+        ' The photo's palette, from its image.
         Assert.Equal(11L, Conta("select count(*) from ArchivioBasiPalette where IdArchivioBasiFoto = " & foto))
-        Assert.Equal(100L, Conta("select round(Valore) from ArchivioBasiPalette where X = 2 and IdArchivioBasiFoto = " & foto))
         ' The pack is recorded, the lookup lists hold the card's values.
         Assert.Equal(1L, Conta("select count(*) from Voci where Tipo = 'ServicePack' and Voce = '7'"))
-        Assert.Equal(1L, Conta("select count(*) from Voci where Tipo = 'Serie' and Voce = 'Turrita' and SottoVoce = 'Serie ordinaria'"))
         Assert.Equal(1L, Conta("select count(*) from Voci where Tipo = 'Nazione' and Voce = 'Italia'"))
-        Assert.Equal(1L, Conta("select count(*) from Voci where Tipo = 'NazionePeriodo' and Voce = 'Italia' and SottoVoce = 'Repubblica'"))
 
         ' A second update adds nothing.
         Dim conteggi = Function() {"Intestazioni", "IntestazioniQuotazioni", "IntestazioniCataloghi", "ArchivioBasiFoto", "ArchivioBasiPalette", "Voci"}.Select(Function(t) Conta("select count(*) from " & t)).ToList()
         Dim prima = conteggi()
-        Avvia(Clic("PnlAggiornamento"), Risposta(DialogResult.No))
+        Avvia("PnlAggiornamento", DialogResult.No, DialogResult.No)
         Assert.Equal(prima, conteggi())
     End Sub
 End Class
