@@ -282,6 +282,29 @@ Partial Public Class UcRaccoglitoreVisualizzatore
         Private _locSpostamentoIniziale As Point
         Private _oldClip As Rectangle
         Private _bmCursore As Bitmap
+        Public Sub New(ByVal Container As UcRaccoglitoreVisualizzatore)
+            _container = Container
+            _objPic = Container.Pp
+            _selezionati = New List(Of record)
+            _selezionatiR = New List(Of Rectangle)
+            _rettangoli = New List(Of record)
+            _zoom = 1
+            _p = New Pen(Color.Blue, 2 / _zoom)
+            _dtZoom = New DataTable
+            _dtZoom.Columns.Add("IdRaccoglitore", GetType(Integer))
+            _dtZoom.Columns.Add("Zoom", GetType(Single))
+            _dtZoom.Columns.Add("ScrollX", GetType(Integer))
+            _dtZoom.Columns.Add("ScrollY", GetType(Integer))
+            AddHandler _objPic.Pic.MouseDown, AddressOf Pic_mouseDown
+            AddHandler _objPic.Pic.MouseMove, AddressOf Pic_mouseMove
+            AddHandler _objPic.Pic.MouseUp, AddressOf Pic_mouseUp
+            AddHandler _objPic.Pic.Paint, AddressOf Pic_paint
+            AddHandler _objPic.Pic.AutoScrollPositionChanged, AddressOf Pic_AutoScrollPositionChanged
+            AddHandler _objPic.Pic.Scroll, AddressOf Pic_Scroll
+            AddHandler _objPic.Pic.ZoomCambiato, AddressOf Pic_zoomCambiato
+            AddHandler _objPic.Pic.KeyDown, AddressOf Pic_keyDownAndUp
+            AddHandler _objPic.Pic.KeyUp, AddressOf Pic_keyDownAndUp
+        End Sub
         Private Sub Pic_AutoScrollPositionChanged()
             Dim r As DataRow = getRowZoom()
             ' AutoScrollPosition reports negative offsets once scrolled, and they are stored as

@@ -9,7 +9,69 @@ Partial Public Class UcRaccoglitoreVisualizzatore
             Return _dtRaccoglitoriPagine
         End Get
     End Property
-    Private Sub UcRaccoglitoreVisualizzatore_Disposed(sender As Object, e As System.EventArgs)
+    Public Sub New()
+        InitializeComponent()
+        _Avanzate = New Avanzate(Me)
+        rect = New List(Of record)
+        _rettangoliOld = New List(Of record)
+        Rettangoli = New List(Of Rectangle)
+        _immagini = New List(Of Image)
+        DtFrancobolliPartenza = New DataTable
+        tm = New Timer With {.Interval = 100}
+        AddHandler tm.Tick, AddressOf tm_tick
+        _dfTitolo = New StringFormat With {.Alignment = StringAlignment.Center, .Trimming = StringTrimming.EllipsisWord}
+        _dfCenter = New StringFormat With {.Alignment = StringAlignment.Center, .LineAlignment = StringAlignment.Center}
+        _dfFar = New StringFormat With {.Alignment = StringAlignment.Far}
+        _dfNear = New StringFormat With {.Alignment = StringAlignment.Near}
+        _fntTitolo = New Font("Arial", 11)
+        _fntPaginaNumero = New Font("Arial", 12)
+        _percorsoImmagini = PercorsoImmagini72
+        _distanzaIncollaMinima = 10
+        AddHandler Pp.Pic.MouseMove, AddressOf Pic_MouseMove
+        AddHandler Pp.Pic.MouseLeave, AddressOf Pic_MouseLeave
+        AddHandler Pp.Pic.DragPrima, AddressOf IncollaPrima
+        AddHandler Pp.Pic.DragDopo, AddressOf IncollaDopo
+        AddHandler Pp.MnuAllinea1.Click, AddressOf Pic_AllineamentoOrizzontaleInAlto
+        AddHandler Pp.MnuAllinea2.Click, AddressOf Pic_AllineamentoOrizzontaleAlCentro
+        AddHandler Pp.MnuAllinea3.Click, AddressOf Pic_MnuAllineamentoOrizzontaleInFondo
+        AddHandler Pp.MnuAllinea4.Click, AddressOf Pic_MnuAllineamentoVerticaleASinistra
+        AddHandler Pp.MnuAllinea5.Click, AddressOf Pic_MnuAllineamentoVerticaleAlCentro
+        AddHandler Pp.MnuAllinea6.Click, AddressOf Pic_MnuAllineamentoVerticaleADestra
+        AddHandler Pp.MnuAllinea7.Click, AddressOf Pic_MnuSpaziaturaOrizzontale
+        AddHandler Pp.MnuAllinea8.Click, AddressOf Pic_DisponiPaginaSx
+        AddHandler Pp.MnuAllinea9.Click, AddressOf Pic_DisponiPaginaDx
+        AddHandler Pp.MnuAllinea10.Click, AddressOf Pic_DisponiPaginaEntrambi
+        AddHandler Pp.MnuAllinea11.Click, AddressOf Pic_MnuAllineamentoSinistra
+        AddHandler Pp.MnuAllinea12.Click, AddressOf Pic_MnuAllineamentoCentro
+        AddHandler Pp.MnuAllinea13.Click, AddressOf Pic_MnuAllineamentoDestra
+        AddHandler Pp.BtnTitoliOnOff.Click, AddressOf Pic_BtnTitoliOnOff_Click
+        AddHandler Pp.BtnCorniciOnOff.Click, AddressOf Pic_BtnCorniciOnOff_Click
+        ' The layout buttons of the photo canvas are hidden elsewhere; the album viewer shows them.
+        For Each b As ToolStripItem In {Pp.MnuAllinea1, Pp.MnuAllinea2, Pp.MnuAllinea3, Pp.MnuAllinea4, Pp.MnuAllinea5, Pp.MnuAllinea6, Pp.MnuAllinea7, Pp.MnuAllinea8, Pp.MnuAllinea9, Pp.MnuAllinea10, Pp.MnuAllinea11, Pp.MnuAllinea12, Pp.MnuAllinea13, Pp.Sep4, Pp.Sep6, Pp.Sep7, Pp.Sep9, Pp.Sep11, Pp.BtnTitoliOnOff, Pp.BtnCorniciOnOff}
+            b.Visible = True
+        Next
+        AddHandler EventiGestione.FrancobolloFotoSalvata, AddressOf FrancobolloFotoSalvata
+        AddHandler EventiGestione.FrancobolloFotoEliminata, AddressOf FrancobolloFotoEliminata
+        AddHandler EventiGestione.FrancobolliRaccoglitoreFotoIncollate, AddressOf FrancobolliRaccoglitoreFotoIncollate
+        AddHandler EventiGestione.FrancobolliRaccoglitoreFotoScollegate, AddressOf FrancobolliRaccoglitoreFotoScollegate
+        AddHandler EventiGestione.FrancobolliSchedaFotoCollegata, AddressOf FrancobolliSchedaFotoCollegata
+        AddHandler EventiGestione.FrancobolliSchedaFotoScollegata, AddressOf FrancobolliSchedaFotoScollegata
+        AddHandler EventiGestione.RaccoglitoreSalvato, AddressOf RaccoglitoreSalvato
+        AddHandler EventiGestione.RaccoglitoreModelloSalvato, AddressOf RaccoglitoreSalvato
+        AddHandler EventiGestione.RaccoglitoreEliminato, AddressOf RaccoglitoreEliminato
+        AddHandler EventiGestione.RaccoglitoreModelloEliminato, AddressOf RaccoglitoreEliminato
+    End Sub
+    Private Sub UcRaccoglitoreVisualizzatore_Disposed(sender As Object, e As System.EventArgs) Handles Me.Disposed
+        RemoveHandler EventiGestione.FrancobolloFotoSalvata, AddressOf FrancobolloFotoSalvata
+        RemoveHandler EventiGestione.FrancobolloFotoEliminata, AddressOf FrancobolloFotoEliminata
+        RemoveHandler EventiGestione.FrancobolliRaccoglitoreFotoIncollate, AddressOf FrancobolliRaccoglitoreFotoIncollate
+        RemoveHandler EventiGestione.FrancobolliRaccoglitoreFotoScollegate, AddressOf FrancobolliRaccoglitoreFotoScollegate
+        RemoveHandler EventiGestione.FrancobolliSchedaFotoCollegata, AddressOf FrancobolliSchedaFotoCollegata
+        RemoveHandler EventiGestione.FrancobolliSchedaFotoScollegata, AddressOf FrancobolliSchedaFotoScollegata
+        RemoveHandler EventiGestione.RaccoglitoreSalvato, AddressOf RaccoglitoreSalvato
+        RemoveHandler EventiGestione.RaccoglitoreModelloSalvato, AddressOf RaccoglitoreSalvato
+        RemoveHandler EventiGestione.RaccoglitoreEliminato, AddressOf RaccoglitoreEliminato
+        RemoveHandler EventiGestione.RaccoglitoreModelloEliminato, AddressOf RaccoglitoreEliminato
         If DtArchivioBasiFotoRaccoglitori IsNot Nothing Then DtArchivioBasiFotoRaccoglitori.Dispose()
         DtArchivioBasiFotoRaccoglitori = Nothing
         RowRaccoglitore = Nothing
@@ -202,7 +264,7 @@ Partial Public Class UcRaccoglitoreVisualizzatore
             CreaImmagine(False)
             ' The title and Tag are set only when hosted directly on a form and named
             ' FrmRaccoglitoreVisualizzatore.
-            If TypeOf (Me.Parent) Is Form AndAlso Me.Name = "FrmRaccoglitoreVisualizzatore" Then
+            If TypeOf (Me.Parent) Is Form AndAlso Me.Parent.Name = "FrmRaccoglitoreVisualizzatore" Then
                 Me.Parent.Text = "Raccoglitore " & Tbc.SelectedTab.Text
                 Me.Parent.Tag = Tbc.SelectedTab.Name
             End If
