@@ -753,10 +753,10 @@ Public Class FrmRaccoglitore
     ''' </summary>
     Private Sub ThImportazionePDF()
         _p = New Process
-        Dim _psi As New ProcessStartInfo(My.Application.Info.DirectoryPath & "\Varie\Componenti\pdfdraw.exe")
+        Dim _psi As New ProcessStartInfo("mutool")
 
         With _psi
-            .Arguments = "-o """ & Mod1.PercorsoRaccoglitori & "\Grandi\Interno\" & Row("ID").ToString & "_%d.png"" -r 200 """ & LblImportazionePdf.Tag.ToString.Split(",")(0) & """ 1-" & TxtPagine.Text
+            .Arguments = "draw -o """ & (Mod1.PercorsoRaccoglitori & "\Grandi\Interno\").Replace("\", Path.DirectorySeparatorChar) & Row("ID").ToString & "_%d.png"" -r 200 """ & LblImportazionePdf.Tag.ToString.Split(",")(0) & """ 1-" & TxtPagine.Text
             .WindowStyle = ProcessWindowStyle.Hidden
         End With
 
