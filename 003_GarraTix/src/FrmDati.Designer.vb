@@ -49,7 +49,7 @@ Partial Class FrmDati
         '
         'CelLeft
         '
-        Me.CelLeft.ReadOnly = TenTec.Windows.iGridLib.iGBool.[True]
+        Me.CelLeft.ReadOnly = TenTec.Windows.iGridLib.iGBool.[False]
         Me.CelLeft.TextAlign = TenTec.Windows.iGridLib.iGContentAlignment.MiddleLeft
         Me.CelLeft.TextFormatFlags = TenTec.Windows.iGridLib.iGStringFormatFlags.IncludeTrailingSpaces
         '

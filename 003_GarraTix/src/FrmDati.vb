@@ -58,7 +58,7 @@ Public Class FrmDati
 
         GrdDati.Sort()
 
-        ' The Originale columns keep the values as loaded. They are used in the WHERE clauses that
+        ' The Originale columns keep the values as stored. They are used in the WHERE clauses that
         ' locate the stored record.
         For Each row As iGRow In GrdDati.Rows
             row.Cells("VoceOriginale").Value = row.Cells("Voce").Value
@@ -134,6 +134,7 @@ Public Class FrmDati
                     cell.Value = False
                     Dbl.DtVoci.Select("Tipo = " & Dbl.FixSql(_tipo, False, False) & " and Voce = " & Dbl.FixSql(cell.Row.Cells("Voce").Value, False, False))(0)("SottoVoce") = "False"
                     Comandi.Add("Update Voci set Voce=" & Dbl.FixSql(cell.Row.Cells("Voce").Value, False, False) & ", SottoVoce = 'False' where Tipo =" & Dbl.FixSql(_tipo, False, False) & " and Voce = " & Dbl.FixSql(cell.Row.Cells("VoceOriginale").Value, False, False))
+                    cell.Row.Cells("SottoVoceOriginale").Value = "False"
                 End If
             Next
 
@@ -212,6 +213,9 @@ Public Class FrmDati
         row = GrdDati.Rows(e.RowIndex)
 
         Comandi.Add("Update Voci set Voce=" & Dbl.FixSql(row.Cells("Voce").Value, False, False) & ", SottoVoce = " & Dbl.FixSql(row.Cells("SottoVoce").Value, False, False) & " where Tipo =" & Dbl.FixSql(_tipo, False, False) & " and Voce = " & Dbl.FixSql(row.Cells("VoceOriginale").Value, False, False) & " and SottoVoce =" & Dbl.FixSql(row.Cells("SottoVoceOriginale").Value, False, False))
+        ' The queued update has changed the stored record, so later commands look for its new values.
+        row.Cells("VoceOriginale").Value = row.Cells("Voce").Value
+        row.Cells("SottoVoceOriginale").Value = row.Cells("SottoVoce").Value
 
         row = Nothing
 

@@ -238,7 +238,7 @@ Partial Class FrmMain
         Me.MnuCataloghi.Image = My.Resources.Resources.Table16
         Me.MnuCataloghi.Name = "MnuCataloghi"
         Me.MnuCataloghi.Size = New System.Drawing.Size(197, 22)
-        Me.MnuCataloghi.Tag = "Catalogo#Catalogo,Mostra#Catalogo,Visualizza come predefinito#Cataloghi"
+        Me.MnuCataloghi.Tag = "Catalogo#Catalogo#Catalogo,Visualizza come predefinito#Cataloghi"
         Me.MnuCataloghi.Text = "Cataloghi..."
         '
         'MnuClassificazioni

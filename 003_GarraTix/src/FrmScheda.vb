@@ -69,7 +69,7 @@ Public Class FrmScheda
 
             If Not _rowScheda.IsNull("Emissione") Then
                 ChkEmissione.Checked = True
-                DtpEmissione.Text = Dbl.GetDato(_rowScheda, "Emissione")
+                DtpEmissione.Value = Dbl.GetDato(_rowScheda, "Emissione")
                 DtpEmissione.Enabled = True
                 TxtAnnoEmissione.Enabled = False
             End If
@@ -77,7 +77,7 @@ Public Class FrmScheda
 
             If Not _rowScheda.IsNull("Scadenza") Then
                 ChkScadenza.Checked = True
-                DtpScadenza.Text = Dbl.GetDato(_rowScheda, "Scadenza")
+                DtpScadenza.Value = Dbl.GetDato(_rowScheda, "Scadenza")
                 DtpScadenza.Enabled = True
             End If
             TxtValore.Text = Dbl.GetDato(_rowScheda, "Valore")
