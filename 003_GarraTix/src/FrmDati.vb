@@ -249,7 +249,7 @@ Public Class FrmDati
         Dim Contatore As Integer = ConteggiaUso()
 
         If Contatore > 0 Then
-            MessageBox.Show("Non è possibile eliminare questa riga in quanto è usata " & PluraleSingolare(Contatore, "una", "") & Format(Contatore, "n0") & " volt" & PluraleSingolare(Contatore, "a", "e"), "Avviso", MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
+            MessageBox.Show("Non è possibile eliminare questa riga in quanto è usata " & PluraleSingolare(Contatore, "una", Format(Contatore, "n0")) & " volt" & PluraleSingolare(Contatore, "a", "e"), "Avviso", MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
             Return False
         End If
 
@@ -365,9 +365,6 @@ Public Class FrmDati
             End With
 
             GrdDati.Sort()
-            ' AcceptChanges marks the new row unchanged, so a RejectChanges on close does not
-            ' remove it.
-            Row.AcceptChanges()
 
         End If
 

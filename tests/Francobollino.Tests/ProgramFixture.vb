@@ -43,7 +43,8 @@ Public Module Programma
     ''' </summary>
     Public Function Dialoghi(ParamArray azioni() As Action(Of Form)) As Timer
         Dim coda As New Queue(Of Action(Of Form))(azioni)
-        Dim visti As New HashSet(Of Form)
+        ' Windows already open (the one whose job opens these) are not among them.
+        Dim visti As New HashSet(Of Form)(Application.OpenForms.Cast(Of Form))
         Dim t As New Timer With {.Interval = 50}
         AddHandler t.Tick, Sub()
                                Dim f = Application.OpenForms.Cast(Of Form).LastOrDefault(Function(x) x.Modal AndAlso x.Visible AndAlso Not visti.Contains(x))
