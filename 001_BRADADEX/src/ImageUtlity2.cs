@@ -460,7 +460,8 @@ namespace BRADADEX
                 Rectangle rctBound = CalculateSpace(bmpSrc, mtrxAll);
                 System.Windows.Forms.Application.DoEvents();
                 Bitmap bmpRet = new Bitmap(rctBound.Width, rctBound.Height, PixelFormat.Format24bppRgb);
-                bmpRet.SetResolution(bmpSrc.HorizontalResolution, bmpSrc.VerticalResolution);
+                // Mono reads no resolution (0) from a JPEG, and SetResolution refuses 0.
+                if (bmpSrc.HorizontalResolution > 0) bmpRet.SetResolution(bmpSrc.HorizontalResolution, bmpSrc.VerticalResolution);
                 System.Windows.Forms.Application.DoEvents();
                 using (Graphics grxRet = Graphics.FromImage(bmpRet))
                 {

@@ -380,7 +380,8 @@ Module Mod1
             End If
         Next
         Try
-            Obj.dispose()
+            ' Under Mono a disposed form's Dispose raises Disposed again, whose handler calls this.
+            If Not Obj.IsDisposed Then Obj.dispose()
             Obj = Nothing
         Catch ex As Exception
         End Try

@@ -7,11 +7,6 @@ Public Class PicPlus
 
     Public Sub New()
         InitializeComponent()
-        AddHandler Pic.ImmagineImpostata, AddressOf Pic_ImmagineImpostata
-        AddHandler Pic.ZoomCambiato, AddressOf Pic_ZoomCambiato
-        AddHandler Pic.RotazioneCambiata, AddressOf Pic_RotazioneCambiata
-        AddHandler Pic.PosizioneCambiata, AddressOf Pic_PosizioneCambiata
-        AddHandler Pic.SfondoColoreCambiamento, AddressOf Pic_SfondoColoreCambiamento
         ' SfondoColoreCambiato has no Handles clause, so this is its only route to the colour
         ' swatch.
         AddHandler Pic.SfondoColoreCambiato, AddressOf Pic_SfondoColoreCambiamento
@@ -220,8 +215,8 @@ Public Class PicPlus
         ' 1 allows redo and position 2 does not.
         BtnRedo.Enabled = Posizione + 1 <= StatiNumero - 1
         ' The 300/resolution term rescales each axis to 300 dpi. A 150 dpi image counts each pixel
-        ' twice.
-        LblDimensioni.Text = Format(Img.Width * FattorePxToCm * (300 / Img.HorizontalResolution), "n2") & " x " & Format(Img.Height * FattorePxToCm * (300 / Img.VerticalResolution), "n2")
+        ' twice. Mono reads no resolution back from a JPEG (0): such an image counts as 300 dpi.
+        LblDimensioni.Text = Format(Img.Width * FattorePxToCm * (300 / IIf(Img.HorizontalResolution = 0, 300, Img.HorizontalResolution)), "n2") & " x " & Format(Img.Height * FattorePxToCm * (300 / IIf(Img.VerticalResolution = 0, 300, Img.VerticalResolution)), "n2")
     End Sub
 
     Private Sub Pic_SfondoColoreCambiamento(ByVal colore As Color) Handles Pic.SfondoColoreCambiamento

@@ -17,7 +17,7 @@ Public Class PictureBoxPlus
             If Not IO.Directory.Exists(PercorsoTmp) Then
                 IO.Directory.CreateDirectory(PercorsoTmp)
             End If
-            Img.Save(PercorsoTmp & "\" & _guid & ".jpg", System.Drawing.Imaging.ImageFormat.Jpeg)
+            Img.Save(IO.Path.Combine(PercorsoTmp, _guid & ".jpg"), System.Drawing.Imaging.ImageFormat.Jpeg)
             _sfondoColore = sfcolor
             _zoom = z
             _cornerLeft = cl
@@ -61,7 +61,7 @@ Public Class PictureBoxPlus
         ''' keeps the file open for as long as that bitmap lives.
         ''' </summary>
         Function Img() As Bitmap
-            Return Bitmap.FromFile(PercorsoTmp & "\" & _guid & ".jpg")
+            Return Bitmap.FromFile(IO.Path.Combine(PercorsoTmp, _guid & ".jpg"))
         End Function
     End Class
     Partial Public Class Crop
@@ -183,11 +183,12 @@ Public Class PictureBoxPlus
             r.Y = r.Y + _pbp._Cl.Y
             e.Graphics.DrawRectangle(_p, r)
 
-            ' XOR with Esterno leaves the part of Esterno outside the frame, which is shaded with
-            ' the half-transparent grey. The anchors are drawn afterwards so they stay on top.
+            ' The part of Esterno outside the frame is shaded with the half-transparent grey (an
+            ' exclusion: libgdiplus's Xor loses rectangles that share an edge). The anchors are
+            ' drawn afterwards so they stay on top.
             Dim Interno As New Rectangle(r.X, r.Y, _rec.Width, _rec.Height)
-            Dim world As New Region(Interno)
-            world.Xor(Esterno)
+            Dim world As New Region(Esterno)
+            world.Exclude(Interno)
             e.Graphics.FillRegion(myBrush, world)
             For Each t As Rectangle In _anchorRec
                 r = t
@@ -233,17 +234,15 @@ Public Class PictureBoxPlus
     Public Class CHighLight
         Private _pagina As Short
 
-        Private _IDABFR As Short
+        Private _IDABFR As Integer
         Private _attivo As Boolean = True
         Private _durata As Short = 2000
-        WithEvents ObjTm As Timer
+        Friend WithEvents ObjTm As Timer
         Private _rettangolo As Rectangle
         Private _onOff As Boolean
         Sub New(ByVal Pagina As Short, ByVal IDABFR As Integer)
             ObjTm = New Timer
             _pagina = Pagina
-            ' IDABFR is stored as Short, so an Integer outside -32768..32767 throws
-            ' OverflowException here.
             _IDABFR = IDABFR
             ObjTm.Interval = _durata
             ObjTm.Enabled = False
@@ -279,7 +278,7 @@ Public Class PictureBoxPlus
                 Return _pagina
             End Get
         End Property
-        Public ReadOnly Property IDABFR() As Short
+        Public ReadOnly Property IDABFR() As Integer
             Get
                 Return _IDABFR
             End Get
@@ -341,6 +340,16 @@ Public Class PictureBoxPlus
             _overGrafico = value
         End Set
     End Property
+    Public Sub New()
+        _imgStati = New List(Of Stati)
+        _rettangoli = New List(Of Rectangle)
+        _posizione = -1
+        _pennelloGomma = New SolidBrush(Color.White)
+        _brushSize = 3
+        TheCrop = New Crop(Me)
+        _picProgress = New PictureBox With {.Image = My.Resources.Resources.progressbar, .SizeMode = PictureBoxSizeMode.AutoSize, .Visible = False}
+        AddHandler Me.ZoomCambiato, AddressOf myZoomCambiato
+    End Sub
     Protected Overrides Sub Dispose(ByVal disposing As Boolean)
         If disposing Then
             TheCrop = Nothing
@@ -355,7 +364,8 @@ Public Class PictureBoxPlus
             _picProgress.Dispose()
             _picProgress = Nothing
 
-            _picPlus.Dispose()
+            ' Mono disposes a container's children again while the container is disposing.
+            If Not _picPlus.Disposing Then _picPlus.Dispose()
             _picPlus = Nothing
             _hightLight = Nothing
             If Not _imgCorrente Is Nothing Then _imgCorrente.Dispose()
@@ -746,6 +756,8 @@ Public Class PictureBoxPlus
     End Function
     Private Sub AggiornaRotazione(ByVal Rotazione As Single)
         VisualizzaAttesa()
+        ' libgdiplus corrupts memory turning in place a 24-bit image that a Graphics has drawn on.
+        If _imgCorrente.PixelFormat = Imaging.PixelFormat.Format24bppRgb Then _imgCorrente = New Bitmap(_imgCorrente)
         ' Quarter turns are done in place with RotateFlip and lose nothing. Any other angle
         ' replaces _imgCorrente with the result of Obj.RotateImage. The previous state is
         ' unaffected either way because it lives in its own file.
@@ -998,6 +1010,7 @@ Public Class PictureBoxPlus
     End Sub
     Public Sub BrushSize(ByVal Dimensione As Short)
         _brushSize = Dimensione
+        brushSizeRicalcolato = _brushSize / IIf(_zoomCorrente = 0, 1, _zoomCorrente)
         If _gommaOn Then
             Gomma()
         End If
@@ -1050,6 +1063,46 @@ Public Class PictureBoxPlus
         oldWidth = Me.Width
         MyBase.OnSizeChanged(e)
     End Sub
+    ''' <summary>
+    ''' Draws in image pixels: the Graphics is scaled by the zoom and moved by the scroll, and is
+    ''' left so for the Paint subscribers (the crop frame, the album's selection).
+    ''' </summary>
+    Protected Overrides Sub OnPaint(ByVal e As System.Windows.Forms.PaintEventArgs)
+        If _posizione >= 0 AndAlso _imgCorrente IsNot Nothing Then
+            AutoScrollPositionChange()
+            Dim g As Graphics = e.Graphics
+            g.ScaleTransform(_zoomCorrente, _zoomCorrente)
+            g.TranslateTransform(APX, APY)
+            Dim stato As Drawing2D.GraphicsState = g.Save
+            If _statoRotazioneLibera AndAlso _rotationFreeCurrent <> 0 Then
+                Dim m As New Drawing2D.Matrix
+                m.RotateAt(_rotationFreeCurrent, New PointF(_Cl.X + _imgCorrente.Width / 2, _Cl.Y + _imgCorrente.Height / 2))
+                g.MultiplyTransform(m)
+            End If
+            g.DrawImage(_imgCorrente, _Cl.X, _Cl.Y, _imgCorrente.Width, _imgCorrente.Height)
+            g.Restore(stato)
+            Dim p As New Pen(Color.Red, 2 / _zoomCorrente)
+            For Each r As Rectangle In _rettangoli
+                r.Offset(_Cl)
+                If _selezioneImmagine IsNot Nothing Then g.DrawImage(_selezioneImmagine, r)
+                g.DrawRectangle(p, r)
+            Next
+            If _hightLight IsNot Nothing AndAlso _hightLight.Attivo AndAlso Not _hightLight.Rettangolo.IsEmpty Then
+                Dim r As Rectangle = _hightLight.Rettangolo
+                r.Offset(_Cl)
+                g.FillRectangle(New SolidBrush(Color.FromArgb(100, Color.Yellow)), r)
+                g.DrawRectangle(p, r)
+            End If
+            If _startAlign Then g.DrawLine(p, _puntoAlignFirst.X + _Cl.X, _puntoAlignFirst.Y + _Cl.Y, _PMove.X + _Cl.X, _PMove.Y + _Cl.Y)
+            If _dragOver AndAlso _rettangoli.Count > 0 Then
+                Dim r As Rectangle = _rettangoli(0)
+                r.Offset(_Cl)
+                Dim x As Integer = IIf(_dragPrima, r.Left, r.Right)
+                g.DrawLine(New Pen(Color.Blue, 4 / _zoomCorrente), x, r.Top, x, r.Bottom)
+            End If
+        End If
+        MyBase.OnPaint(e)
+    End Sub
     Public Property OffsetCrop() As Short
         Get
             Return _offsetCrop
@@ -1067,6 +1120,7 @@ Public Class PictureBoxPlus
         End Get
         Set(ByVal value As CHighLight)
             _hightLight = value
+            If value IsNot Nothing Then AddHandler value.ObjTm.Tick, Sub() Me.Invalidate()
         End Set
     End Property
     Public ReadOnly Property IsDragOver() As Boolean
@@ -1079,6 +1133,8 @@ Public Class PictureBoxPlus
         ' Drag position in image units. Unlike RicalcolaPunto, it does not subtract _Cl.
         _lastDragX = (xy.X / _zoomCorrente) - APX
         _lastDragY = (xy.Y / _zoomCorrente) - APY
+        ' Dropped on the left half of the stamp under the pointer, the new stamps go before it.
+        If _rettangoli.Count > 0 Then _dragPrima = _lastDragX - _Cl.X < _rettangoli(0).X + _rettangoli(0).Width / 2
         ' A synthetic move raises MouseMove while the drag is in progress.
         OnMouseMove(New System.Windows.Forms.MouseEventArgs(MouseButtons.None, 0, xy.X, xy.Y, 0))
         ' Drops are accepted only while paginaCorrente is above 0.
