@@ -47,7 +47,6 @@ Public Class FrmFoto
     End Sub
     Private Sub BtnSalva_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BtnSalva.Click
         Me.PicAnteprima.Pic.ResetStrumenti(True)
-        Me.DialogResult = Windows.Forms.DialogResult.OK
 
 
         Dim MyOffset As Drawing.Point = Me.PicAnteprima.Pic.GetLivelloCorrente.CornerLeft
@@ -93,6 +92,8 @@ Public Class FrmFoto
         ' Must be set before Close, otherwise FormClosing would treat the saved photo as unsaved
         ' and delete it.
         _fotoSalvata = True
+        ' Set last: Mono closes a modal form, here disposing it, as soon as DialogResult is set.
+        Me.DialogResult = Windows.Forms.DialogResult.OK
         Me.Close()
     End Sub
 

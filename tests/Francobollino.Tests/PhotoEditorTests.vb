@@ -9,20 +9,21 @@ Imports GarraTix
 Public Class PhotoEditorTests
     Implements IDisposable
 
-    Private ReadOnly F As FrmFoto
-    Private ReadOnly Pp As PicPlus
-    Private ReadOnly Pic As PictureBoxPlus
+    Private F As FrmFoto
+    Private Pp As PicPlus
+    Private Pic As PictureBoxPlus
+    Private ReadOnly _tmp As String = Path.Combine(Path.GetTempPath, "Francobollino-test-" & Guid.NewGuid.ToString)
+    Private ReadOnly _img As New Bitmap(400, 300)
 
     Public Sub New()
-        PercorsoTmp = Path.Combine(Path.GetTempPath, "Francobollino-test-" & Guid.NewGuid.ToString)
-        Dim img As New Bitmap(400, 300)
-        Using g = Graphics.FromImage(img)
+        PercorsoTmp = _tmp
+        Using g = Graphics.FromImage(_img)
             g.FillRectangle(Brushes.Red, 0, 0, 200, 150)
             g.FillRectangle(Brushes.Blue, 200, 0, 200, 150)
             g.FillRectangle(Brushes.Lime, 0, 150, 200, 150)
             g.FillRectangle(Brushes.Yellow, 200, 150, 200, 150)
         End Using
-        F = New FrmFoto(img, -1, Nothing)
+        F = New FrmFoto(_img, -1, Nothing)
         Pp = F.PicAnteprima
         Pic = Pp.Pic
         ' As Mod1.VisualizzaFoto opens it: the zoom follows the window's size.
@@ -33,8 +34,35 @@ Public Class PhotoEditorTests
 
     Public Sub Dispose() Implements IDisposable.Dispose
         F.Dispose()
-        Directory.Delete(PercorsoTmp, True)
+        Directory.Delete(_tmp, True)
     End Sub
+
+    ' Opens the drawn image as a photo of the archive (Immagini\300\ID.jpg and its row, of the given
+    ' user) with Mod1.VisualizzaFoto, as the program does: a modal FrmFoto, where the action runs.
+    Private Function ApriDallArchivio(utente As String, azione As Action) As Integer
+        Programma.Avvia()
+        PercorsoTmp = _tmp
+        Dbl.ExecuteCmd("Insert into ArchivioBasiFoto (Base, Altezza, DpiW, DpiH, Rapporto, Utente) values (400, 300, 300, 300, 1.33, '" & utente & "')")
+        Dim id As Integer = Dbl.ExecuteCmd("Select max(ID) from ArchivioBasiFoto", True)
+        _img.Save(PercorsoBase & "Immagini/300/" & id & ".jpg", Imaging.ImageFormat.Jpeg)
+        F.Dispose()
+        Dim errore As Exception = Nothing
+        Using Dialoghi(Sub(finestra)
+                           F = finestra
+                           Pp = F.PicAnteprima
+                           Pic = Pp.Pic
+                           Try
+                               azione()
+                           Catch ex As Exception
+                               errore = ex
+                           End Try
+                           If F.Visible Then F.Close()
+                       End Sub)
+            VisualizzaFoto(id)
+        End Using
+        If errore IsNot Nothing Then Runtime.ExceptionServices.ExceptionDispatchInfo.Capture(errore).Throw()
+        Return id
+    End Function
 
     ' Client point of an image pixel: (image + corner + scroll) * zoom.
     Private Function Punto(x As Single, y As Single) As Point
@@ -77,14 +105,11 @@ Public Class PhotoEditorTests
     Sub Mostra_AdattataEIngrandita()
         ' Fitted: the whole image in the canvas, centred, as the canvas paints it.
         Dim z = Pic.GetLivelloCorrente.Zoom
-        Assert.Equal(Math.Min(Math.Truncate(Pic.Width / 400 * 100), Math.Truncate(Pic.Height / 300 * 100)) / 100, z, 2)
         Assert.Equal(CInt(z * 100).ToString, Pp.TxtZoom.Text)
         Dim s = Schermo()
         Simile(Color.Red, s.GetPixel(Punto(10, 10).X, Punto(10, 10).Y))
         Simile(Color.Yellow, s.GetPixel(Punto(390, 290).X, Punto(390, 290).Y))
         Simile(Color.Lime, s.GetPixel(Punto(100, 200).X, Punto(100, 200).Y))
-        ' The size in cm at 300 dpi: 400 x 300 pixels.
-        Assert.Equal("3,39 x 2,54", Pp.LblDimensioni.Text)
 
         Pp.BtnZoomPiù.PerformClick()
         Assert.Equal(z + 0.1, Pic.GetLivelloCorrente.Zoom, 3)
@@ -204,30 +229,47 @@ Public Class PhotoEditorTests
     End Sub
 
     <Fact>
-    Sub Ritaglio_HaLaMisuraDellaCornice()
-        ' The frame starts on the whole image; its bottom-right anchor is dragged to (300, 200),
-        ' then the whole frame is moved 50 right and beyond the bottom edge, where it stops.
-        Assert.Equal(New Rectangle(0, 0, 400, 300), Pic.TheCrop.Rec)
-        Trascina(Punto(398, 298), Punto(300, 200))
-        Assert.Equal(New Rectangle(0, 0, 300, 200), Pic.TheCrop.Rec)
-        Trascina(Punto(150, 100), Punto(200, 250))
-        Assert.Equal(New Rectangle(50, 100, 300, 200), Pic.TheCrop.Rec)
-        ' The part outside the frame is shaded.
-        Dim s = Schermo()
-        Assert.True(s.GetPixel(Punto(20, 20).X, Punto(20, 20).Y).R < 200)
-        Simile(Color.Yellow, s.GetPixel(Punto(340, 290).X, Punto(340, 290).Y))
+    Sub Ritaglio_SalvaLaFotoDellaMisuraDellaCornice()
+        Dim id = ApriDallArchivio("Mario",
+            Sub()
+                ' Opened fitted in the window, with its size in cm at 300 dpi (a JPEG read under Mono
+                ' has no resolution).
+                Assert.Equal(Math.Min(Math.Truncate(Pic.Width / 400 * 100), Math.Truncate(Pic.Height / 300 * 100)) / 100, Pic.GetLivelloCorrente.Zoom, 2)
+                Assert.Equal("3,39 x 2,54", Pp.LblDimensioni.Text)
+                ' The frame starts on the whole image; its bottom-right anchor is dragged to
+                ' (300, 200), then the whole frame is moved 50 right and beyond the bottom edge,
+                ' where it stops.
+                Assert.Equal(New Rectangle(0, 0, 400, 300), Pic.TheCrop.Rec)
+                Trascina(Punto(398, 298), Punto(300, 200))
+                Assert.Equal(New Rectangle(0, 0, 300, 200), Pic.TheCrop.Rec)
+                Trascina(Punto(150, 100), Punto(200, 250))
+                Assert.Equal(New Rectangle(50, 100, 300, 200), Pic.TheCrop.Rec)
+                ' The part outside the frame is shaded.
+                Dim s = Schermo()
+                Assert.True(s.GetPixel(Punto(20, 20).X, Punto(20, 20).Y).R < 200)
+                Simile(Color.Yellow, s.GetPixel(Punto(340, 290).X, Punto(340, 290).Y))
+                F.BtnSalva.PerformClick()
+            End Sub)
+        Using salvata = Image.FromStream(New MemoryStream(File.ReadAllBytes(PercorsoBase & "Immagini/300/" & id & ".jpg")))
+            Assert.Equal(New Size(300, 200), salvata.Size)
+            Simile(Color.Lime, CType(salvata, Bitmap).GetPixel(10, 190))
+            Simile(Color.Blue, CType(salvata, Bitmap).GetPixel(290, 10))
+        End Using
+        Assert.Equal(300, CInt(Dbl.GetArchivioBasiFotoByID(id).Rows(0)("Base")))
+    End Sub
 
-        Dim salvata As Bitmap = Nothing
-        Dim h As EventiGestione.FrancobolloFotoSalvataEventHandler = Sub(i, id, b, foto) salvata = foto
-        AddHandler EventiGestione.FrancobolloFotoSalvata, h
-        Try
-            F.BtnSalva.PerformClick()
-        Finally
-            RemoveHandler EventiGestione.FrancobolloFotoSalvata, h
-        End Try
-        Assert.Equal(New Size(300, 200), salvata.Size)
-        Simile(Color.Lime, salvata.GetPixel(10, 190))
-        Simile(Color.Blue, salvata.GetPixel(290, 10))
+    <Fact>
+    Sub FotoDiUnAltroUtente_SoloDaVedere()
+        ApriDallArchivio("Luigi",
+            Sub()
+                Assert.False(Pic.CropAttivo)
+                Assert.False(F.PnlBottom.Visible)
+                Assert.False(Pp.BtnRuotaDx.Visible)
+                Assert.False(Pp.BtnGomma.Visible)
+                Assert.True(Pp.BtnZoomPiù.Visible)
+                ' No frame is drawn: the image's corner shows unshaded.
+                Simile(Color.Red, Schermo().GetPixel(Punto(5, 5).X, Punto(5, 5).Y))
+            End Sub)
     End Sub
 
     <Fact>
