@@ -42,7 +42,7 @@ Public Class FrmEsitoSchedeCondivise
             Itm.SubItems.Add(Dr("Nazione").ToString)
             Itm.SubItems.Add(Dr("Serie").ToString)
             Itm.SubItems.Add(esito)
-            Itm.SubItems.Add(IIf(Dr.IsNull("UltimoInvio"), "", Format(Dr("UltimoInvio"), "dd/MM/yyyy HH:mm")))
+            Itm.SubItems.Add(If(Dr.IsNull("UltimoInvio"), "", Format(Dr("UltimoInvio"), "dd/MM/yyyy HH:mm")))
             Itm.SubItems.Add(Dr("IdIntestazioneWeb").ToString)
         Next
         LstSchede.EndUpdate()
