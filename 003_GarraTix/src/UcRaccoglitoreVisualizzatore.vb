@@ -17,7 +17,7 @@ Partial Public Class UcRaccoglitoreVisualizzatore
         Rettangoli = New List(Of Rectangle)
         _immagini = New List(Of Image)
         DtFrancobolliPartenza = New DataTable
-        tm = New Timer With {.Interval = 100}
+        tm = New Timer(components) With {.Interval = 100}
         AddHandler tm.Tick, AddressOf tm_tick
         _dfTitolo = New StringFormat With {.Alignment = StringAlignment.Center, .Trimming = StringTrimming.EllipsisWord}
         _dfCenter = New StringFormat With {.Alignment = StringAlignment.Center, .LineAlignment = StringAlignment.Center}
