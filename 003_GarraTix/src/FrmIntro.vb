@@ -29,7 +29,7 @@ Public Class FrmIntro
         ' Pumps messages so the window keeps painting while the quiz loads. There is no timeout:
         ' this only exits once IsReady turns true.
         While Not FrmNew.ObjGame.Quiz.IsReady : Application.DoEvents() : End While
-        Me.Hide()
+        Me.Close()
 
         FrmNew.MdiParent = FrmMain
         FrmNew.Show()

@@ -167,7 +167,7 @@ Public Class quizOrdinaData
             _sql = "Select top 1 T1.ID, EmissioneAnno from (Select top " & _
                       _randomValue.ToString & " ID, EmissioneAnno from Intestazioni where Intestazioni.Cancellazione <> -1 and Intestazioni.Base between 1 and 60 and Intestazioni.Altezza between 1 and " & _
                       "60 and Intestazioni.EmissioneAnno between @Anno1 and @Anno2 @FA" & _
-                      " and (Intestazioni.Tipologia = '' or Intestazioni.Tipologia is null) order by ID asc) as T1 inner join ArchivioBasiFoto as ABF on ABF.IdIntestazione = T1.ID where ABF.Principale = -1 and ABF.Cancellazione <> -1 order by T1.ID desc"
+                      " and (Intestazioni.Tipologia = '' or Intestazioni.Tipologia is null) and Intestazioni.Utente = 'Unificato' order by ID asc) as T1 inner join ArchivioBasiFoto as ABF on ABF.IdIntestazione = T1.ID where ABF.Principale = -1 and ABF.Cancellazione <> -1 order by T1.ID desc"
             _sql = Replace(_sql, "@Anno1", CStr(_annoMin))
             _sql = Replace(_sql, "@Anno2", CStr(_annoMax))
             _sql = Replace(_sql, "@FA", anno)
@@ -199,7 +199,7 @@ Public Class quizOrdinaData
                 ' Drops the trailing comma. _Schiera always holds at least the point added above.
                 schieraanni = Microsoft.VisualBasic.Left(schieraanni, schieraanni.Length - 1)
                 anno = " and EmissioneAnno not in (" & schieraanni & ")"
-                _soluzione.Add(New Francobollo("Pic" & (_soluzione.Count + 1).ToString, CInt(_rowDati("ID")), Image.FromFile(PercorsoBase & "Immagini\72\" & _rowDati("IdArchivioBasiFoto").ToString & ".jpg"), _
+                _soluzione.Add(New Francobollo("Pic" & (_soluzione.Count + 1).ToString, CInt(_rowDati("ID")), Image.FromStream(New IO.MemoryStream(IO.File.ReadAllBytes(PercorsoBase & "Immagini\72\" & _rowDati("IdArchivioBasiFoto").ToString & ".jpg"))), _
                 CInt(_rowDati("Base")), CInt(_rowDati("Altezza")), CStr(_rowDati("EmissioneAnno")), CStr(_rowDati("Titolo")), _rowDati("Descrizione").ToString, _rowDati("Nazione").ToString, _
                 _rowDati("Periodo").ToString, _rowDati("PeriodoDettaglio").ToString, CDbl(_rowDati("Valore").ToString), _
                 _rowDati("Valuta").ToString, _rowDati("Serie").ToString, IIf(_rowDati.IsNull("Tiratura"), 0, _rowDati("Tiratura"))))
