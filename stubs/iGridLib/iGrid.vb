@@ -62,9 +62,10 @@ Namespace TenTec.Windows.iGridLib
         Private _editRow As iGRow
         Private _editCol As iGCol
         Private _editText As String
+        Private _textEdit As Boolean
         Private _dropDown As Control
         Private _committing As Boolean
-        Private _painting As Boolean
+        Private _quiet As Boolean
 
         Private Shared ReadOnly NoCellStyle As New iGCellStyle(True)
         Private Shared ReadOnly NoHdrStyle As New iGColHdrStyle(True)
@@ -149,18 +150,23 @@ Namespace TenTec.Windows.iGridLib
                 End If
             Next
             Rows.Clear()
-            For Each drv As DataRowView In view
-                Dim row = Rows.NewRow()
-                For Each m In map
-                    row.CellAt(m.Value).Value = drv(m.Key)
+            _quiet = True
+            Try
+                For Each drv As DataRowView In view
+                    Dim row = Rows.NewRow()
+                    For Each m In map
+                        row.CellAt(m.Value).Value = drv(m.Key)
+                    Next
                 Next
-            Next
+            Finally
+                _quiet = False
+            End Try
             Changed()
         End Sub
 
         ''' <summary>
         ''' Orders the rows by the SortObject's columns, leaving out those whose SortType is None.
-        ''' Texts that read as numbers or dates compare as such; empty values come first.
+        ''' Texts that read as numbers or dates (written with digits) compare as such; empty values come first.
         ''' </summary>
         Public Sub Sort()
             Dim items = SortObject.Items.FindAll(Function(i) i.ColIndex < Cols.List.Count AndAlso Cols.List(i.ColIndex).SortType <> iGSortType.None)
@@ -188,7 +194,7 @@ Namespace TenTec.Windows.iGridLib
             Dim da, db As Double
             If Double.TryParse(sa, da) AndAlso Double.TryParse(sb, db) Then Return da.CompareTo(db)
             Dim ta, tb As Date
-            If Date.TryParse(sa, ta) AndAlso Date.TryParse(sb, tb) Then Return ta.CompareTo(tb)
+            If Date.TryParse(sa, ta) AndAlso Date.TryParse(sb, tb) AndAlso Char.IsDigit(sa(0)) AndAlso Char.IsDigit(sb(0)) Then Return ta.CompareTo(tb)
             Return String.Compare(sa, sb, StringComparison.CurrentCultureIgnoreCase)
         End Function
 
@@ -254,7 +260,7 @@ Namespace TenTec.Windows.iGridLib
         End Sub
 
         Friend Sub CellChanged()
-            If Not _painting Then Invalidate()
+            If Not _quiet Then Invalidate()
         End Sub
 
         Private ReadOnly Property HeaderHeight As Integer
@@ -404,7 +410,7 @@ Namespace TenTec.Windows.iGridLib
         End Sub
 
         Protected Overrides Sub OnPaint(e As PaintEventArgs)
-            _painting = True
+            _quiet = True
             Try
                 Dim g = e.Graphics
                 Dim spans = ColSpans()
@@ -425,7 +431,7 @@ Namespace TenTec.Windows.iGridLib
                 If hh > 0 Then DrawHeader(g, spans, hh)
                 If BorderStyle <> iGBorderStyle.None Then ControlPaint.DrawBorder(g, ClientRectangle, SystemColors.ControlDark, ButtonBorderStyle.Solid)
             Finally
-                _painting = False
+                _quiet = False
             End Try
             MyBase.OnPaint(e)
         End Sub
@@ -632,8 +638,8 @@ Namespace TenTec.Windows.iGridLib
         End Function
 
         ''' <summary>
-        ''' Edits a cell: a text box over it, and the style's drop-down under it. A drop-down alone
-        ''' (no text box) unless the style's TypeFlags prefer a combo.
+        ''' Edits a cell: a text box over it, and the style's drop-down under it; or, unless the
+        ''' style's TypeFlags prefer a combo, the drop-down alone over the cell.
         ''' </summary>
         Private Sub BeginEdit(row As iGRow, col As iGCol)
             If _editRow IsNot Nothing OrElse IsReadOnly(row, col) Then Return
@@ -648,7 +654,8 @@ Namespace TenTec.Windows.iGridLib
             Dim v = row.CellAt(col.Index).Value
             _editText = If(v Is Nothing OrElse v Is DBNull.Value, "", Convert.ToString(v))
             Dim dd = TryCast(st.DropDownControl, IiGDropDown)
-            If dd Is Nothing OrElse (st.TypeFlags And iGCellTypeFlags.ComboPreferred) <> 0 Then
+            _textEdit = dd Is Nothing OrElse (st.TypeFlags And iGCellTypeFlags.ComboPreferred) <> 0
+            If _textEdit Then
                 TextBox.Multiline = (st.TypeFlags And iGCellTypeFlags.TextMultiLine) <> 0
                 TextBox.Font = If(st.Font, Font)
                 TextBox.Text = _editText
@@ -661,13 +668,14 @@ Namespace TenTec.Windows.iGridLib
             If dd IsNot Nothing Then
                 _dropDown = dd.CreateControl(v, AddressOf DropDownPicked)
                 _dropDown.Width = Math.Max(_dropDown.Width, r.Width)
-                Dim y = If(r.Bottom + _dropDown.Height > ClientSize.Height AndAlso r.Top - _dropDown.Height >= 0, r.Top - _dropDown.Height, r.Bottom)
+                Dim y = If(_textEdit, r.Bottom, r.Top)
+                If y + _dropDown.Height > ClientSize.Height AndAlso r.Top - _dropDown.Height >= 0 Then y = If(_textEdit, r.Top, r.Bottom) - _dropDown.Height
                 _dropDown.Location = New Point(Math.Max(0, Math.Min(r.X, ClientSize.Width - _dropDown.Width)), y)
                 AddHandler _dropDown.Leave, AddressOf Editor_Leave
                 AddHandler _dropDown.KeyDown, Sub(s, e) If e.KeyCode = Keys.Escape Then EndEdit()
                 Controls.Add(_dropDown)
                 _dropDown.BringToFront()
-                If Not TextBox.Visible Then _dropDown.Focus()
+                If Not _textEdit Then _dropDown.Focus()
             End If
         End Sub
 
@@ -690,7 +698,7 @@ Namespace TenTec.Windows.iGridLib
         ''' </summary>
         Public Function CommitEditCurCell() As Boolean
             If _editRow Is Nothing OrElse _committing Then Return True
-            If Not TextBox.Visible OrElse TextBox.Text = _editText Then
+            If Not _textEdit OrElse TextBox.Text = _editText Then
                 EndEdit()
                 Return True
             End If
