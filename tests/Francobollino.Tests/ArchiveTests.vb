@@ -206,16 +206,22 @@ Public Class ArchiveTests
     End Sub
 
     <Fact>
-    Sub VisualizzaFoto_AprelaFotoA300Dpi()
+    Sub VisualizzaFoto_ApreLaFotoA300Dpi()
         Archivio()
         Dim f = ApriArchivio()
         Cerca(f, Sub() Return)
         Clic(f, Riga(f, "Aquila"), "Titolo")
         f.CmsGriglia.Show(f.GrdDati, 5, 5)
         Assert.True(f.MnuVisualizzaFoto.Enabled)
-        Dim foto = Finestre(Sub() f.MnuVisualizzaFoto.PerformClick())
+        Dim dimensione As Size
+        Using Dialoghi(Sub(m)
+                           dimensione = CType(m, FrmFoto).PicAnteprima.Pic.ImgCorrente.Size
+                           m.DialogResult = DialogResult.Cancel
+                       End Sub)
+            f.MnuVisualizzaFoto.PerformClick()
+        End Using
         f.CmsGriglia.Close()
-        Assert.Equal(New Size(240, 300), CType(foto(0), FrmFoto).PicAnteprima.Pic.ImgCorrente.Size)
+        Assert.Equal(New Size(240, 300), dimensione)
     End Sub
 
     <Fact>
