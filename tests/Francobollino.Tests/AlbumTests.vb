@@ -176,6 +176,19 @@ Public Class AlbumTests
         Assert.Equal(Color.FromArgb(255, 0, 128, 0).ToArgb, CInt(Dbl.ExecuteCmd("Select InternoSfondoColore from Raccoglitori where IsModello = 0", True)))
         Assert.True(File.Exists(PercorsoRaccoglitori & "/Grandi/Copertina/" & id & ".jpg"))
         Assert.True(File.Exists(PercorsoRaccoglitori & "/Piccole/Copertina/" & id & ".jpg"))
+        ' A colour for the cover, once confirmed, takes the place of its image.
+        r = New FrmRaccoglitore(id, False)
+        r.Show()
+        Assert.NotNull(r.PicCopertina.Image)
+        Dim testi As New List(Of String)
+        Using Dialoghi(ScegliColore(r.Cd, Color.Blue), Risposta(DialogResult.Yes, testi))
+            Evento(r.LblCopertinaSfondo, "OnClick", EventArgs.Empty)
+        End Using
+        Assert.StartsWith("La scelta del colore comporta la cancellazione", testi.Single)
+        r.BtnSalva.PerformClick()
+        Assert.Equal(Color.Blue.ToArgb, CInt(Dbl.ExecuteCmd("Select CopertinaSfondoColore from Raccoglitori where ID = " & id, True)))
+        Assert.False(File.Exists(PercorsoRaccoglitori & "/Grandi/Copertina/" & id & ".jpg"))
+        Assert.False(File.Exists(PercorsoRaccoglitori & "/Piccole/Copertina/" & id & ".jpg"))
     End Sub
 
     <Fact>
@@ -308,12 +321,18 @@ Public Class AlbumTests
     End Sub
 
     <Fact>
-    Sub Cancella_RigaEFile()
+    Sub ChiudiECancella_RigaEFile()
         Dim blu = Raccoglitore("Blu")
         EventiGestione.SalvaFoto(-1, PercorsoRaccoglitori, Immagine(Color.Red), blu.ToString, False, True, False)
         Directory.CreateDirectory(PercorsoRaccoglitori & "/Grandi/Interno")
         File.WriteAllBytes(PercorsoRaccoglitori & "/Grandi/Interno/" & blu & "_1.png", {0})
+        ' Chiudi leaves the album as it was.
         Dim r As New FrmRaccoglitore(blu, False)
+        r.Show()
+        r.TxtTitolo.Text = "Rosso"
+        r.BtnChiudi.PerformClick()
+        Assert.Equal("Blu", Dbl.ExecuteCmd("Select Raccoglitore from Raccoglitori where ID = " & blu, True))
+        r = New FrmRaccoglitore(blu, False)
         r.Show()
         Using Dialoghi(Risposta(DialogResult.No))
             r.BtnDelete.PerformClick()
