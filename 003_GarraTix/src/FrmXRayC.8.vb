@@ -204,7 +204,7 @@ Partial Public Class FrmXRayC
 
     Private Sub CostruisciDt(ByRef DtRicercheRisultati As DataTable, ByVal Ordinamento As String, _filtro As Filtro, _
                                ByVal _startposizione As Integer, ByVal _pageSize As Integer, _
-                               ByVal IdRicerca As Integer, ByVal CurPage As Int16, ByVal PageTot As Int16, ByVal RecordTotali As Int16)
+                               ByVal IdRicerca As Integer, ByVal CurPage As Int16, ByVal PageTot As Int16, ByVal RecordTotali As Integer)
 
         Dim _filtraFotoImage() As Byte = Nothing
 

@@ -227,7 +227,7 @@ Module Mod1
 
     End Sub
 
-    Public Function PluraleSingolare(ByVal Numero As Int16, ByVal Singolare As String, ByVal Plurale As String) As String
+    Public Function PluraleSingolare(ByVal Numero As Integer, ByVal Singolare As String, ByVal Plurale As String) As String
         Return IIf(Numero <> 1, Plurale, Singolare)
     End Function
 

@@ -511,4 +511,17 @@ Public Class ArchiveTests
         Assert.Equal({"20", "2"}, {Dbl.ExecuteCmd("Select Voce from Voci where Tipo = 'XRTolleranzaColore'", True), Dbl.ExecuteCmd("Select Voce from Voci where Tipo = 'LBRitaglioMargine'", True)})
         Assert.Equal(2, CInt(Dbl.ExecuteCmd("Select count(*) from Voci where Tipo in ('XRTolleranzaColore','LBRitaglioMargine')", True)))
     End Sub
+
+    <Fact>
+    Sub Cerca_OltreTrentaduemilaSchede()
+        Scheda("Carta", "Italia", "Regno", 1901, "5", "c", "Rosso")
+        For i = 1 To 15
+            Dbl.ExecuteCmd("Insert into Intestazioni (Titolo,Nazione,EmissioneAnno,Valore,Utente,Cancellazione) Select Titolo,Nazione,EmissioneAnno,Valore,Utente,Cancellazione from Intestazioni")
+        Next
+        Dim f = ApriArchivio()
+        f.BtnCerca.PerformClick()
+        Application.DoEvents()
+        Assert.Equal(Format(32768, "n0") & " Schede", f.LblRisultati.Text)
+        Assert.Equal(100, f.GrdDati.Rows.Count)
+    End Sub
 End Class
