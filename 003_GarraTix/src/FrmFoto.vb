@@ -60,8 +60,9 @@ Public Class FrmFoto
         Dim MyWidth As Integer = NewImg.Width
         Dim MyHeight As Integer = NewImg.Height
 
-        Dim DpiW As Integer = CInt(NewImg.HorizontalResolution)
-        Dim DpiH As Integer = CInt(NewImg.VerticalResolution)
+        ' Mono reads no resolution (0); the photo is stored at 300 dpi, and a photo with 0 could not be opened.
+        Dim DpiW As Integer = CInt(IIf(NewImg.HorizontalResolution = 0, 300, NewImg.HorizontalResolution))
+        Dim DpiH As Integer = CInt(IIf(NewImg.VerticalResolution = 0, 300, NewImg.VerticalResolution))
         ' Example: a 600 x 400 crop gives 1.5.
         Dim rapporto As Double = NewImg.Width / NewImg.Height
         ' A row with an ID of -1 takes the crop's bytes and measures; if the row's own ID is

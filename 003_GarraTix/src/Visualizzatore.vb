@@ -298,9 +298,13 @@ Public Class Visualizzatore
         Dim Frmlab As New FrmLaboratorio
         Frmlab.FromScheda = True
         Frmlab.WindowState = FormWindowState.Maximized
-        If Frmlab.ShowDialog() = Windows.Forms.DialogResult.OK Then
-            If Frmlab.DtArchivioBasiFotoSelezionate.Rows.Count > 0 Then
-                EventiGestione.AggiungiCollegaFoto(Frmlab.DtArchivioBasiFotoSelezionate.Select, IdIntestazione)
+        Dim Esito As DialogResult = Frmlab.ShowDialog()
+        Dim Foto() As DataRow = Frmlab.DtArchivioBasiFotoSelezionate.Select
+        ' The laboratory's album viewer listens to the shared photo events until it is disposed.
+        Frmlab.Dispose()
+        If Esito = Windows.Forms.DialogResult.OK Then
+            If Foto.Length > 0 Then
+                EventiGestione.AggiungiCollegaFoto(Foto, IdIntestazione)
 
             End If
         End If

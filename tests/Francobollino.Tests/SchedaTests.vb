@@ -33,7 +33,7 @@ Public Module SchedaProva
 
     ''' <summary>An album, and the placements of photos on its pages.</summary>
     Public Function Raccoglitore(ParamArray posizioni() As Object) As Integer
-        Db.ExecuteCmd("Insert into Raccoglitori (Raccoglitore,Pagine,PaginaRighe,Base,Altezza,IsModello,Utente) values ('Italia',10,5,180,230,0,'Mario')")
+        Db.ExecuteCmd("Insert into Raccoglitori (Raccoglitore,Pagine,PaginaRighe,Base,Altezza,margineTop,margineLeft,margineRight,margineRiga,margineBottom,CopertinaSfondoColore,InternoSfondoColore,IsModello,Utente) values ('Italia',10,5,180,230,10,20,20,5,10," & Color.Blue.ToArgb & "," & Color.White.ToArgb & ",0,'Mario')")
         Dim id As Integer = Db.ExecuteCmd("Select max(ID) from Raccoglitori", True)
         For i = 0 To posizioni.Length - 1 Step 3
             Db.ExecuteCmd("Insert into ArchivioBasiFotoRaccoglitori (IdArchivioBasiFoto,IdRaccoglitore,Pagina,StatoUso,Posseduto,Tag,OffX,OffY) values (" &
