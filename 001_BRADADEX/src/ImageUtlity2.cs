@@ -990,7 +990,8 @@ namespace BRADADEX
                                 Buscadora.TranslateTransform(XOffsetCornice, YOffsetCornice);
                                 Buscadora.DrawImage(ImgCarta, 0, 0);
                             }
-                            ImgCarta.SetResolution(Orig.HorizontalResolution, Orig.VerticalResolution);
+                            // Mono reads no resolution (0) from a JPEG, and SetResolution refuses 0.
+                            if (Orig.HorizontalResolution > 0) ImgCarta.SetResolution(Orig.HorizontalResolution, Orig.VerticalResolution);
 
                             Bitmap ImgFrancobollo;
                             if (MediaAng != 0)

@@ -73,6 +73,8 @@ Public Class FrmLaboratorio
     ''' Releases the tables and pens. The shared event handlers are removed in FormClosed, not here.
     ''' </summary>
     Private Sub FrmLaboratorio_Disposed(ByVal sender As Object, ByVal e As EventArgs) Handles Me.Disposed
+        ' Mono disposes a closed MDI child twice (when it closes and again after WM_CLOSE).
+        If DtArchivioBasiFoto Is Nothing Then Exit Sub
 
         DtArchivioBasiFoto.Dispose()
         DtArchivioBasiFoto = Nothing
@@ -129,10 +131,13 @@ Public Class FrmLaboratorio
 
         ' &H1035 is the list-view message LVM_SETICONSPACING. The low word is the horizontal
         ' spacing and the high word the vertical, so &H640082 gives 130 x 100 pixels for the 80 px
-        ' thumbnails.
-        SendMessageW(LstLaboratorio.Handle, &H1035, IntPtr.Zero, CType(&H640082, IntPtr))
-        ' &H8C00AA gives 170 x 140 pixels of spacing for the 120 px thumbnails of the import list.
-        SendMessageW(LstImporta.Handle, &H1035, IntPtr.Zero, CType(&H8C00AA, IntPtr))
+        ' thumbnails. Without user32 (Mono) the lists keep their own spacing.
+        Try
+            SendMessageW(LstLaboratorio.Handle, &H1035, IntPtr.Zero, CType(&H640082, IntPtr))
+            ' &H8C00AA gives 170 x 140 pixels of spacing for the 120 px thumbnails of the import list.
+            SendMessageW(LstImporta.Handle, &H1035, IntPtr.Zero, CType(&H8C00AA, IntPtr))
+        Catch ex As Exception
+        End Try
 
     End Sub
 
@@ -759,7 +764,8 @@ Public Class FrmLaboratorio
         'Foto interna
         If e.Item.Tag.tag Is Nothing Then e.Item.Tag.tag = ImmagineAdatta(CType(e.Item.Tag, Image), New Size(e.Bounds.Width - 4, e.Bounds.Height - 24))
 
-        Using g As Graphics = e.Graphics
+        ' Not disposed: Mono hands every item of the list the same Graphics.
+        Dim g As Graphics = e.Graphics
 
             'Sfondo
             g.DrawImage(e.Item.Tag, e.Bounds.X + CInt((e.Bounds.Width / 2) - (e.Item.Tag.tag.Width / 2)), e.Bounds.Y + 6, e.Item.Tag.tag.Width, e.Item.Tag.tag.Height)
@@ -775,8 +781,6 @@ Public Class FrmLaboratorio
             Else
                 e.Graphics.DrawPolygon(PSkyBlue4, New Point() {New Point(e.Bounds.X + 2, e.Bounds.Y + 2), New Point(e.Bounds.Width + e.Bounds.X - 4, e.Bounds.Y + 2), New Point(e.Bounds.Width + e.Bounds.X - 4, e.Bounds.Height + e.Bounds.Y - 4), New Point(e.Bounds.X + 2, e.Bounds.Height + e.Bounds.Y - 4)})
             End If
-
-        End Using
 
         ' The arrow overlay lies on top of the list, so it is repainted after each item.
         If PnlFreccia.Visible Then

@@ -17,6 +17,8 @@ Partial Public Class UcRaccoglitoreVisualizzatore
         Rettangoli = New List(Of Rectangle)
         _immagini = New List(Of Image)
         DtFrancobolliPartenza = New DataTable
+        ' No album shown yet (the laboratory): an empty page, which the shared photo events search.
+        _dtRaccoglitoriPagine = Mod1.Dbl.GetRaccoglitorePagine(0, 0, 0)
         tm = New Timer(components) With {.Interval = 100}
         AddHandler tm.Tick, AddressOf tm_tick
         _dfTitolo = New StringFormat With {.Alignment = StringAlignment.Center, .Trimming = StringTrimming.EllipsisWord}
