@@ -248,8 +248,10 @@ Partial Public Class FrmMain
 #Region "Menù manuale d'uso"
     Private Sub MnuManualeDuso_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles MnuManualeDuso.Click
         ' The path is resolved from the program folder, and Process.Start opens the file with the
-        ' PDF viewer registered in Windows. A missing file raises an exception here.
-        Process.Start(My.Application.Info.DirectoryPath & "\Varie\ManualeFrancobollino.pdf")
+        ' PDF viewer registered in Windows, or elsewhere with the desktop's opener xdg-open. A
+        ' missing file or opener raises an exception here.
+        Dim Manuale As String = IO.Path.Combine(My.Application.Info.DirectoryPath, "Varie", "ManualeFrancobollino.pdf")
+        If Environment.OSVersion.Platform = PlatformID.Unix Then Process.Start("xdg-open", """" & Manuale & """") Else Process.Start(Manuale)
     End Sub
 #End Region
 

@@ -301,7 +301,8 @@ Public Class FrmSincronizzazione
         End If
 
         Dt.WriteXml(PercorsoTmp & "\Client.xml")
-        sRet = File.ReadAllText(PercorsoTmp & "\Client.xml")
+        ' Line ends are made CRLF first: WriteXml writes the system's own (LF under Mono).
+        sRet = Replace(Replace(File.ReadAllText(PercorsoTmp & "\Client.xml"), vbCrLf, vbLf), vbLf, vbCrLf)
         ' These replacements depend on the exact indentation and CRLF that WriteXml emits. They
         ' turn each row into "T|I|D" pipe text under a "T|I|D" header, for example
         ' "0|123|02/01/2020".

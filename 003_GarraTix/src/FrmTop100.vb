@@ -36,7 +36,7 @@ Public Class FrmTop100
                     ' Each child needs an Item attribute; a missing one throws, keeping rows
                     ' already shown.
                     For Each myNode In myXmlDoc.FirstChild
-                        LblClassifica.Text &= myNode.Attributes.Item("Item").InnerXml & vbCrLf
+                        LblClassifica.Text &= myNode.Attributes("Item").InnerXml & vbCrLf
                     Next
                 Catch ex As Exception
                 End Try

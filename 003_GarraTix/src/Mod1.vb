@@ -508,12 +508,12 @@ Module Mod1
                 File.WriteAllBytes(PercorsoImmagini72 & IdWebLocale.ToString & ".jpg", Convert.FromBase64String(foto72))
                 Dim dr As DataRow
                 If Dbl.ExecuteCmd("Select count(*) from ArchivioBasiPalette where IdArchivioBasiFoto = " & IdWebLocale.ToString, True) = 11 Then
-                    Dim Palette As DataRow() = GetPaletteJpg(Image.FromFile(PercorsoImmagini300 & IdWebLocale.ToString & ".jpg"))
+                    Dim Palette As DataRow() = GetPaletteJpg(Image.FromStream(New IO.MemoryStream(IO.File.ReadAllBytes(PercorsoImmagini300 & IdWebLocale.ToString & ".jpg"))))
                     For Each dr In Palette
                         Dbl.ExecuteCmd("Update ArchivioBasiPalette Set Valore = " & Replace(dr("Valore").ToString, ",", ".") & ", UltimaModifica = now() where IdArchivioBasiFoto = " & IdWebLocale.ToString & " and X = " & dr("X").ToString, False)
                     Next
                 Else
-                    Dim Palette As DataRow() = GetPaletteJpg(Image.FromFile(PercorsoImmagini300 & IdWebLocale.ToString & ".jpg"))
+                    Dim Palette As DataRow() = GetPaletteJpg(Image.FromStream(New IO.MemoryStream(IO.File.ReadAllBytes(PercorsoImmagini300 & IdWebLocale.ToString & ".jpg"))))
                     For Each dr In Palette
                         Dbl.ExecuteCmd("Insert into ArchivioBasiPalette (IdArchivioBasiFoto,X,Valore) values (" & IdWebLocale.ToString & "," & dr("X").ToString & "," & Replace(dr("Valore").ToString, ",", ".") & ")", False)
                     Next

@@ -5,7 +5,7 @@ Public Class WebServiceTests
     Private Shared _url As String
 
     ' Starts the server once (its Main on a background thread) and points a new proxy at it.
-    Private Shared Sub Collega(ByVal ck As String)
+    Friend Shared Sub Collega(ByVal ck As String)
         If _url Is Nothing Then
             Dim l As New Net.Sockets.TcpListener(Net.IPAddress.Loopback, 0)
             l.Start()
