@@ -47,7 +47,6 @@ Public Class FrmFoto
     End Sub
     Private Sub BtnSalva_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BtnSalva.Click
         Me.PicAnteprima.Pic.ResetStrumenti(True)
-        Me.DialogResult = Windows.Forms.DialogResult.OK
 
 
         Dim MyOffset As Drawing.Point = Me.PicAnteprima.Pic.GetLivelloCorrente.CornerLeft
@@ -61,8 +60,9 @@ Public Class FrmFoto
         Dim MyWidth As Integer = NewImg.Width
         Dim MyHeight As Integer = NewImg.Height
 
-        Dim DpiW As Integer = CInt(NewImg.HorizontalResolution)
-        Dim DpiH As Integer = CInt(NewImg.VerticalResolution)
+        ' Mono reads no resolution (0); the photo is stored at 300 dpi, and a photo with 0 could not be opened.
+        Dim DpiW As Integer = CInt(IIf(NewImg.HorizontalResolution = 0, 300, NewImg.HorizontalResolution))
+        Dim DpiH As Integer = CInt(IIf(NewImg.VerticalResolution = 0, 300, NewImg.VerticalResolution))
         ' Example: a 600 x 400 crop gives 1.5.
         Dim rapporto As Double = NewImg.Width / NewImg.Height
         ' A row with an ID of -1 takes the crop's bytes and measures; if the row's own ID is
@@ -93,6 +93,8 @@ Public Class FrmFoto
         ' Must be set before Close, otherwise FormClosing would treat the saved photo as unsaved
         ' and delete it.
         _fotoSalvata = True
+        ' Set last: Mono closes a modal form, here disposing it, as soon as DialogResult is set.
+        Me.DialogResult = Windows.Forms.DialogResult.OK
         Me.Close()
     End Sub
 

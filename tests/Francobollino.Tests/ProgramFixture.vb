@@ -43,13 +43,15 @@ Public Module Programma
     ''' </summary>
     Public Function Dialoghi(ParamArray azioni() As Action(Of Form)) As Timer
         Dim coda As New Queue(Of Action(Of Form))(azioni)
-        Dim visti As New HashSet(Of Form)
+        ' Windows already open (the one whose job opens these) are not among them.
+        Dim visti As New HashSet(Of Form)(Application.OpenForms.Cast(Of Form))
         Dim t As New Timer With {.Interval = 50}
         AddHandler t.Tick, Sub()
                                Dim f = Application.OpenForms.Cast(Of Form).LastOrDefault(Function(x) x.Modal AndAlso x.Visible AndAlso Not visti.Contains(x))
                                If f Is Nothing OrElse coda.Count = 0 Then Exit Sub
                                visti.Add(f)
-                               coda.Dequeue()(f)
+                               ' Later, so that a window the action opens in turn is met by the next tick.
+                               f.BeginInvoke(coda.Dequeue(), f)
                            End Sub
         t.Start()
         Return t
