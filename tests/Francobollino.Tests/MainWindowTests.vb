@@ -19,8 +19,9 @@ Public Class MainWindowTests
     ' The start from Step2 (what Step1 reaches once the licence passes) to the main window.
     Private Shared Function AvviaFinoAFrmMain() As GarraTix.FrmMain
         GarraTix.Mod1.Dbl.ExecuteCmd("Update Voci set Voce = 'Mario' where Tipo = 'CondivisioneUtente'")
-        Chiama(GarraTix.My.MyProject.Forms.FrmInizio, "Step2")
         Dim main As GarraTix.FrmMain = GarraTix.My.MyProject.Forms.FrmMain
+        main.Hide() ' another test may have left it shown
+        Chiama(GarraTix.My.MyProject.Forms.FrmInizio, "Step2")
         Attendi(Function() main.Visible)
         Return main
     End Function
@@ -49,6 +50,8 @@ Public Class MainWindowTests
         WebServiceTests.Collega("CK-AVVIO")
         GarraTix.Mod1.Ak = "" ' as the licence check's ReadKeys leaves it
         Dim f As GarraTix.FrmInizio = GarraTix.My.MyProject.Forms.FrmInizio
+        Dim main As GarraTix.FrmMain = GarraTix.My.MyProject.Forms.FrmMain
+        main.Hide() ' another test may have left it shown
 
         ' The seed's user name is 'Demo': Step2 stops and offers the choice.
         Chiama(f, "Step2")
@@ -64,7 +67,6 @@ Public Class MainWindowTests
 
         ' Step3, then two seconds later AvviaProgramma.
         Assert.Equal("Controllo nome utente", f.LnkNome.Text)
-        Dim main As GarraTix.FrmMain = GarraTix.My.MyProject.Forms.FrmMain
         Attendi(Function() main.Visible)
         Assert.False(f.Visible)
         Assert.Equal("Paola", GarraTix.Mod1.Dbl.CondivisioneUtente)

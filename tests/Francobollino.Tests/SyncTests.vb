@@ -145,10 +145,10 @@ Public Class SyncTests
 
     <Fact>
     Public Sub LaClassificaTop100MostraGliUtentiCheCondividono()
-        Utente("CK-TOP", "Filatelico")
+        Utente("CK-TOP100", "Timbrofilo")
         Condividi("Austria", "Impero", False)
         Condividi("Austria", "Repubblica", False)
-        Programma.Avvia("Filatelico")
+        Programma.Avvia("Timbrofilo")
         Dim main As New GarraTix.FrmMain
         main.Show()
         Dim classifica As String = ""
@@ -166,6 +166,6 @@ Public Class SyncTests
         End Using
         main.Hide()
 
-        Assert.Matches("(?m)^\d+° Filatelico - 2 schede condivise\r?$", classifica)
+        Assert.Matches("(?m)^\d+° Timbrofilo - 2 schede condivise\r?$", classifica)
     End Sub
 End Class
