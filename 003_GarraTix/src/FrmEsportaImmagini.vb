@@ -92,7 +92,8 @@ Public Class FrmEsportaImmagini
     End Sub
 
     Private Sub SaveImg(ByVal Img As Image, ByVal Percorso As String, ByVal CodecInfo As System.Drawing.Imaging.ImageCodecInfo, ByVal EncPar As System.Drawing.Imaging.EncoderParameters)
-        Img.Save(Percorso, CodecInfo, EncPar)
+        ' GDI+ takes the path as it is: under Mono a "\" would stay in the file name.
+        Img.Save(Percorso.Replace("\", IO.Path.DirectorySeparatorChar), CodecInfo, EncPar)
     End Sub
 
     Private Sub LnkCartella_LinkClicked(ByVal sender As System.Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles LnkCartella.Click, PicCartella.Click

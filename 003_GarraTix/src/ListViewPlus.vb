@@ -18,8 +18,9 @@ Public Class ListViewPlus
         Me._tm.Enabled = False
     End Sub
     Private Sub _tm_Tick(ByVal sender As Object, ByVal e As System.EventArgs) Handles _tm.Tick
-        ' Raised once per window, on the UI thread.
-        MyBase.OnSelectedIndexChanged(e)
+        ' Raised once per window, on the UI thread. Not for a disposed list: Mono clears its items,
+        ' which starts the timer once more after the form is gone.
+        If Not IsDisposed Then MyBase.OnSelectedIndexChanged(e)
         Me._tm.Enabled = False
         Me._tm.Stop()
     End Sub

@@ -9,7 +9,10 @@ Public Class LabTests
 
     Private Const Privato = Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance
     Private ReadOnly _tmp As String = Path.Combine(Path.GetTempPath, "Francobollino-lab-" & Guid.NewGuid.ToString("N")) & "/"
-    Private ReadOnly _foglio As String = _tmp & "foglio.jpg"
+    ' The files opened lie in the temp folder itself: Mono's file dialog starts in the last folder it
+    ' saw, and would hang in a deleted one.
+    Private ReadOnly _foglio As String = Path.GetTempPath & "foglio-" & Guid.NewGuid.ToString("N") & ".jpg"
+    Private ReadOnly _falso As String = _foglio.Replace("foglio-", "falso-")
     Private ReadOnly _francobolli As Rectangle() = {New Rectangle(80, 90, 160, 200), New Rectangle(360, 120, 200, 160), New Rectangle(650, 300, 150, 190)}
     Private ReadOnly _colori As Color() = {Color.Red, Color.Blue, Color.DarkGreen}
     Private F As FrmLaboratorio
@@ -31,6 +34,8 @@ Public Class LabTests
     Public Sub Dispose() Implements IDisposable.Dispose
         If F IsNot Nothing AndAlso Not F.IsDisposed Then F.Close()
         Directory.Delete(_tmp, True)
+        File.Delete(_foglio)
+        File.Delete(_falso)
     End Sub
 
     Private Function Apri() As FrmLaboratorio
@@ -42,14 +47,6 @@ Public Class LabTests
         Return F
     End Function
 
-    ''' <summary>Answers Mono's open-file dialog with a file, as typing its name and pressing Open does.</summary>
-    Private Shared Function ScegliFile(d As FileDialog, file As String) As Action(Of Form)
-        Return Sub(f)
-                   CType(GetType(FileDialog).GetField("fileNameComboBox", Privato).GetValue(d), ComboBox).Text = file
-                   GetType(FileDialog).GetMethod("OnClickOpenSaveButton", Privato).Invoke(d, {Nothing, EventArgs.Empty})
-               End Sub
-    End Function
-
     ' Opens the lab and the drawn sheet in it.
     Private Function ApriFoglio() As FrmLaboratorio
         Dim f = Apri()
@@ -57,11 +54,9 @@ Public Class LabTests
         Return f
     End Function
 
-    ' "Apri" with the file chosen in the dialog (which starts in the file's folder: Mono's would
-    ' start in the last folder it saw, or the desktop, and refuse a missing one).
+    ' "Apri" with the file chosen in the dialog.
     Private Shared Sub ApriFile(f As FrmLaboratorio, file As String, ParamArray poi() As Action(Of Form))
-        f.Ofd.InitialDirectory = Path.GetDirectoryName(file)
-        Using Dialoghi({ScegliFile(f.Ofd, file)}.Concat(poi).ToArray)
+        Using Dialoghi({SchedaFotoTests.ScegliFile(file)}.Concat(poi).ToArray)
             f.BtnApri.PerformClick()
         End Using
     End Sub
@@ -193,11 +188,11 @@ Public Class LabTests
     Sub Apri_SoloJpeg()
         ' A PNG named .jpg is refused.
         Using bmp As New Bitmap(50, 50)
-            bmp.Save(_tmp & "falso.jpg", Imaging.ImageFormat.Png)
+            bmp.Save(_falso, Imaging.ImageFormat.Png)
         End Using
         Dim f = Apri()
         Dim testi As New List(Of String)
-        ApriFile(f, _tmp & "falso.jpg", Chiudi(testi))
+        ApriFile(f, _falso, Chiudi(testi))
         Assert.Equal({"Il formato dell'immagine non è valido!"}, testi)
         Assert.False(f.BtnSepara.Enabled)
         ApriFile(f, _foglio)
@@ -276,6 +271,172 @@ Public Class LabTests
             End Using
             Assert.Equal("11", Righe("Select count(*) from ArchivioBasiPalette where IdArchivioBasiFoto = " & id)(0))
         Next
+    End Sub
+
+    ' The parking list: a free photo, one in an album (no card) and one of a card (in no album).
+    Private _scheda, _libera, _incollata, _schedata As Integer
+
+    Private Function Parcheggio() As FrmLaboratorio
+        _scheda = Scheda()
+        _libera = Foto(Nothing, False) : _incollata = Foto(Nothing, False) : _schedata = Foto(_scheda, True)
+        Raccoglitore(_incollata, 1, True)
+        Return Apri()
+    End Function
+
+    Private Shared Sub SelezionaFoto(l As ListView, ParamArray foto() As Integer)
+        For Each i As ListViewItem In l.Items
+            i.Selected = foto.Contains(CInt(i.Name))
+        Next
+        Attendi()
+    End Sub
+
+    Private Shared Function Scelte(l As ListView) As Integer()
+        Return l.SelectedItems.Cast(Of ListViewItem).Select(Function(i) CInt(i.Name)).OrderBy(Function(i) i).ToArray
+    End Function
+
+    <Fact>
+    Sub Parcheggio_SegniELegenda()
+        Dim f = Parcheggio()
+        Assert.Equal("3 francobolli", f.LblTotale.Text)
+        Dim segni As New List(Of String)
+        For Each id In {_libera, _incollata, _schedata}
+            Dim i = f.LstLaboratorio.Items(id.ToString)
+            ' The item as the list draws it: red dash = no card, blue dash = in no album.
+            Dim r = i.GetBounds(ItemBoundsPortion.Entire)
+            Using b As New Bitmap(r.Right, r.Bottom), g = Graphics.FromImage(b)
+                f.GetType.GetMethod("LstLaboratorio_DrawItem", Privato).Invoke(f, {f.LstLaboratorio, New DrawListViewItemEventArgs(g, i, r, i.Index, ListViewItemStates.Default)})
+                Dim y = r.Bottom - 12, x = r.X + r.Width \ 2
+                segni.Add((b.GetPixel(x - 8, y).ToArgb = Color.Red.ToArgb) & "," & (b.GetPixel(x + 4, y).ToArgb = Color.Blue.ToArgb))
+            End Using
+            ' The legend of the item under the mouse.
+            GetType(Control).GetMethod("OnMouseMove", Privato).Invoke(f.LstLaboratorio, {New MouseEventArgs(MouseButtons.None, 0, r.X + r.Width \ 2, r.Y + r.Height \ 2, 0)})
+            segni.Add(f.LblRed.Visible & "," & f.LblBlu.Visible)
+        Next
+        Assert.Equal({"True,True", "True,True", "True,False", "True,False", "False,True", "False,True"}, segni)
+    End Sub
+
+    <Fact>
+    Sub Parcheggio_SelezionaTuttiSconosciutiFuoriRaccoglitore()
+        Dim f = Parcheggio()
+        Dim passi As New List(Of Integer())
+        For Each voce In {f.MnuSelezionaSconosciuti, f.MnuSelezionaFuoriRaccoglitore, f.MnuSelezionaTuttoL, f.MnuDeselezionaTuttoL}
+            voce.PerformClick()
+            passi.Add(Scelte(f.LstLaboratorio))
+        Next
+        Assert.Equal({({_libera, _incollata}), ({_libera, _schedata}), ({_libera, _incollata, _schedata}), ({})}, passi)
+    End Sub
+
+    <Fact>
+    Sub Parcheggio_CopiaPerIncollareNelRaccoglitore()
+        Dim f = Parcheggio()
+        Assert.False(f.BtnCopia.Enabled)
+        SelezionaFoto(f.LstLaboratorio, _schedata, _libera)
+        f.BtnCopia.PerformClick()
+        Assert.Equal({_libera & "|", _schedata & "|" & _scheda}, Dbl.DtFrancobolliTagliati.Rows.Cast(Of DataRow).Select(Function(r) r("IdArchivioBasiFoto").ToString & "|" & r("IdIntestazione").ToString).OrderBy(Function(x) x).ToArray)
+    End Sub
+
+    <Fact>
+    Sub Parcheggio_EliminaDopoLaConferma()
+        Dim f = Parcheggio()
+        SelezionaFoto(f.LstLaboratorio, _libera, _incollata)
+        Dim testi As New List(Of String)
+        For Each r In {DialogResult.No, DialogResult.Yes}
+            Using Dialoghi(Risposta(r, testi))
+                f.BtnEliminaL.PerformClick()
+            End Using
+        Next
+        Assert.StartsWith("Le immagini selezionate saranno eliminate dall'archivio.", testi(0))
+        Assert.Equal(2, testi.Count)
+        Assert.Equal({_schedata.ToString}, f.LstLaboratorio.Items.Cast(Of ListViewItem).Select(Function(i) i.Name))
+        Assert.Equal("1 francobollo", f.LblTotale.Text)
+        Assert.Equal({_libera & "|True", _incollata & "|True", _schedata & "|False"}, Righe("Select ID, Cancellazione from ArchivioBasiFoto order by ID"))
+        Assert.Empty(Righe("Select ID from ArchivioBasiFotoRaccoglitori"))
+        Assert.False(File.Exists(Immagine(300, _libera)) OrElse File.Exists(Immagine(72, _incollata)))
+    End Sub
+
+    <Fact>
+    Sub Parcheggio_ModificaLaFoto()
+        Dim f = Parcheggio()
+        SelezionaFoto(f.LstLaboratorio, _libera)
+        Using Dialoghi(Sub(foto)
+                           CType(foto, FrmFoto).PicAnteprima.BtnRuotaDx.PerformClick()
+                           CType(foto, FrmFoto).BtnSalva.PerformClick()
+                       End Sub)
+            f.BtnModificaL.PerformClick()
+        End Using
+        ' The 300 x 200 photo turned a quarter, in the list and on file.
+        Assert.Equal(New Size(200, 300), CType(f.LstLaboratorio.Items(_libera.ToString).Tag, Image).Size)
+        Using g = Image.FromFile(Immagine(300, _libera))
+            Assert.Equal(New Size(200, 300), g.Size)
+        End Using
+    End Sub
+
+    <Fact>
+    Sub Parcheggio_ApriSchedaELocalizzazione()
+        Dim f = Parcheggio()
+        SelezionaFoto(f.LstLaboratorio, _libera)
+        Assert.False(f.BtnApriScheda.Enabled OrElse f.BtnLocalizzazione.Enabled)
+        Dim viste As New List(Of String)
+        SelezionaFoto(f.LstLaboratorio, _schedata)
+        Using Dialoghi(Sub(s)
+                           viste.Add(String.Join(",", Striscia(CType(s, FrmScheda)).Lst.Items.Cast(Of ListViewItem).Select(Function(i) i.Name)))
+                           s.Close()
+                       End Sub)
+            f.BtnApriScheda.PerformClick()
+        End Using
+        SelezionaFoto(f.LstLaboratorio, _incollata)
+        Using Dialoghi(Sub(l)
+                           viste.Add(String.Join(",", CType(l, FrmFotoLocalizzazione).GrdDati.Rows.Cast(Of TenTec.Windows.iGridLib.iGRow).Select(Function(r) r.Cells("Raccoglitore").Value & " " & r.Cells("Pagina").Value)))
+                           l.Close()
+                       End Sub)
+            f.BtnLocalizzazione.PerformClick()
+        End Using
+        Assert.Equal({_schedata.ToString, "Italia 1"}, viste)
+    End Sub
+
+    <Fact>
+    Sub Parcheggio_XRayStandardEDoppioni()
+        Dim f = Parcheggio()
+        SelezionaFoto(f.LstLaboratorio, _libera, _schedata)
+        Dim aperte As New List(Of String)
+        For Each voce In {f.BtnXrayMisto, f.BtnXrayDoppioni}
+            voce.PerformClick()
+            Dim x = Application.OpenForms.OfType(Of FrmXRayC).Single
+            aperte.Add(x.Text & " " & x.MdiParent.Name & " " & String.Join(",", CType(x.BsSorgenti.DataSource, DataTable).Rows.Cast(Of DataRow).Select(Function(r) r("ID"))))
+            x.Close()
+            x.Dispose()
+        Next
+        Assert.Equal({"XRay - modalità mista FrmMain " & _libera & "," & _schedata, "XRay - modalità doppioni FrmMain " & _libera & "," & _schedata}, aperte)
+    End Sub
+
+    ' Exports the images FrmEsportaImmagini gets into a folder; the names of the files written.
+    Private Function Esporta(clic As Action) As String()
+        Dim cartella = _tmp & "esportate"
+        Directory.CreateDirectory(cartella)
+        Dim testi As New List(Of String)
+        Using Dialoghi(Sub(e)
+                           Dim esp = CType(e, FrmEsportaImmagini)
+                           esp.Fbd.SelectedPath = cartella
+                           Using Dialoghi(Sub(b) b.Controls.OfType(Of Button).First(Function(c) c.Text = "OK").PerformClick(), Chiudi(testi))
+                               GetType(Control).GetMethod("OnClick", Privato).Invoke(esp.LnkCartella, {New MouseEventArgs(MouseButtons.Left, 1, 0, 0, 0)})
+                               esp.BtnEsporta.PerformClick()
+                           End Using
+                           esp.Close()
+                       End Sub)
+            clic()
+        End Using
+        Return testi.Concat(Directory.GetFiles(cartella).Select(Function(x) Path.GetFileName(x)).OrderBy(Function(x) x)).ToArray
+    End Function
+
+    <Fact>
+    Sub Esporta_FrancobolliSeparatiEParcheggiati()
+        Dim libera = Foto(Nothing, False)
+        Dim f = Separato()
+        Seleziona(f.LstImporta, 0, 1)
+        Assert.Equal({"Esportazione completata, sono state esportate n. 2 immagini", "0001.jpg", "0002.jpg"}, Esporta(Sub() f.MnuEsportaImmagini.PerformClick()))
+        Directory.Delete(_tmp & "esportate", True)
+        SelezionaFoto(f.LstLaboratorio, libera)
+        Assert.Equal({"Esportazione completata, sono state esportate n. 1 immagine", "0001.jpg"}, Esporta(Sub() f.MnuEsportaImmaginiDaParcheggio.PerformClick()))
     End Sub
 
 End Class

@@ -21,7 +21,7 @@ Public Class SchedaFotoTests
     End Sub
 
     ''' <summary>Picks the file in the open-file dialog (Mono's own) and opens it.</summary>
-    Private Shared Function ScegliFile(file As String) As Action(Of Form)
+    Friend Shared Function ScegliFile(file As String) As Action(Of Form)
         Return Sub(o)
                    o.Controls.OfType(Of ComboBox).First(Function(c) c.GetType Is GetType(ComboBox) AndAlso c.DropDownStyle = ComboBoxStyle.DropDown).Text = file
                    o.Controls.OfType(Of Button).First(Function(c) c.Text = "Open").PerformClick()
@@ -257,5 +257,31 @@ Public Class SchedaFotoTests
                            s.Close()
                        End Sub)
         Assert.Equal({"XRay - modalità doppioni True", "XRay - modalità mista True"}, aperte)
+    End Sub
+
+    <Fact>
+    Sub AggiungiDalLaboratorio_CollegaLeFotoScelte()
+        Dim id = Scheda()
+        Dim interrogativa = Foto(id, True, dpi:=-1)
+        Dim libera = Foto(Nothing, False)
+        Dim elencate As String() = Nothing
+        ApriScheda(id, Sub(s)
+                           Using Dialoghi(Sub(f)
+                                              Dim lab = CType(f, FrmLaboratorio)
+                                              Attendi()
+                                              For Each i As ListViewItem In lab.LstLaboratorio.Items
+                                                  i.Selected = True
+                                              Next
+                                              Attendi()
+                                              lab.BtnAggiungiScheda.PerformClick()
+                                          End Sub)
+                               Striscia(s).MnuAggiungiDaLaboratorio.PerformClick()
+                           End Using
+                           elencate = Elenco(Striscia(s))
+                           s.Close()
+                       End Sub)
+        Assert.Equal({libera.ToString}, elencate)
+        Assert.Equal({interrogativa & "|" & id & "|True", libera & "|" & id & "|False"}, Righe("Select ID, IdIntestazione, Cancellazione from ArchivioBasiFoto"))
+        Assert.Equal("True", Righe("Select Principale from ArchivioBasiFoto where ID = " & libera).Single())
     End Sub
 End Class
