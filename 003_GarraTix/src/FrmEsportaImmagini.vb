@@ -92,10 +92,12 @@ Public Class FrmEsportaImmagini
     End Sub
 
     Private Sub SaveImg(ByVal Img As Image, ByVal Percorso As String, ByVal CodecInfo As System.Drawing.Imaging.ImageCodecInfo, ByVal EncPar As System.Drawing.Imaging.EncoderParameters)
-        Img.Save(Percorso, CodecInfo, EncPar)
+        Using fs As New IO.FileStream(Percorso, IO.FileMode.Create)
+            Img.Save(fs, CodecInfo, EncPar)
+        End Using
     End Sub
 
-    Private Sub LnkCartella_LinkClicked(ByVal sender As System.Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles LnkCartella.Click, PicCartella.Click
+    Private Sub LnkCartella_LinkClicked(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles LnkCartella.Click, PicCartella.Click
         ' Export is enabled only after a folder is chosen. The label holds the path used for every
         ' file.
         If Fbd.ShowDialog = Windows.Forms.DialogResult.OK Then

@@ -296,7 +296,7 @@ Public Class RptGDIElencoFrancobolli
                 dc.ColumnName = "Quotazione (Euro)"
             End If
 
-            If dc.ColumnName = "Numero" Then
+            If dc.ColumnName = "Catalogo" Then
                 dc.ColumnName = "Numero (" & Catalogo & ")"
             End If
 

@@ -6,9 +6,9 @@ Partial Public Class UcRaccoglitoreVisualizzatore
     Private Sub CalcolaPagineReport()
         Dim Pagine As New List(Of Short)
         If CType(RowRaccoglitore("ReportElencoVisibile"), Boolean) = True Then
-            ' E.g. image height 600 gives floor(576/24) = 24 rows per page, so 50 stamps need 3
-            ' pages.
-            _numeroPagineReportElenco = CType(Math.Ceiling(CDbl(Dbl.ExecuteCmd("SELECT count(ID) from ArchivioBasiFotoRaccoglitori where IdRaccoglitore = " & _idRaccoglitore.ToString, True)) / Math.Floor((Img.Height - 24) / 24)), Integer)
+            ' As the list page lays them out, e.g. image height 600 gives floor(570/24) = 23 rows
+            ' per page, so 50 stamps need 3 pages.
+            _numeroPagineReportElenco = CType(Math.Ceiling(CDbl(Dbl.ExecuteCmd("SELECT count(ID) from ArchivioBasiFotoRaccoglitori where IdRaccoglitore = " & _idRaccoglitore.ToString, True)) / Math.Floor((Img.Height - 30) / 24)), Integer)
         Else
             _numeroPagineReportElenco = 0
         End If

@@ -127,30 +127,30 @@ Partial Public Class UcRaccoglitoreVisualizzatore
             End If
 
             ' -> Sfondi sul lato grandi grafico
-            If System.IO.File.Exists(PercorsoRaccoglitori & "\Grandi\Interno\" & _idRaccoglitore.ToString & "_" & (Bs.Position - 2).ToString & ".jpg") Then
-                Using Sfondo As Image = Image.FromFile(PercorsoRaccoglitori & "\Grandi\Interno\" & _idRaccoglitore.ToString & "_" & (Bs.Position - 2).ToString & ".jpg")
+            If System.IO.File.Exists(PercorsoRaccoglitori & "\Grandi\Interno\" & _idRaccoglitore.ToString & "_" & (paginaNumero - 2).ToString & ".jpg") Then
+                Using Sfondo As Image = Image.FromStream(New System.IO.MemoryStream(System.IO.File.ReadAllBytes(PercorsoRaccoglitori & "\Grandi\Interno\" & _idRaccoglitore.ToString & "_" & (paginaNumero - 2).ToString & ".jpg")))
                     Gr.DrawImage(Sfondo, New Rectangle(0, 0, (Img.Width / 2), Img.Height))
                 End Using
             End If
 
             ' -> Carico immagini per i raccoglitori personalizzati
-            If System.IO.File.Exists(PercorsoRaccoglitori & "\Grandi\Interno\" & _idRaccoglitore.ToString & "_" & (Bs.Position - 2).ToString & ".png") Then
-                Using Sfondo As Image = Image.FromFile(PercorsoRaccoglitori & "\Grandi\Interno\" & _idRaccoglitore.ToString & "_" & (Bs.Position - 2).ToString & ".png")
+            If System.IO.File.Exists(PercorsoRaccoglitori & "\Grandi\Interno\" & _idRaccoglitore.ToString & "_" & (paginaNumero - 2).ToString & ".png") Then
+                Using Sfondo As Image = Image.FromStream(New System.IO.MemoryStream(System.IO.File.ReadAllBytes(PercorsoRaccoglitori & "\Grandi\Interno\" & _idRaccoglitore.ToString & "_" & (paginaNumero - 2).ToString & ".png")))
                     Gr.DrawImage(Sfondo, New Rectangle(0, 0, (Img.Width / 2), Img.Height))
                 End Using
             End If
 
             ' -> Sfondi sul lato piccoli grafico
             If Not paginaNumero >= RowRaccoglitore("Pagine") + 2 OrElse Not paginaNumero - RowRaccoglitore("Pagine") - 2 < _numeroPagineReportElenco OrElse Not RowRaccoglitore("ReportElencoVisibile") Then
-                If System.IO.File.Exists(PercorsoRaccoglitori & "\Grandi\Interno\" & _idRaccoglitore.ToString & "_" & (Bs.Position - 1).ToString & ".jpg") Then
-                    Using Sfondo As Image = Image.FromFile(PercorsoRaccoglitori & "\Grandi\Interno\" & _idRaccoglitore.ToString & "_" & (Bs.Position - 1).ToString & ".jpg")
+                If System.IO.File.Exists(PercorsoRaccoglitori & "\Grandi\Interno\" & _idRaccoglitore.ToString & "_" & (paginaNumero - 1).ToString & ".jpg") Then
+                    Using Sfondo As Image = Image.FromStream(New System.IO.MemoryStream(System.IO.File.ReadAllBytes(PercorsoRaccoglitori & "\Grandi\Interno\" & _idRaccoglitore.ToString & "_" & (paginaNumero - 1).ToString & ".jpg")))
                         Gr.DrawImage(Sfondo, New Rectangle((Img.Width / 2), 0, (Img.Width / 2), Img.Height))
                     End Using
                 End If
 
                 ' -> Carico immagini per i raccoglitori personalizzati
-                If System.IO.File.Exists(PercorsoRaccoglitori & "\Grandi\Interno\" & _idRaccoglitore.ToString & "_" & (Bs.Position - 1).ToString & ".png") Then
-                    Using Sfondo As Image = Image.FromFile(PercorsoRaccoglitori & "\Grandi\Interno\" & _idRaccoglitore.ToString & "_" & (Bs.Position - 1).ToString & ".png")
+                If System.IO.File.Exists(PercorsoRaccoglitori & "\Grandi\Interno\" & _idRaccoglitore.ToString & "_" & (paginaNumero - 1).ToString & ".png") Then
+                    Using Sfondo As Image = Image.FromStream(New System.IO.MemoryStream(System.IO.File.ReadAllBytes(PercorsoRaccoglitori & "\Grandi\Interno\" & _idRaccoglitore.ToString & "_" & (paginaNumero - 1).ToString & ".png")))
                         Gr.DrawImage(Sfondo, New Rectangle((Img.Width / 2), 0, (Img.Width / 2), Img.Height))
                     End Using
                 End If

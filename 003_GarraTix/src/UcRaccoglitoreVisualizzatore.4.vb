@@ -70,6 +70,7 @@ Partial Public Class UcRaccoglitoreVisualizzatore
         If Lst.Visible Then
             _idRaccoglitore = Lst.SelectedItems(0).Name
             RowRaccoglitore = _dtRaccoglitori.Select("ID = " + Lst.SelectedItems(0).Name)(0)
+            CreaImmagine(True)
         End If
         Sfd.FileName = RowRaccoglitore("Raccoglitore") + ".pdf"
         If Sfd.ShowDialog = Windows.Forms.DialogResult.OK Then
@@ -191,7 +192,6 @@ Partial Public Class UcRaccoglitoreVisualizzatore
             MnuSfondoRimuovi.Enabled = IO.File.Exists(PercorsoRaccoglitori + "\Grandi\Interno\" + _idRaccoglitore.ToString + "_" + PaginaCorrente.ToString + ".jpg") Or IO.File.Exists(PercorsoRaccoglitori + "\Grandi\Interno\" + _idRaccoglitore.ToString + "_" + PaginaCorrente.ToString + ".png")
         End If
         MnuModificaImmagine.Enabled = MnuSfondoRimuovi.Enabled
-        MnuCambiaImmagine.Enabled = MnuSfondoRimuovi.Enabled
         MnuCambiaSfondo.Enabled = MnuSfondoApri.Enabled Or MnuSfondoRimuovi.Enabled
 
         MnuApriScheda.Enabled = _Avanzate.Selezionati.Count = 1 AndAlso Not _dtRaccoglitoriPagine.Select("IdArchivioBasiFotoRaccoglitore = " + _Avanzate.Selezionati(0).IdArchivioBasiFotoRaccoglitore.ToString)(0).IsNull("IdIntestazione")

@@ -50,7 +50,7 @@ Partial Public Class UcRaccoglitoreVisualizzatore
             IdSelezionati = "(" & Strings.Left(IdSelezionati, IdSelezionati.Length - 1) & ")"
             Dbl.ExecuteCmd("Update ArchivioBasiFotoRaccoglitori set Titolo = " & Dbl.FixSql(F.Risp) & " where ID in " & IdSelezionati)
             ConservaSelezione()
-            DisegnaPagina(Bs.Position)
+            DisegnaPagina(Bs.Position, , True)
             RipristinaSelezionatiOld()
         End If
     End Sub
@@ -86,7 +86,7 @@ Partial Public Class UcRaccoglitoreVisualizzatore
                     Img.Save(MS, Imaging.ImageFormat.Jpeg)
                     Me.RowRaccoglitore("Copertina") = MS.ToArray
                     EventiGestione.SalvaFoto(-1, PercorsoRaccoglitori, MS.ToArray, _idRaccoglitore, False, True, False)
-                    Me.DisegnaPagina(0, , , True)
+                    Me.DisegnaPagina(0, , True, True)
 
                     EventiGestione.RaccoglitoreSalvataggio(_idRaccoglitore, False)
                 Else
@@ -105,7 +105,7 @@ Partial Public Class UcRaccoglitoreVisualizzatore
                         If File.Exists(PercorsoRaccoglitori & "\Grandi\Interno\" & _idRaccoglitore.ToString & "_" & PaginaCorrente.ToString & ".png") Then File.Delete(PercorsoRaccoglitori & "\Grandi\Interno\" & _idRaccoglitore.ToString & "_" & PaginaCorrente.ToString & ".png")
 
                         File.Copy(Ofd.FileName, PercorsoRaccoglitori & "\Grandi\Interno\" & _idRaccoglitore.ToString & "_" & PaginaCorrente.ToString & Estensione, True)
-                        DisegnaPagina(Bs.Position)
+                        DisegnaPagina(Bs.Position, , True)
                     End If
 
                 End If
@@ -143,7 +143,7 @@ Partial Public Class UcRaccoglitoreVisualizzatore
         Catch ex As Exception
 
         End Try
-        DisegnaPagina(Bs.Position)
+        DisegnaPagina(Bs.Position, , True)
     End Sub
     Private Sub Xray(ByVal Doppioni As Boolean)
         Dim xray As DataTable = Dbl.GetArchivioBasiFotoByID(0)
@@ -222,7 +222,7 @@ Partial Public Class UcRaccoglitoreVisualizzatore
             Next
             AltezzaRigaCorrente = 0
         Next
-        DisegnaPagina(Bs.Position, , , True)
+        DisegnaPagina(Bs.Position, , True, True)
         Me.Enabled = True
 
     End Sub
@@ -300,7 +300,7 @@ Partial Public Class UcRaccoglitoreVisualizzatore
         Next
 
         If FlagDisegnaPagina Then
-            DisegnaPagina(Bs.Position, , , True)
+            DisegnaPagina(Bs.Position, , True, True)
         End If
         Me.Enabled = True
     End Sub

@@ -210,7 +210,7 @@ Partial Public Class UcRaccoglitoreVisualizzatore
         Dim lista As New List(Of Image)
         For Each rec As record In _Avanzate.Selezionati
             ' Export always reads the 300 images, whatever quality is shown.
-            lista.Add(Image.FromFile(PercorsoImmagini300 & rec.IdArchivioBasiFoto.ToString & ".jpg"))
+            lista.Add(Image.FromStream(New IO.MemoryStream(IO.File.ReadAllBytes(PercorsoImmagini300 & rec.IdArchivioBasiFoto.ToString & ".jpg"))))
         Next
         Dim F As New FrmEsportaImmagini(lista)
         F.ShowDialog()
@@ -222,7 +222,7 @@ Partial Public Class UcRaccoglitoreVisualizzatore
         ' Ordered by page, then OffX and OffY, so the images come out in album order.
         dt = Dbl.ExecuteDa("Select IdArchivioBasiFoto from ArchivioBasiFotoRaccoglitori where IdRaccoglitore = " & _idRaccoglitore.ToString & " order by Pagina, OffX, OffY")
         For Each r As DataRow In dt.Rows
-            lista.Add(Image.FromFile(PercorsoImmagini300 & r("IdArchivioBasiFoto").ToString & ".jpg"))
+            lista.Add(Image.FromStream(New IO.MemoryStream(IO.File.ReadAllBytes(PercorsoImmagini300 & r("IdArchivioBasiFoto").ToString & ".jpg"))))
         Next
         Dim F As New FrmEsportaImmagini(lista)
         F.ShowDialog()

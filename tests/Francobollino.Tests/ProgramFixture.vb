@@ -3,12 +3,12 @@
 Public Module DatabaseDiProva
     ''' <summary>
     ''' A new data folder as the setup installs it: DB\Francobollino.mdb made from the shipped
-    ''' script by sqlite3, and empty Immagini\72, Immagini\300 and Raccoglitori folders. Returns
+    ''' script by sqlite3, and empty Immagini\72, Immagini\300 and Raccoglitori\Grandi\Interno folders. Returns
     ''' the folder with a trailing separator, ready for PercorsoBase.
     ''' </summary>
     Public Function NuovaCartellaDati() As String
         Dim cartella As String = Path.Combine(Path.GetTempPath(), "Francobollino" & Guid.NewGuid().ToString("N")) & "/"
-        For Each d As String In {"DB", "Immagini/72", "Immagini/300", "Raccoglitori"}
+        For Each d As String In {"DB", "Immagini/72", "Immagini/300", "Raccoglitori/Grandi/Interno"}
             Directory.CreateDirectory(cartella & d)
         Next
         Dim script As String = Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "Francobollino.sql")
