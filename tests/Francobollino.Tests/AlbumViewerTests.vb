@@ -10,6 +10,7 @@ Public Class AlbumViewerTests
     Private ReadOnly _album As Integer
     Private ReadOnly _foto As New List(Of Integer)
     Private ReadOnly _posa As New List(Of Integer)
+    Private ReadOnly _finestre As New List(Of Form)
 
     Public Sub New()
         Programma.Avvia()
@@ -34,6 +35,10 @@ Public Class AlbumViewerTests
         Attendi(200)
         For Each f In Application.OpenForms.Cast(Of Form).Where(Function(x) TypeOf x IsNot FrmMain).ToList
             f.Close()
+        Next
+        ' Windows left to the finalizer take Mono down (a tool strip's text box measured after its font).
+        For Each f In _finestre
+            f.Dispose()
         Next
     End Sub
 
@@ -65,11 +70,13 @@ Public Class AlbumViewerTests
     End Function
 
     ''' <summary>The album list from FrmMain's menu.</summary>
-    Private Shared Function Elenco() As UcRaccoglitoreVisualizzatore
+    Private Function Elenco() As UcRaccoglitoreVisualizzatore
         Dim main As FrmMain = GarraTix.My.MyProject.Forms.FrmMain
         main.Show()
         main.MnuRaccoglitoriElenco.PerformClick()
-        Return Application.OpenForms.OfType(Of FrmRaccoglitoriElenco).First.UcRV
+        Dim f = Application.OpenForms.OfType(Of FrmRaccoglitoriElenco).First
+        _finestre.Add(f)
+        Return f.UcRV
     End Function
 
     ''' <summary>The album open in its tab of the list, as a double click opens it.</summary>
@@ -437,6 +444,7 @@ Public Class AlbumViewerTests
         Dim foto As String = Nothing
         Using Dialoghi(Sub(f)
                            foto = f.GetType.Name
+                           _finestre.Add(f)
                            f.Close()
                        End Sub)
             Menu(uc, uc.BtnModifica)
@@ -472,6 +480,7 @@ Public Class AlbumViewerTests
         Dim sorgenti As Integer
         Using Dialoghi(Sub(f)
                            sorgenti = CType(f, FrmXRayC).BsSorgenti.Count
+                           _finestre.Add(f)
                            f.Close()
                        End Sub)
             Menu(uc, uc.MnuXrayMisto)

@@ -216,7 +216,7 @@ Public Class DatabaseDbLayerTests
         Dbl.ArchivioBasiFotoRaccoglitoriINS(NuovaFoto(DBNull.Value, False), 5, 2, "Usato", "False", "", 0, 0)
 
         Dim righe() As String = GarraTix.RptGDIElencoFrancobolli.EsportaElencoCSV("Album", 5, 1000, 1000, "").Split({vbCrLf}, StringSplitOptions.RemoveEmptyEntries)
-        Assert.Equal({"Pagina;Raccoglitore;Posizione;Valore;Valuta;Titolo;StatoUso;Posseduto Globale;Posseduto Locale;Quotazione (Euro);Anno;Catalogo",
+        Assert.Equal({"Pagina;Raccoglitore;Posizione;Valore;Valuta;Titolo;StatoUso;Posseduto Globale;Posseduto Locale;Quotazione (Euro);Anno;Numero (Unificato)",
                       "0;Album;0;2,75;;Aquila;Usato;Sì;Sì;4,25;1960;123",
                       "1;Album;1;2,75;;Aquila;Nuovo linguellato;No;No;9,00;1960;123",
                       "2;Album;2;;;Sconosciuto;Usato;No;No;;;"}, righe)
