@@ -11,6 +11,8 @@ Public Class AlbumViewerTests
     Private ReadOnly _foto As New List(Of Integer)
     Private ReadOnly _posa As New List(Of Integer)
     Private ReadOnly _finestre As New List(Of Form)
+    ' The windows open before the test (FrmInizio before the start: closing it ends the process) stay open.
+    Private ReadOnly _aperte As List(Of Form) = Application.OpenForms.Cast(Of Form).ToList
 
     Public Sub New()
         Programma.Avvia()
@@ -33,7 +35,7 @@ Public Class AlbumViewerTests
     Public Sub Dispose() Implements IDisposable.Dispose
         ' The hover timer's last look runs before the window closes.
         Attendi(200)
-        For Each f In Application.OpenForms.Cast(Of Form).Where(Function(x) TypeOf x IsNot FrmMain).ToList
+        For Each f In Application.OpenForms.Cast(Of Form).Except(_aperte).Where(Function(x) TypeOf x IsNot FrmMain).ToList
             f.Close()
         Next
         ' Windows left to the finalizer take Mono down (a tool strip's text box measured after its font).

@@ -41,7 +41,9 @@ Public Class MainWindowTests
 
         Assert.StartsWith("Chiave di licenza non valida!", f.LnkLicenza.Text)
         Assert.Equal("", GarraTix.Mod1.Ak)
-        f.Hide()
+        ' Closed before the start, it would end the test run with End.
+        GetType(Form).GetEvent("FormClosing").RemoveEventHandler(f, [Delegate].CreateDelegate(GetType(FormClosingEventHandler), f, "FrmInizio_FormClosing"))
+        f.Close()
     End Sub
 
     <Fact>
