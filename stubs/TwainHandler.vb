@@ -7,7 +7,10 @@ Namespace Utilità.Scanner
     Public Class TwainHandler
         Public Shared Function ScanImages(ByVal Dir As String, ByVal Ext As String) As Collection
             Dim scansioni As New Collection
-            Dim cartella As String = System.Configuration.ConfigurationManager.AppSettings("CartellaScanner")
+            ' From the .config file itself: once a web-service proxy is made, Mono's AppSettings answers
+            ' from an empty web configuration.
+            Dim voce = System.Configuration.ConfigurationManager.OpenExeConfiguration(System.Configuration.ConfigurationUserLevel.None).AppSettings.Settings("CartellaScanner")
+            Dim cartella As String = If(voce Is Nothing, Nothing, voce.Value)
             If String.IsNullOrEmpty(cartella) OrElse Not IO.Directory.Exists(cartella) Then Return scansioni
             If Dir = "" Then Dir = IO.Path.GetTempPath
             Dim fogli As String() = IO.Directory.GetFiles(cartella, "*." & Ext)

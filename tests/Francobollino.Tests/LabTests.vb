@@ -163,7 +163,7 @@ Public Class LabTests
     <Fact>
     Sub Scansiona_FoglioDalloScanner()
         ' The scanner's folder (the setting CartellaScanner) is not there: nothing scanned.
-        Dim scanner = Path.GetFullPath(Configuration.ConfigurationManager.AppSettings("CartellaScanner"))
+        Dim scanner = Path.GetFullPath("Scanner") ' the setting, in app.config
         Dim f = Apri()
         Dim testi As New List(Of String)
         Using Dialoghi(Chiudi(testi))
