@@ -119,6 +119,12 @@ Public Class LabTests
         Next
         Assert.True(f.BtnParcheggia.Enabled)
         Assert.False(f.BtnModifica.Enabled)
+        ' Over "Parcheggia" the arrow shows on the import list's right, and goes when the mouse leaves.
+        f.BtnParcheggia.GetType.GetMethod("OnMouseEnter", Privato).Invoke(f.BtnParcheggia, {EventArgs.Empty})
+        Assert.True(f.PnlFreccia.Visible)
+        Assert.Equal(f.LstImporta.Width - 70, f.PnlFreccia.Left)
+        f.BtnParcheggia.GetType.GetMethod("OnMouseLeave", Privato).Invoke(f.BtnParcheggia, {EventArgs.Empty})
+        Assert.False(f.PnlFreccia.Visible)
     End Sub
 
     <Fact>
