@@ -228,13 +228,13 @@ Module Mod1
 
                 'GestisciPalette
                 If ExecuteCmd("Select count(*) from ArchivioBasiPalette where IdArchivioBasiFoto = " & IdAggiornato.ToString, True) = 11 Then
-                    For Each DRow As DataRow In GetPaletteJpg(Image.FromStream(File.OpenRead(PercorsoImmagini300 & IdAggiornato.ToString & ".jpg")))
+                    For Each DRow As DataRow In GetPaletteJpg(Image.FromStream(New IO.MemoryStream(IO.File.ReadAllBytes(PercorsoImmagini300 & IdAggiornato.ToString & ".jpg"))))
                         ExecuteCmd("Update ArchivioBasiPalette Set Valore = " & Replace(DRow("Valore").ToString, ",", ".") & ", UltimaModifica = now() where IdArchivioBasiFoto = " & IdAggiornato.ToString & " and X = " _
                                    & DRow("X").ToString, False)
                     Next
 
                 Else
-                    For Each DRow As DataRow In GetPaletteJpg(Image.FromStream(File.OpenRead(PercorsoImmagini300 & IdAggiornato.ToString & ".jpg")))
+                    For Each DRow As DataRow In GetPaletteJpg(Image.FromStream(New IO.MemoryStream(IO.File.ReadAllBytes(PercorsoImmagini300 & IdAggiornato.ToString & ".jpg"))))
                         ExecuteCmd("Insert into ArchivioBasiPalette (IdArchivioBasiFoto,X,Valore) values (" & IdAggiornato.ToString & "," & DRow("X").ToString & "," & Replace(DRow("Valore").ToString, ",", ".") & ")", False)
                     Next
                 End If

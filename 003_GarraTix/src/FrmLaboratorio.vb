@@ -1184,8 +1184,7 @@ Public Class FrmLaboratorio
         For Each Id As Integer In _selezionatiL
             ' Only photos whose 300 dpi file exists are exported. Missing ones are skipped without
             ' a message.
-            ' GDI+ takes the path as it is: under Mono a "\" would not be read as a folder.
-            If File.Exists(PercorsoImmagini300 & Id.ToString & ".jpg") Then ImagesForExport.Add(Image.FromFile((PercorsoImmagini300 & Id.ToString & ".jpg").Replace("\", Path.DirectorySeparatorChar)))
+            If File.Exists(PercorsoImmagini300 & Id.ToString & ".jpg") Then ImagesForExport.Add(Image.FromStream(New IO.MemoryStream(IO.File.ReadAllBytes(PercorsoImmagini300 & Id.ToString & ".jpg"))))
         Next
 
         Dim FormEsp As New FrmEsportaImmagini(ImagesForExport)
