@@ -163,6 +163,16 @@ Public Class QuizTests
     End Sub
 
     <Fact>
+    Public Sub DopoUnaSerieVintaIlClicAlCentroDiOgniFrancobolloLoRaggiunge()
+        Dim q = Gioca(0)
+        Ordina(q, True)
+        Clic(q.PicNext)
+        Mostrata(q)
+        ' The trophy of the series won stays beside the stamps, not over them.
+        Assert.Equal(Pics(q), Pics(q).Select(Function(p) q.GetChildAtPoint(New Point(p.Left + p.Width \ 2, p.Top + p.Height \ 2), GetChildAtPointSkip.Invisible)))
+    End Sub
+
+    <Fact>
     Public Sub LaTastieraSceglieEOrdinaIFrancobolli()
         Dim q = Gioca(0)
         Evento(q, "OnPreviewKeyDown", New PreviewKeyDownEventArgs(Keys.Right))

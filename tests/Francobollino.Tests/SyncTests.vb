@@ -144,6 +144,39 @@ Public Class SyncTests
     End Sub
 
     <Fact>
+    Public Sub LeCaselleDellAlberoMostranoCosaESpuntato()
+        Utente("CK-UNIFICATO", "Unificato")
+        Dim ids As Long() = {Condividi("Spagna", "Regno", False), Condividi("Portogallo", "Repubblica", False)}
+        WebServiceTests.Collega("CK-CASELLE")
+        Programma.Avvia("Carla")
+        Dim main As New GarraTix.FrmMain
+        main.Show()
+        Dim immagini As Integer = 0
+
+        Try
+            Sincronizza(main, Sub(s)
+                                  Dim tv As TreeView = s.Pnl.Controls.OfType(Of GarraTix.TriStateTreeView).First
+                                  Spunta(s, tv.Nodes(0).Nodes(0).Text)
+                                  Dim casella = Function(n As TreeNode)
+                                                    Dim b As Bitmap = tv.StateImageList.Images(n.StateImageIndex)
+                                                    Return String.Join(",", Enumerable.Range(0, 256).Select(Function(i) b.GetPixel(i Mod 16, i \ 16).ToArgb))
+                                                End Function
+                                  ' An unticked area, the ticked one and "Tutto", partly ticked: three different boxes.
+                                  immagini = {tv.Nodes(0).Nodes(1), tv.Nodes(0).Nodes(0), tv.Nodes(0)}.Select(casella).Distinct.Count
+                              End Sub)
+        Finally
+            main.Hide()
+            ' Withdrawn again, so that no other test's tree offers them.
+            Utente("CK-UNIFICATO", "Unificato")
+            For Each id As Long In ids
+                GarraTix.Mod1.WS.P009(GarraTix.Mod1.PwdWs, GarraTix.Mod1.Ck, "<RD tp=""0"" Cancellazione=""1""><IdIntestazioneWeb>" & id & "</IdIntestazioneWeb></RD>" & vbCrLf)
+            Next
+        End Try
+
+        Assert.Equal(3, immagini)
+    End Sub
+
+    <Fact>
     Public Sub LaClassificaTop100MostraGliUtentiCheCondividono()
         Utente("CK-TOP100", "Timbrofilo")
         Condividi("Austria", "Impero", False)
