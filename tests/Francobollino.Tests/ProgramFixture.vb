@@ -49,12 +49,40 @@ Public Module Programma
         AddHandler t.Tick, Sub()
                                Dim f = Application.OpenForms.Cast(Of Form).LastOrDefault(Function(x) x.Modal AndAlso x.Visible AndAlso Not visti.Contains(x))
                                If f Is Nothing OrElse coda.Count = 0 Then Exit Sub
+                               ' A file dialog waits until it has listed its folder (see Miniature).
+                               Dim blocco = Miniature(f)
+                               If blocco Is Nothing Then Exit Sub
                                visti.Add(f)
+                               Dim azione = coda.Dequeue()
                                ' Later, so that a window the action opens in turn is met by the next tick.
-                               f.BeginInvoke(coda.Dequeue(), f)
+                               f.BeginInvoke(Sub()
+                                                 ' Free once the thumbnail thread is not handing one over, which these events let it do.
+                                                 Do Until Threading.Monitor.TryEnter(blocco)
+                                                     Application.DoEvents()
+                                                 Loop
+                                                 Try
+                                                     azione(f)
+                                                 Finally
+                                                     Threading.Monitor.Exit(blocco)
+                                                 End Try
+                                             End Sub)
                            End Sub
         t.Start()
         Return t
+    End Function
+
+    ''' <summary>
+    ''' The lock an answer to a window holds. Mono's file dialog lists its folder on a thread, then makes the
+    ''' thumbnails of the pictures listed on another, which hands each to the window (Invoke) holding a lock
+    ''' that closing the dialog takes (ThumbnailCreator.Stop): closed meanwhile, the two wait for each other
+    ''' for ever. For a file dialog it is that lock, once the folder is listed (Nothing till then).
+    ''' </summary>
+    Private Function Miniature(f As Form) As Object
+        Const privato = Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance
+        Dim vista = f.Controls.OfType(Of ListView).FirstOrDefault(Function(c) c.GetType.Name = "MWFFileView")
+        If vista Is Nothing Then Return New Object
+        Dim creatore = vista.GetType.GetField("thumbCreator", privato).GetValue(vista)
+        Return creatore?.GetType.GetField("lockobject", privato).GetValue(creatore)
     End Function
 
     ''' <summary>The text of a MessageBox window (Mono's MessageBoxForm keeps it in msgbox_text).</summary>
