@@ -9,16 +9,17 @@ Public Class LabTests
 
     Private Const Privato = Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance
     Private ReadOnly _tmp As String = Path.Combine(Path.GetTempPath, "Francobollino-lab-" & Guid.NewGuid.ToString("N")) & "/"
-    ' The files opened lie in the temp folder itself: Mono's file dialog starts in the last folder it
-    ' saw, and would hang in a deleted one.
-    Private ReadOnly _foglio As String = Path.GetTempPath & "foglio-" & Guid.NewGuid.ToString("N") & ".jpg"
-    Private ReadOnly _falso As String = _foglio.Replace("foglio-", "falso-")
+    ' The files opened lie in the test's data folder, so that a file dialog lists only them. That folder
+    ' stays: Mono's file dialog, back on a deleted folder, opens on a Desktop its Open button finds missing.
+    Private ReadOnly _foglio, _falso As String
     Private ReadOnly _francobolli As Rectangle() = {New Rectangle(80, 90, 160, 200), New Rectangle(360, 120, 200, 160), New Rectangle(650, 300, 150, 190)}
     Private ReadOnly _colori As Color() = {Color.Red, Color.Blue, Color.DarkGreen}
     Private F As FrmLaboratorio
 
     Public Sub New()
         Programma.Avvia()
+        _foglio = PercorsoBase & "foglio.jpg"
+        _falso = PercorsoBase & "falso.jpg"
         Directory.CreateDirectory(_tmp)
         Using bmp As New Bitmap(900, 600)
             Using g = Graphics.FromImage(bmp)
@@ -34,8 +35,6 @@ Public Class LabTests
     Public Sub Dispose() Implements IDisposable.Dispose
         If F IsNot Nothing AndAlso Not F.IsDisposed Then F.Close()
         Directory.Delete(_tmp, True)
-        File.Delete(_foglio)
-        File.Delete(_falso)
     End Sub
 
     Private Function Apri() As FrmLaboratorio

@@ -42,9 +42,9 @@ Public Module SchedaProva
         Return id
     End Function
 
-    ''' <summary>A 300x200 picture file: a red band on white.</summary>
+    ''' <summary>A 300x200 picture file, in the test's data folder (a file dialog lists the folder of the last file picked): a red band on white.</summary>
     Public Function Jpeg(Optional formato As Imaging.ImageFormat = Nothing) As String
-        Dim nome = Path.GetTempFileName()
+        Dim nome = Mod1.PercorsoBase & Guid.NewGuid.ToString("N") & ".tmp"
         Using b As New Bitmap(300, 200), g = Graphics.FromImage(b)
             g.Clear(Color.White)
             g.FillRectangle(Brushes.Red, 50, 50, 200, 100)
