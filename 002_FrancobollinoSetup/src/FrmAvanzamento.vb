@@ -22,9 +22,8 @@ Public Class FrmAvanzamento
             Me.PnlImg.BackColor = Color.LightGreen
             '---MODIFICA DATABASE IN BASE ALLE SP
             If System.IO.Directory.Exists(PercorsoSetup & "Data\SP\") Then
-                ' GetFiles returns files in no guaranteed order, so scripts may not run
-                ' alphabetically.
-                For Each vDir In System.IO.Directory.GetFiles(PercorsoSetup & "Data\SP\", "*.spf")
+                ' GetFiles returns files in no guaranteed order: the packs are applied in name order.
+                For Each vDir In System.IO.Directory.GetFiles(PercorsoSetup & "Data\SP\", "*.spf").OrderBy(Function(f) f)
                     ApplicaSP(Me.Pb1, Me.LblInfo, vDir)
                 Next
             End If

@@ -159,4 +159,18 @@ Public Class InstallerTests
         Avvia("PnlAggiornamento", DialogResult.No, DialogResult.No)
         Assert.Equal(prima, conteggi())
     End Sub
+
+    <Fact>
+    Sub Aggiornamento_IServicePackInOrdineDiNome()
+        FileIO.FileSystem.CopyDirectory(Path.Combine(_setup, "Data", "Francobollino"), _dati)
+        Directory.CreateDirectory(Path.Combine(_setup, "Data", "SP"))
+        ' Each pack updates the same card: the last one by name must win.
+        For n = 101 To 109
+            File.WriteAllLines(Path.Combine(_setup, "Data", "SP", "SP" & n & ".spf"), {
+                "<SP ID=""" & n & """ Nome=""SP " & n & """ COUNT=""1"">",
+                "<R Tabella=""Intestazioni"" ID=""1001"" Titolo=""SP " & n & """ Utente=""Unificato""/>"})
+        Next
+        Avvia("PnlAggiornamento", DialogResult.No, DialogResult.No)
+        Assert.Equal(1L, Conta("select count(*) from Intestazioni where IdIntestazioneWeb = 1001 and Titolo = 'SP 109'"))
+    End Sub
 End Class
