@@ -547,9 +547,9 @@ Public Class FrmRaccoglitore
             End If
         End If
 
-        ' The row itself is excluded by ID. Names need to be unique only among records of the same
-        ' kind, albums or templates.
-        If Mod1.Dbl.ExecuteCmd("SELECT COUNT(*) FROM Raccoglitori where ID <> " & Row("ID").ToString & " AND Raccoglitore = " & Mod1.Dbl.FixSql(TxtTitolo.Text, False, False) & " and IsModello = " & IIf(_isModello, "-1", "0"), True) > 0 Then
+        ' The row itself is excluded by ID (a new one has none: 0). Names need to be unique only
+        ' among records of the same kind, albums or templates.
+        If Mod1.Dbl.ExecuteCmd("SELECT COUNT(*) FROM Raccoglitori where ID <> " & If(Row.IsNull("ID"), 0, Row("ID")).ToString & " AND Raccoglitore = " & Mod1.Dbl.FixSql(TxtTitolo.Text, False, False) & " and IsModello = " & IIf(_isModello, "-1", "0"), True) > 0 Then
             MessageBox.Show("Esiste già un " & IIf(_isModello, "modello", "raccoglitore") & " con lo stesso " & LblTitolo.Tag & ", il salvataggio è stato annullato!", "Avviso", MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
             Err1.SetError(TxtTitolo, "Esiste già un " & IIf(_isModello, "modello", "raccoglitore") & " con lo stesso " & LblTitolo.Tag & ", è necessario cambiare il " & LblTitolo.Tag & ".")
             Exit Sub

@@ -153,6 +153,19 @@ Public Class AlbumTests
                        End Sub)
             main.MnuRaccoglitoreNuovo.PerformClick()
         End Using
+        ' A second new album of the same name is refused.
+        Dim testi As New List(Of String)
+        Using Dialoghi(Sub(f)
+                           Dim r = DirectCast(f, FrmRaccoglitore)
+                           r.TxtTitolo.Text = "Europa"
+                           Using Dialoghi(Risposta(DialogResult.OK, testi))
+                               r.BtnSalva.PerformClick()
+                           End Using
+                           r.Close()
+                       End Sub)
+            main.MnuRaccoglitoreNuovo.PerformClick()
+        End Using
+        Assert.StartsWith("Esiste già un raccoglitore con lo stesso", testi.Single)
         Dim dt = Dbl.ExecuteDa("Select * from Raccoglitori where IsModello = 0")
         Assert.Equal(1, dt.Rows.Count)
         Dim r0 = dt.Rows(0)
