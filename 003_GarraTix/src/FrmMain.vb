@@ -190,6 +190,8 @@ Partial Public Class FrmMain
         ' of FrmInizio.
         FrmInizio.Text = "Informazioni su..."
         FrmInizio.Height = 235
+        ' Mono's ShowDialog disables every open form, this one too (hidden since the start): enabled again once shown.
+        BeginInvoke(New MethodInvoker(Sub() FrmInizio.Enabled = True))
         FrmInizio.ShowDialog()
     End Sub
 

@@ -129,11 +129,16 @@ Public Class MainWindowTests
     <Fact>
     Public Sub InformazioniSuRiapreLaFinestraDAvvio()
         Avvia()
+        ' Shown first, as the program's start shows it.
+        GarraTix.My.MyProject.Forms.FrmInizio.Show()
         Dim main As GarraTix.FrmMain = AvviaFinoAFrmMain()
         Dim aperta As Form = Nothing
+        Dim abilitata As Boolean
 
         Using Dialoghi(Sub(d As Form)
                            aperta = d
+                           abilitata = d.Enabled
+                           d.Enabled = True ' disabled, it would not close
                            d.Close()
                        End Sub)
             main.MnuInformazioniSu.PerformClick()
@@ -141,6 +146,7 @@ Public Class MainWindowTests
 
         Assert.Same(GarraTix.My.MyProject.Forms.FrmInizio, aperta)
         Assert.Equal("Informazioni su...", aperta.Text)
+        Assert.True(abilitata)
         ' Closed after the start, it is only hidden (before the start it would end the program).
         Assert.False(aperta.Visible)
         main.Hide()

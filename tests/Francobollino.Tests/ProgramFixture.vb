@@ -43,8 +43,8 @@ Public Module Programma
     ''' </summary>
     Public Function Dialoghi(ParamArray azioni() As Action(Of Form)) As Timer
         Dim coda As New Queue(Of Action(Of Form))(azioni)
-        ' Windows already open (the one whose job opens these) are not among them.
-        Dim visti As New HashSet(Of Form)(Application.OpenForms.Cast(Of Form))
+        ' Windows already shown (the one whose job opens these) are not among them; a hidden one may come back as a dialog.
+        Dim visti As New HashSet(Of Form)(Application.OpenForms.Cast(Of Form).Where(Function(x) x.Visible))
         Dim t As New Timer With {.Interval = 50}
         AddHandler t.Tick, Sub()
                                Dim f = Application.OpenForms.Cast(Of Form).LastOrDefault(Function(x) x.Modal AndAlso x.Visible AndAlso Not visti.Contains(x))
