@@ -142,7 +142,8 @@ Partial Public Class UcRaccoglitoreVisualizzatore
             Pdf.Close()
             Frm.Close()
             FrmMain.Enabled = True
-            Process.Start(Sfd.FileName)
+            ' Mono opens no document itself (Access denied): off Windows the desktop's opener xdg-open does.
+            If Environment.OSVersion.Platform = PlatformID.Unix Then Process.Start("xdg-open", """" & Sfd.FileName & """") Else Process.Start(Sfd.FileName)
             DisegnaPagina(0, Nothing, True, True)
         End If
 
@@ -159,7 +160,8 @@ Partial Public Class UcRaccoglitoreVisualizzatore
             Try
                 ' Encoding.Default writes in the system ANSI code page, not UTF-8.
                 IO.File.WriteAllText(Sfd.FileName, RptGDIElencoFrancobolli.EsportaElencoCSV(RowRaccoglitore("Raccoglitore"), _idRaccoglitore, Base / 2, Altezza, getOrdinamentoReport()), System.Text.Encoding.Default)
-                Process.Start(Sfd.FileName)
+                ' As for the PDF above.
+                If Environment.OSVersion.Platform = PlatformID.Unix Then Process.Start("xdg-open", """" & Sfd.FileName & """") Else Process.Start(Sfd.FileName)
             Catch ex As Exception
                 MessageBox.Show(ex.Message)
             End Try

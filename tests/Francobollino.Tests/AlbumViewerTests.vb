@@ -586,11 +586,8 @@ Public Class AlbumViewerTests
         Dim uc = Elenco()
         uc.Lst.Items(_album.ToString).Selected = True
         Using Dialoghi(Scegli(uc.Sfd, pdf))
-            ' The catalogue is written, then opened through the shell, which Mono 6.8 does not do.
-            Try
-                uc.BtnEsportaPDF.PerformClick()
-            Catch ex As ComponentModel.Win32Exception
-            End Try
+            ' The catalogue is written, then opened with the desktop's program (xdg-open).
+            uc.BtnEsportaPDF.PerformClick()
         End Using
         ' A page a half spread, the cover's left half left out: the cover, pages 0 to 10, the list.
         Dim png = Path.Combine(PercorsoBase, "pagina%d.png")
@@ -614,6 +611,8 @@ Public Class AlbumViewerTests
             uc.BtnEsportaCSV.PerformClick()
             Attendi(300)
         End Using
+        ' Opened with the desktop's program, with no error to show.
+        Assert.Empty(testi)
         Dim righe = File.ReadAllLines(csv, Text.Encoding.Default)
         Assert.Equal("Pagina;Raccoglitore;Posizione;Valore;Valuta;Titolo;StatoUso;Posseduto Globale;Posseduto Locale;Quotazione (Euro);Anno;Numero (Unificato)", righe(0))
         Assert.Equal({"1;Regno;1;5;c;Aquila;Usato;Sì;Sì;;1901;101", "1;Regno;1;5;c;Leone;Nuovo linguellato;Sì;Sì;;1910;110",
