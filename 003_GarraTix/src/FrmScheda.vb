@@ -167,6 +167,8 @@ Public Class FrmScheda
 
             ElseIf TypeOf (ctrl) Is LinkLabel Then
                 CType(ctrl, Label).TabStop = False
+                ' Mono draws a right-aligned LinkLabel's text past its right edge, unseen and unclickable.
+                If Type.GetType("Mono.Runtime") IsNot Nothing Then CType(ctrl, Label).TextAlign = ContentAlignment.MiddleLeft
 
             End If
         Next
@@ -668,6 +670,12 @@ Public Class FrmScheda
         CmbCategoria.SelectedValue = _rowScheda("Categoria")
         CmbSottocategoria.SelectedValue = _rowScheda("SottoCategoria")
         CmbTipologie.SelectedValue = _rowScheda("Tipologia")
+        ' Mono leaves a combo whose list was reset showing its first item with none selected, which
+        ' DBNull above doesn't change: an empty value empties the text.
+        For Each cmb As ComboBox In {CmbSerie, CmbValuta, CmbColore, CmbNazione, CmbPeriodi, CmbPeriodiDettagli, CmbStampatoDa, CmbTipoStampa,
+                                     CmbDisegnatore, CmbDentellatura, CmbDentellaturaTipo, CmbFiligrana, CmbCategoria, CmbSottocategoria, CmbTipologie}
+            If _rowScheda.IsNull(cmb.Tag.Split("#")(0)) Then cmb.Text = ""
+        Next
 
         '*** Le note non si aggiornano perchè sicuramente ha inserito una nuova Nazione e quindi non possono esserci note
         '*** non possono essere stati modificati i periodi dettagli perchè sono dipendenti dalla combo periodi e nazione.

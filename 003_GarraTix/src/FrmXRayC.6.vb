@@ -199,6 +199,10 @@ Partial Public Class FrmXRayC
         CmbDentellatura.SelectedValue = DBNull.Value
         CmbFiligrana.SelectedValue = DBNull.Value
         CmbUtente.SelectedValue = DBNull.Value
+        ' Under Mono the two period combos, whose lists stay, go to their first item when cleared
+        ' from a later one: their text is emptied too.
+        CmbPeriodo.Text = ""
+        CmbPeriodoDettaglio.Text = ""
     End Sub
     Public Sub BtnCerca_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles BtnCerca.Click
         PnlFiltro.Enabled = False

@@ -298,6 +298,12 @@ Public Class ArchiveTests
         Assert.False(f.ChkRaccoglitori.Checked Or f.GrdRaccoglitori.Enabled Or f.TxtCatalogoNumero.Enabled)
         Assert.Equal("Europa", f.GrdRaccoglitori.Cells(0, "Raccoglitore").Value)
         Assert.Contains("Giulia", f.CmbUtente.Items.Cast(Of DataRowView).Select(Function(r) r("Utente").ToString))
+        ' A period picked from the list goes too: the next search by series finds the series' cards.
+        f.CmbNazione.Focus()
+        f.CmbNazione.Text = "Italia"
+        f.CmbPeriodo.Focus()
+        f.CmbPeriodo.SelectedIndex = 1
+        Assert.Equal({"Sant'Ambrogio"}, Cerca(f, Sub() f.CmbSerie.Text = "Santi d'Italia"))
     End Sub
 
     <Fact>

@@ -232,6 +232,21 @@ Public Class SchedaTests
     End Sub
 
     <Fact>
+    Sub Salva_ICampiLasciatiVuotiRestanoVuotiAlSalvataggioSeguente()
+        Voci("Periodo|Regno|-", "Periodo|Impero|-", "Valuta|Euro|-", "Valuta|Lire|-")
+        Using s As New FrmScheda(True, New Visualizzatore(), -1)
+            s.Show()
+            s.TxtTitolo.Text = "Aquila"
+            s.CmbNazione.Text = "Italia"
+            s.CmbColore.Text = "Azzurro"
+            s.BtnSave.PerformClick()
+            s.BtnSave.PerformClick()
+            s.Close()
+        End Using
+        Assert.Equal({"||Azzurro"}, Righe("Select Periodo, Valuta, Colore from Intestazioni"))
+    End Sub
+
+    <Fact>
     Sub ApriScheda_MostraLaSchedaSalvataConICataloghiELeFoto()
         Voci("Serie|Aquile|Le aquile")
         Dim id = Scheda(campi:="Emissione='12/05/1961';EmissioneAnno=1961;Tiratura=12500;Valore='2,5';Periodo='Regno';PeriodoDettaglio='Umberto';Categoria='Fauna';SottoCategoria='Uccelli';Serie='Aquile';Condividi=-1")
@@ -466,7 +481,21 @@ Public Class SchedaTests
         Assert.Equal({"Il francobollo non risulta appartenere ad alcuna serie"}, testi)
     End Sub
 
+    ''' <summary>A mouse click in the middle of the link's text, where the label draws it (blue on grey).</summary>
     Private Shared Sub Clic(l As LinkLabel)
-        GetType(LinkLabel).GetMethod("OnLinkClicked", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(l, {New LinkLabelLinkClickedEventArgs(l.Links(0))})
+        Dim punti As New List(Of Point)
+        Using b As New Bitmap(l.Width, l.Height)
+            l.DrawToBitmap(b, New Rectangle(Point.Empty, l.Size))
+            For x = 0 To b.Width - 1
+                For y = 0 To b.Height - 1
+                    If CInt(b.GetPixel(x, y).B) - b.GetPixel(x, y).R > 50 Then punti.Add(New Point(x, y))
+                Next
+            Next
+        End Using
+        If punti.Count = 0 Then Exit Sub ' not drawn: nothing to click on
+        Dim e As New MouseEventArgs(MouseButtons.Left, 1, CInt(punti.Average(Function(p) p.X)), CInt(punti.Average(Function(p) p.Y)), 0)
+        For Each ev In {"OnMouseDown", "OnMouseUp"}
+            GetType(Control).GetMethod(ev, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(l, {e})
+        Next
     End Sub
 End Class
