@@ -288,10 +288,12 @@ Partial Public Class UcRaccoglitoreVisualizzatore
         f.ShowDialog()
     End Sub
     Private Sub BtnRaccoglitoreImpostazioni_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BtnRaccoglitoreModifica.Click
-        Dim f As New FrmRaccoglitore(CInt(IIf(Lst.Visible, Lst.SelectedItems(0).Name, Tbc.SelectedTab.Name)), IsModello)
+        ' The id is taken before the dialog, which may delete the record and its list item.
+        Dim Id As String = IIf(Lst.Visible, Lst.SelectedItems(0).Name, Tbc.SelectedTab.Name)
+        Dim f As New FrmRaccoglitore(CInt(Id), IsModello)
         f.ShowDialog()
         If Tbc.SelectedTab Is Nothing Then Exit Sub
-        If Tbc.SelectedTab.Name = IIf(Lst.Visible, Lst.SelectedItems(0).Name, Tbc.SelectedTab.Name) Then
+        If Tbc.SelectedTab.Name = Id Then
             Call CreaImmagine(True)
             ' The edited settings may have reduced the page count, so the stored position is
             ' capped at Pagine + 2.

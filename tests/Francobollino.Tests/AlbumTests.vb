@@ -444,4 +444,24 @@ Public Class AlbumTests
         Assert.Equal({"Blu Piccolo"}, uc.Lst.Items.Cast(Of ListViewItem).Select(Function(i) i.Text).ToArray)
         Assert.Equal(0, CInt(Dbl.ExecuteCmd("Select count(*) from Raccoglitori where ID = " & quaderno, True)))
     End Sub
+
+    <Fact>
+    Sub Elenco_EliminaDalleImpostazioniLasciaIlProgrammaAperto()
+        Dim quaderno = Raccoglitore("Quaderno", modello:=True)
+        Dim modelli = Elenco(True).UcRV
+        modelli.Lst.Items(quaderno.ToString).Selected = True
+        Using Dialoghi(Sub(f) DirectCast(f, FrmRaccoglitore).BtnDelete.PerformClick())
+            Evento(modelli.Lst, "OnDoubleClick", EventArgs.Empty)
+        End Using
+        Assert.Equal({"Blu Piccolo"}, modelli.Lst.Items.Cast(Of ListViewItem).Select(Function(i) i.Text).ToArray)
+        Dim blu = Raccoglitore("Blu")
+        Dim album = Elenco().UcRV
+        album.Lst.Items(blu.ToString).Selected = True
+        Using Dialoghi(Sub(f) DirectCast(f, FrmRaccoglitore).BtnDelete.PerformClick(), Risposta(DialogResult.Yes))
+            album.BtnRaccoglitoreModifica.PerformClick()
+        End Using
+        Assert.Empty(album.Lst.Items)
+        Assert.Equal(0, CInt(Dbl.ExecuteCmd("Select count(*) from Raccoglitori where ID in (" & quaderno & "," & blu & ")", True)))
+        Assert.True(GarraTix.My.MyProject.Forms.FrmMain.Visible)
+    End Sub
 End Class
