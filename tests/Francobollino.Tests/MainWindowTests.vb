@@ -190,7 +190,8 @@ Public Class MainWindowTests
         Dim titolo As String = "", percentuali As String = ""
 
         ' FrmGame ends the program when it closes, or four seconds after its show: the test takes
-        ' the first off and closes it sooner, on a thread of its own whose timers die with it.
+        ' the first off and closes it sooner, on a thread of its own whose timers die with it. This
+        ' thread pumps meanwhile: Mono hands a message for its windows over to it and waits.
         Dim t As New Threading.Thread(
             Sub()
                 Dim controllo As New Timer With {.Interval = 50}
@@ -210,9 +211,10 @@ Public Class MainWindowTests
                 visto.Set()
             End Sub)
         t.SetApartmentState(Threading.ApartmentState.STA)
+        t.IsBackground = True
         t.Start()
 
-        Assert.True(visto.WaitOne(60000))
+        Attendi(Function() visto.WaitOne(0))
         ' The connection is closed: the program's queries now fail (and ExecuteCmd returns Nothing).
         Assert.Null(GarraTix.Mod1.Dbl.ExecuteCmd("Select count(*) from Voci", True))
         Assert.Equal("L'archivista", titolo)
