@@ -253,7 +253,7 @@ Partial Public Class FrmMain
         ' PDF viewer registered in Windows, or elsewhere with the desktop's opener xdg-open. A
         ' missing file or opener raises an exception here.
         Dim Manuale As String = IO.Path.Combine(My.Application.Info.DirectoryPath, "Varie", "ManualeFrancobollino.pdf")
-        If Environment.OSVersion.Platform = PlatformID.Unix Then Process.Start("xdg-open", """" & Manuale & """") Else Process.Start(Manuale)
+        ApriDocumento(Manuale)
     End Sub
 #End Region
 

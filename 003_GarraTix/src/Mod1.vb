@@ -282,6 +282,13 @@ Module Mod1
     Public Sub CancellaFoto(ByVal Percorso As String)
         If IO.File.Exists(Percorso) Then IO.File.Delete(Percorso)
     End Sub
+    ''' <summary>
+    ''' Opens a document with the desktop's program. Mono opens none itself (Access denied), so off
+    ''' Windows the desktop's opener xdg-open does.
+    ''' </summary>
+    Public Sub ApriDocumento(ByVal Percorso As String)
+        If Environment.OSVersion.Platform = PlatformID.Unix Then Process.Start("xdg-open", """" & Percorso & """") Else Process.Start(Percorso)
+    End Sub
     Public Function GetFrmFrancobolliArchivio(ByVal CreaIstanzaSeAssente As Boolean) As FrmXRayC
         For Each F As Form In Application.OpenForms
             If TypeOf F Is FrmXRayC AndAlso Not CType(F, FrmXRayC).xRayON Then

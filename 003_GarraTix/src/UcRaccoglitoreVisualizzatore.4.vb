@@ -142,8 +142,7 @@ Partial Public Class UcRaccoglitoreVisualizzatore
             Pdf.Close()
             Frm.Close()
             FrmMain.Enabled = True
-            ' Mono opens no document itself (Access denied): off Windows the desktop's opener xdg-open does.
-            If Environment.OSVersion.Platform = PlatformID.Unix Then Process.Start("xdg-open", """" & Sfd.FileName & """") Else Process.Start(Sfd.FileName)
+            ApriDocumento(Sfd.FileName)
             DisegnaPagina(0, Nothing, True, True)
         End If
 
@@ -160,8 +159,7 @@ Partial Public Class UcRaccoglitoreVisualizzatore
             Try
                 ' Encoding.Default writes in the system ANSI code page, not UTF-8.
                 IO.File.WriteAllText(Sfd.FileName, RptGDIElencoFrancobolli.EsportaElencoCSV(RowRaccoglitore("Raccoglitore"), _idRaccoglitore, Base / 2, Altezza, getOrdinamentoReport()), System.Text.Encoding.Default)
-                ' As for the PDF above.
-                If Environment.OSVersion.Platform = PlatformID.Unix Then Process.Start("xdg-open", """" & Sfd.FileName & """") Else Process.Start(Sfd.FileName)
+                ApriDocumento(Sfd.FileName)
             Catch ex As Exception
                 MessageBox.Show(ex.Message)
             End Try
