@@ -50,6 +50,7 @@ Public Class FrmMain
 
             'Primo avvio, non ci stanno precedenti installazioni
             'Mostro solo Nuova installazione
+            PnlAggiornamentoEsterno.Visible = False
             NuovaInstallazione()
         End If
     End Sub

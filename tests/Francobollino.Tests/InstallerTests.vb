@@ -75,6 +75,14 @@ Public Class InstallerTests
 
     <Fact>
     Sub NuovaInstallazione_SenzaDatiVecchi_VaAllaLicenzaECopiaIlDatabase()
+        ' Refused, the window then offers only a new installation: there is nothing to update.
+        Using Dialoghi(Risposta(DialogResult.No), Risposta(DialogResult.OK))
+            Using f As New FrancobollinoSetup.FrmMain
+                f.Show()
+                Assert.False(f.Controls.Find("PnlAggiornamentoEsterno", True)(0).Visible)
+            End Using
+        End Using
+        _visti.Clear()
         Avvia(Nothing, DialogResult.OK)
 
         Assert.Equal({"FrmLicenza"}, _visti)
