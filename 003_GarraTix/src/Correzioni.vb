@@ -71,7 +71,7 @@ Public Class Correzioni
                         Larghezza1 = Altezza / RowRaccoglitore("Altezza") * (RowRaccoglitore("Base") * 2) 'Proporzione MB:Alt
                     End If
                 End If
-                If OldPagina <> Row("Pagina") Then
+                If OldPagina <> Row("Pagina") OrElse OldId <> Row("IdRaccoglitore") Then
                     OldLarghezza = 0
                     OldSpazioX = 0
                     OldRiga = 0
@@ -122,6 +122,7 @@ Public Class Correzioni
                 OldId = Row("IdRaccoglitore")
                 OldPagina = Row("Pagina")
             Next
+            Dbl.ExecuteCmd("Insert into Voci (Tipo,Voce,SottoVoce) values ('Correzioni','P00013','-')", False)
         End If
 
     End Sub
