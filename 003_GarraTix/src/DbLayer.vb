@@ -386,8 +386,8 @@ Public Class DbLayer
         Else
             SqlUpd = Left(SqlUpd, SqlUpd.Length - 1) & ") values (" & Left(SqlIns2, SqlIns2.Length - 1) & ")"
         End If
-        ExecuteCmd(SqlUpd)
-        If Row("ID") Is DBNull.Value Then
+        ' A failed insert writes no row and leaves the ID null.
+        If ExecuteCmd(SqlUpd) = 1 AndAlso Row("ID") Is DBNull.Value Then
             ' The new ID is taken as the highest ID in the table for this row's Utente, so the row
             ' must have a Utente column and this insert must be that user's newest row.
             Row("ID") = ExecuteCmd("Select max(ID) from " & Tabella & " where Utente = " & FixSql(Row("Utente")), True)
