@@ -88,6 +88,7 @@ Public Class EventiGestione
         ' through img2.
         m = New System.IO.MemoryStream
         img3.Save(m, Imaging.ImageFormat.Jpeg)
+        img3.Dispose()
 
         If SalvataggioCopertinaRaccoglitori = True Then
             ' Nome carries no extension, because the private overload appends ".jpg". The album
@@ -170,7 +171,7 @@ Public Class EventiGestione
 
                 'verifica se l'intestazione ha un altro francobollo
                 '****se è stata eliminata una foto del DB i puntamenti alle pagine van persi quindi vanno ricostruiti
-                If Dbl.ExecuteCmd("SELECT COUNT(ID) FROM ArchivioBasiFoto where Cancellazione = 0 and IdIntestazione = " & Idifp.ToString, True) = 1 Then
+                If Idifp > 0 AndAlso Dbl.ExecuteCmd("SELECT COUNT(ID) FROM ArchivioBasiFoto where Cancellazione = 0 and IdIntestazione = " & Idifp.ToString, True) = 1 Then
                     'la foto eliminata è l'unica dell'intestazione quindi va inserita l'interrogativa
                     Foto = InserisciFotoInterrogativa(Idifp)
                     NewPrim = Foto("ID")
@@ -302,9 +303,20 @@ Public Class EventiGestione
         CancellaFoto(PercorsoRaccoglitori & "\Piccole\Interno\" & IdRaccoglitore.ToString & ".jpg")
         Dim f As String
         Try
-            ' Interior page images are found by the pattern Id_* in Grandi\Interno only. A missing
-            ' folder or a locked file is ignored.
+            ' Interior page images are found by the pattern Id_* in Grandi\Interno and
+            ' Piccole\Interno. A missing folder or a locked file is ignored.
             For Each f In IO.Directory.GetFiles(PercorsoRaccoglitori & "\Grandi\Interno\", IdRaccoglitore.ToString & "_*")
+                Try
+                    IO.File.Delete(f)
+                Catch ex As Exception
+
+                End Try
+            Next
+        Catch ex As Exception
+
+        End Try
+        Try
+            For Each f In IO.Directory.GetFiles(PercorsoRaccoglitori & "\Piccole\Interno\", IdRaccoglitore.ToString & "_*")
                 Try
                     IO.File.Delete(f)
                 Catch ex As Exception

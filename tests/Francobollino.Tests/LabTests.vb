@@ -343,6 +343,8 @@ Public Class LabTests
     <Fact>
     Sub Parcheggio_EliminaDopoLaConferma()
         Dim f = Parcheggio()
+        ' As unlinking it from its card leaves it: no placeholder photo is made for card 0.
+        Dbl.ExecuteCmd("Update ArchivioBasiFoto set IdIntestazione = 0 where ID = " & _libera)
         SelezionaFoto(f.LstLaboratorio, _libera, _incollata)
         Dim testi As New List(Of String)
         For Each r In {DialogResult.No, DialogResult.Yes}
