@@ -199,18 +199,21 @@ Public Class Francobollo
         Get
             Dim serieTmp As String = ""
 
-            ' A piece that opens with four digits and ")" loses those five characters, which drops
+            ' A piece after a "(" that opens with four digits and ")" loses those five characters, which drops
             ' a bracketed year; every other piece gets its "(" back. "Flora (1955)" gives "Flora
             ' ".
             If InStr(Me._serie, "(") > 0 Then
-                For Each tmp As String In Me._serie.Split("("c)
+                Dim parti() As String = Me._serie.Split("("c)
+                serieTmp = parti(0)
+                For i As Integer = 1 To parti.Length - 1
+                    Dim tmp As String = parti(i)
                     If InStr(tmp, ")") = 5 AndAlso IsNumeric(Left(tmp, 4)) Then
                         serieTmp &= Right(tmp, tmp.Length - 5)
                     Else
-                        serieTmp &= tmp & "("
+                        serieTmp &= "(" & tmp
                     End If
                 Next
-                Return Left(serieTmp, serieTmp.Length - 1)
+                Return serieTmp
             Else
                 Return Me._serie
             End If
