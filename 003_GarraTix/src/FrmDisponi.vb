@@ -12,6 +12,6 @@ Public Class FrmDisponi
 
     Private Sub TxtNumero_TextChanged(sender As Object, e As EventArgs) Handles TxtNumero.TextChanged
         ' Ok is enabled only while the text is numeric and lies between 1 and 20.
-        BtnOk.Enabled = (IsNumeric(TxtNumero.Text) AndAlso TxtNumero.Text > 0 AndAlso TxtNumero.Text <= 20)
+        BtnOk.Enabled = (IsNumeric(TxtNumero.Text) AndAlso TxtNumero.Text >= 1 AndAlso TxtNumero.Text <= 20)
     End Sub
 End Class
