@@ -30,7 +30,11 @@ Public Class FrmEsportaImmagini
         Dim ContatoreImmagini As Int16
         ' Only digits can be typed here, and the field's length sets the padding width for every
         ' exported name.
-        Dim Numerazione As Integer = CType(TxtNumerazione.Text, Integer)
+        Dim Numerazione As Integer
+        If Not Integer.TryParse(TxtNumerazione.Text, Numerazione) Then
+            MessageBox.Show("Valore non valido!, il numero iniziale deve essere un numero intero", "Avviso", MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
+            Exit Sub
+        End If
         Dim estensione As String = ".jpg"
         Dim ImgCodecInfo As System.Drawing.Imaging.ImageCodecInfo
         Dim Encoder As System.Drawing.Imaging.Encoder
@@ -162,8 +166,9 @@ Public Class FrmEsportaImmagini
 
 #Region "Controlli e validazione"
     Private Sub TxtCompressione_Validating(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles TxtCompressione.Validating
-        ' Only the upper limit is checked. Cancel keeps the focus in the field.
-        If CDbl(TxtCompressione.Text) > 100 Then
+        ' Empty text and values above 100 are rejected. Cancel keeps the focus in the field.
+        Dim valore As Double
+        If Not Double.TryParse(TxtCompressione.Text, valore) OrElse valore > 100 Then
             MessageBox.Show("Valore non valido!, il fattore di compressione deve essere compreso da 0 a 100", "Avviso", MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
             e.Cancel = True
         End If
