@@ -87,6 +87,7 @@ Public Class FrmFoto
                 IdIntestazione = 0
             End If
             Call EventiGestione.SalvaFoto(IdIntestazione, PercorsoImmagini, MyImg, CStr(_idArchivioBasiFoto), True, False, False)
+            NewImg.Dispose()
         Else
             Call EventiGestione.SalvaFotoInMemoria(-1, _idArchivioBasiFoto, MyImg, NewImg)
         End If
