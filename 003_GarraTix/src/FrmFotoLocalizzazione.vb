@@ -77,8 +77,8 @@ Public Class FrmFotoLocalizzazione
             'Campo di testo Tag
             Case "Tag"
 
-                ' This catches that 51st character. The 50 limit must match the one in
-                ' TextBoxFilterChar.
+                ' This catches text longer than 50 characters that did not pass through the filter.
+                ' The 50 limit must match the one in TextBoxFilterChar.
                 If e.NewText.Length > 50 Then
 
                     e.Result = CType(0, TenTec.Windows.iGridLib.iGEditResult)
@@ -93,9 +93,9 @@ Public Class FrmFotoLocalizzazione
 
     Private Sub GrdDati_TextBoxFilterChar(ByVal sender As Object, ByVal e As TenTec.Windows.iGridLib.iGTextBoxFilterCharEventArgs) Handles GrdDati.TextBoxFilterChar
 
-        ' The length is checked before the new character is added, so a 51st character still gets
-        ' through (50 → 51) and only the next one is dropped.
-        e.Char = IIf(GrdDati.TextBox.Text.Length > 50, Nothing, e.Char)
+        ' The length is checked before the new character is added, so a 51st character is dropped
+        ' while control characters (e.g. backspace) still get through.
+        e.Char = IIf(GrdDati.TextBox.Text.Length >= 50 AndAlso Not Char.IsControl(e.Char), Nothing, e.Char)
 
     End Sub
 
