@@ -72,6 +72,6 @@ Public Class FrmFrancobolliCataloghi
     End Sub
 
     Private Sub GrdDati_TextBoxFilterChar(ByVal sender As Object, ByVal e As iGTextBoxFilterCharEventArgs) Handles GrdDati.TextBoxFilterChar
-        e.Char = CChar(IIf(GrdDati.TextBox.Text.Length > 10, Nothing, e.Char))
+        e.Char = CChar(IIf(GrdDati.TextBox.Text.Length >= 10 AndAlso Not Char.IsControl(e.Char), Nothing, e.Char))
     End Sub
 End Class
