@@ -49,9 +49,11 @@ Public Class FrmFrancobolloQuotazioni
             ' Grid rows and table rows are linked only by ID. Each grid row must have a matching
             ' table row, or indexing the empty Select result throws.
             row = _dtIntestazioniQuotazioni.Select("ID =" & r.Cells("ID").Value.ToString)(0)
-            row("UltimaModifica") = Now
-            Dbl.RowInsUpd(row, "IntestazioniQuotazioni", Nothing)
-            r.Cells("ID").Value = row("ID")
+            If row.RowState <> DataRowState.Unchanged Then
+                row("UltimaModifica") = Now
+                Dbl.RowInsUpd(row, "IntestazioniQuotazioni", Nothing)
+                r.Cells("ID").Value = row("ID")
+            End If
         Next
 
         EventiGestione.QuotazioniSalvate(_idIntestazione)
@@ -113,8 +115,8 @@ Public Class FrmFrancobolloQuotazioni
     End Sub
 
     Private Sub GrdDati_TextBoxFilterChar(ByVal sender As System.Object, ByVal e As iGTextBoxFilterCharEventArgs) Handles GrdDati.TextBoxFilterChar
-        ' Blocks further typing once the box holds more than 255 characters. BeforeCommitEdit
+        ' Blocks further typing once the box holds 255 characters. BeforeCommitEdit
         ' still checks the final length.
-        e.Char = IIf(GrdDati.TextBox.Text.Length > 255, Nothing, e.Char)
+        e.Char = IIf(Not Char.IsControl(e.Char) AndAlso GrdDati.TextBox.Text.Length >= 255, Nothing, e.Char)
     End Sub
 End Class

@@ -397,7 +397,7 @@ Public Class SchedaTests
     Sub Quotazioni_AggiungeModificaECancellaLeProprieNonLeAltrui()
         Voci("FonteQuotazione|Bolaffi|-")
         Dim id = Scheda()
-        Db.ExecuteCmd("Insert into IntestazioniQuotazioni (IdIntestazione,Data,FonteQuotazione,StatoUso,Quotazione,Valuta,Utente,Cancellazione) values (" & id & ",'01/02/2020','Bolaffi','Usato','3,5','Euro','Luigi',0)")
+        Db.ExecuteCmd("Insert into IntestazioniQuotazioni (IdIntestazione,Data,FonteQuotazione,StatoUso,Quotazione,Valuta,Utente,Cancellazione,UltimaModifica) values (" & id & ",'01/02/2020','Bolaffi','Usato','3,5','Euro','Luigi',0,'01/02/2020')")
         Db.ExecuteCmd("Insert into IntestazioniQuotazioni (IdIntestazione,Data,FonteQuotazione,StatoUso,Quotazione,Valuta,Utente,Cancellazione) values (" & id & ",'01/03/2020','Bolaffi','Usato','4','Euro','Mario',0)")
         Dim testi As New List(Of String)
         Dim salvate As New List(Of Long)
@@ -449,6 +449,8 @@ Public Class SchedaTests
         Assert.Equal({"Bolaffi|Usato|3,5|Euro|Luigi||False", "Bolaffi|Usato|4,5|Euro|Mario||False", "Bolaffi|Nuovo linguellato|12,3|Euro|Mario|Asta|True"},
                      Righe("Select FonteQuotazione, StatoUso, Quotazione, Valuta, Utente, Annotazioni, Cancellazione from IntestazioniQuotazioni order by ID"))
         Assert.Equal(#6/15/2021#, Db.ExecuteCmd("Select Data from IntestazioniQuotazioni where ID = 2", True))
+        ' The other user's row, unchanged, is not written again.
+        Assert.Equal(#2/1/2020#, Db.ExecuteCmd("Select UltimaModifica from IntestazioniQuotazioni where ID = 1", True))
         Assert.Equal({CLng(id), CLng(id)}, salvate)
     End Sub
 
