@@ -129,11 +129,11 @@ Public Class FrmGame
 					My.Computer.Audio.Play(PercorsoBase + "Suoni\" + "001.wav", AudioPlayMode.Background)
 
 					'ripeto n-volte lo stesso codice
-					For i As Integer = 0 To .Punti Step 2
+					For i As Integer = 0 To .Punti + 1 Step 2
 
 						'regolo la dimensione della label 
-						.Lbl.Height = (i * 123) / 100
-						.lbl2.Text = i.ToString() + " %"
+						.Lbl.Height = (Math.Min(i, .Punti) * 123) / 100
+						.lbl2.Text = Math.Min(i, .Punti).ToString() + " %"
 
 						'regolo la posizione della label 
 						.Lbl.Top = 376 - .Lbl.Height

@@ -218,6 +218,6 @@ Public Class MainWindowTests
         ' The connection is closed: the program's queries now fail (and ExecuteCmd returns Nothing).
         Assert.Null(GarraTix.Mod1.Dbl.ExecuteCmd("Select count(*) from Voci", True))
         Assert.Equal("L'archivista", titolo)
-        Assert.Equal("74 % 24 % 0 %", percentuali)
+        Assert.Equal("75 % 25 % 0 %", percentuali)
     End Sub
 End Class
