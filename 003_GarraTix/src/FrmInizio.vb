@@ -35,6 +35,7 @@ Public NotInheritable Class FrmInizio
             Application.DoEvents()
             ' Candidates are tried in this order, and the first one holding DB\Francobollino.mdb
             ' wins. Each path must end with "\" because subfolders are appended directly.
+            _percorsiBase.Clear()
             _percorsiBase.Add(Environment.GetFolderPath(Environment.SpecialFolder.Personal) & "\Francobollino\")
             _percorsiBase.Add(Environment.GetEnvironmentVariable("UserProfile") & "\Documenti\Francobollino\")
             _percorsiBase.Add(Environment.GetEnvironmentVariable("UserProfile") & "\Documents\Francobollino\")
@@ -54,6 +55,7 @@ Public NotInheritable Class FrmInizio
             LnkDb.Image = My.Resources.aiuto
             LnkDb.Text = "Directory dati inesistente!"
             LnkDb.LinkArea = New LinkArea(0, 200)
+            RemoveHandler LnkDb.LinkClicked, AddressOf LnkDb_LinkClicked
             AddHandler LnkDb.LinkClicked, AddressOf LnkDb_LinkClicked
         End If
     End Sub
