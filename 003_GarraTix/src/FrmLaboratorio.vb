@@ -191,7 +191,7 @@ Public Class FrmLaboratorio
                 Dim I As Image = Image.FromFile(Ofd.FileName)
                 ' The dialog filter only checks the extension. RawFormat checks the content, and a
                 ' file that cannot be read at all ends up as the same format error.
-                If I.RawFormat.Equals(ImageFormat.Jpeg) Then PreparaImmagine(I, Ofd.FileName) Else ErroreFormato = True
+                If I.RawFormat.Equals(ImageFormat.Jpeg) Then PreparaImmagine(I, Ofd.FileName) Else ErroreFormato = True : I.Dispose()
             Catch ex As Exception
                 ErroreFormato = True
             End Try
@@ -255,7 +255,14 @@ Public Class FrmLaboratorio
         _massimo = MaxValue
     End Sub
 
+    Private Delegate Sub FrancobolloRiconosciutoHandler(ByVal Francobollo() As Byte, ByVal Rect As Rectangle, ByVal W As Integer, ByVal H As Integer, ByVal HR As Short, ByVal VR As Short)
+
     Private Sub Obj_FrancobolloRiconosciuto(ByVal Francobollo() As Byte, ByVal Rect As Rectangle, ByVal W As Integer, ByVal H As Integer, ByVal HR As Short, ByVal VR As Short)
+
+        If Me.InvokeRequired Then
+            Me.Invoke(New FrancobolloRiconosciutoHandler(AddressOf Obj_FrancobolloRiconosciuto), Francobollo, Rect, W, H, HR, VR)
+            Exit Sub
+        End If
 
         ' The values must follow the column order of the table, which AggiuntaRimozione also uses.
         ' Rapporto is W / H, so a 300 x 400 stamp gives 0.75.
@@ -398,10 +405,16 @@ Public Class FrmLaboratorio
         e.Graphics.DrawImage(e.Item.Tag, e.Bounds.X + CInt((e.Bounds.Width / 2) - (sz.Width / 2)), e.Bounds.Y + CInt((e.Bounds.Height / 2) - (sz.Height / 2)), sz.Width, sz.Height)
 
         'Cornice
-        e.Graphics.DrawPolygon(New Pen(Color.SkyBlue, 4), New Point() {New Point(e.Bounds.X + 2, e.Bounds.Y + 2), New Point(e.Bounds.Width + e.Bounds.X - 4, e.Bounds.Y + 2), New Point(e.Bounds.Width + e.Bounds.X - 4, e.Bounds.Height + e.Bounds.Y - 4), New Point(e.Bounds.X + 2, e.Bounds.Height + e.Bounds.Y - 4)})
+        Using PenBordo As New Pen(Color.SkyBlue, 4)
+            e.Graphics.DrawPolygon(PenBordo, New Point() {New Point(e.Bounds.X + 2, e.Bounds.Y + 2), New Point(e.Bounds.Width + e.Bounds.X - 4, e.Bounds.Y + 2), New Point(e.Bounds.Width + e.Bounds.X - 4, e.Bounds.Height + e.Bounds.Y - 4), New Point(e.Bounds.X + 2, e.Bounds.Height + e.Bounds.Y - 4)})
+        End Using
 
         'Selezione
-        If e.Item.Selected Then e.Graphics.DrawPolygon(New Pen(Color.Blue, 4), New Point() {New Point(e.Bounds.X + 2, e.Bounds.Y + 2), New Point(e.Bounds.Width + e.Bounds.X - 4, e.Bounds.Y + 2), New Point(e.Bounds.Width + e.Bounds.X - 4, e.Bounds.Height + e.Bounds.Y - 4), New Point(e.Bounds.X + 2, e.Bounds.Height + e.Bounds.Y - 4)})
+        If e.Item.Selected Then
+            Using PenSelezione As New Pen(Color.Blue, 4)
+                e.Graphics.DrawPolygon(PenSelezione, New Point() {New Point(e.Bounds.X + 2, e.Bounds.Y + 2), New Point(e.Bounds.Width + e.Bounds.X - 4, e.Bounds.Y + 2), New Point(e.Bounds.Width + e.Bounds.X - 4, e.Bounds.Height + e.Bounds.Y - 4), New Point(e.Bounds.X + 2, e.Bounds.Height + e.Bounds.Y - 4)})
+            End Using
+        End If
 
 
     End Sub
@@ -440,13 +453,17 @@ Public Class FrmLaboratorio
         ' drawn on PicAnteprima as selections.
         Dim PMin As Point = New Point(Crp.X, Crp.Y)
 
-        'dobbiamo decodificare l'immagine originale, siamo nell'icona di taglia
-        Obj.Decodifica(imgZ, imgO, PMin, Ra)
-
-        RemoveHandler Obj.InitPgr, AddressOf Obj_InitPgr
-        RemoveHandler Obj.FrancobolloRiconosciuto, AddressOf Obj_FrancobolloRiconosciuto
-        RemoveHandler Obj.PgrValueChanged, AddressOf Obj_ValueChanged
-        RemoveHandler Obj.SfondoErrato, AddressOf Obj_SfondoErrato
+        Try
+            'dobbiamo decodificare l'immagine originale, siamo nell'icona di taglia
+            Obj.Decodifica(imgZ, imgO, PMin, Ra)
+        Finally
+            RemoveHandler Obj.InitPgr, AddressOf Obj_InitPgr
+            RemoveHandler Obj.FrancobolloRiconosciuto, AddressOf Obj_FrancobolloRiconosciuto
+            RemoveHandler Obj.PgrValueChanged, AddressOf Obj_ValueChanged
+            RemoveHandler Obj.SfondoErrato, AddressOf Obj_SfondoErrato
+            If imgZ IsNot imgO Then imgZ.Dispose()
+            imgO.Dispose()
+        End Try
 
     End Sub
 
@@ -457,6 +474,10 @@ Public Class FrmLaboratorio
     Private Sub Bw1_RunWorkerCompleted(ByVal sender As Object, ByVal e As System.ComponentModel.RunWorkerCompletedEventArgs) Handles Bw1.RunWorkerCompleted
 
         CaricaLst()
+
+        If e.Error IsNot Nothing Then
+            MessageBox.Show("Non è stato possibile analizzare l'immagine!", "Errore", MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
+        End If
 
         If _sfondoErrato Then
             MessageBox.Show("Sfondo non omogeneo, prova a selezionare un area più piccola", "Errore", MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
@@ -643,7 +664,7 @@ Public Class FrmLaboratorio
         Next
 
         LstLaboratorio.Invalidate()
-        MnuCancellaSelezione_Click(MnuCancellaSelezione, New System.EventArgs)
+        MnuDeselezionaTuttoL_Click(MnuDeselezionaTuttoL, New System.EventArgs)
 
     End Sub
 
@@ -978,6 +999,7 @@ Public Class FrmLaboratorio
             If DtArchivioBasiFotoL.Select("ID = " & IdArchivioBasiFoto.ToString).Length = 0 Then
 
                 R("Foto") = LeggiFoto(PercorsoImmagini72 & R("ID").ToString, False)
+                If R.IsNull("Foto") Then Exit Sub
                 If R.IsNull("IdIntestazione") Then IdI = DBNull.Value Else IdI = R("IdIntestazione")
 
                 ' The values must follow the column order of DtArchivioBasiFotoL.
