@@ -13,6 +13,9 @@ Namespace Global.IrrKlang
 
         Public Sub StopAllSounds()
         End Sub
+
+        Public Sub Dispose()
+        End Sub
     End Class
 
 End Namespace

@@ -64,6 +64,10 @@ Public Class FrmQuiz
         _engine.StopAllSounds()
     End Sub
 
+    Private Sub FrmQuiz_FormClosed(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosedEventArgs) Handles Me.FormClosed
+        _engine.Dispose()
+    End Sub
+
     Private Sub FrmQuiz_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.PreviewKeyDownEventArgs) Handles Me.PreviewKeyDown
         If e.KeyCode = Keys.Space Or e.KeyCode = Keys.Left Or e.KeyCode = Keys.Right Then
             If Not LblGrigia Is Nothing AndAlso (e.KeyCode = Keys.Right Or e.KeyCode = Keys.Left) Then
@@ -141,9 +145,9 @@ Public Class FrmQuiz
     Private Sub LblVolume1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles LblVolume1.Click, LblVolume2.Click, LblVolume3.Click
         Me.PicAudioOnOff.Image = My.Resources.audio
         Me.PicAudioOnOff.Tag = 1
-        ' Tags hold "0,2", "0,5" and "1". CSng reads them with the current culture, so the comma
-        ' acts as a decimal mark only where the culture uses one.
-        _music.Volume = CSng(sender.tag)
+        ' Tags hold "0,2", "0,5" and "1". The comma is read as the decimal mark whatever the
+        ' current culture.
+        _music.Volume = Single.Parse(CStr(sender.tag).Replace(",", "."), Globalization.CultureInfo.InvariantCulture)
         ImpostaColoreVolume()
     End Sub
 
