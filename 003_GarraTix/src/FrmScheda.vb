@@ -18,6 +18,9 @@ Public Class FrmScheda
 
     Dim _salvataggioInCorso As Boolean
 
+    ' Field values as they were after load or after the last save.
+    Dim _statoCampi As String
+
     ''' <summary>
     ''' Always holds exactly one row, _rowScheda: the record being edited, or the new one.
     ''' </summary>
@@ -201,6 +204,23 @@ Public Class FrmScheda
         Next ctrl
     End Sub
 
+    Private Function StatoCampi(ByVal Controllo As Control) As String
+        Dim stato As String = ""
+        For Each ctrl As Control In Controllo.Controls
+            If ctrl Is Vis Then Continue For
+            If ctrl.Controls.Count > 0 Then
+                stato &= StatoCampi(ctrl)
+            ElseIf TypeOf ctrl Is CheckBox Then
+                stato &= CType(ctrl, CheckBox).Checked.ToString & vbNullChar
+            ElseIf TypeOf ctrl Is DateTimePicker Then
+                stato &= CType(ctrl, DateTimePicker).Value.ToString & vbNullChar
+            ElseIf TypeOf ctrl Is TextBox OrElse TypeOf ctrl Is ComboBox Then
+                stato &= ctrl.Text & vbNullChar
+            End If
+        Next
+        Return stato
+    End Function
+
     Private Sub FrmScheda_Load(ByVal sender As Object, ByVal e As EventArgs) Handles MyBase.Load
 
 
@@ -218,16 +238,22 @@ Public Class FrmScheda
         TxtMisuraBase.ContextMenu = Cm
         TxtTiratura.ContextMenu = Cm
 
+        _statoCampi = StatoCampi(Me)
+
     End Sub
 
     Private Sub FrmScheda_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
 
-        ' Only changes to _dtScheda are checked. Answering Cancel keeps the form open and skips
-        ' the cleanup below.
-        If _dtScheda.GetChanges IsNot Nothing Then
+        ' Changes to _dtScheda and to the field values are checked. Answering Cancel, or a save
+        ' stopped by a missing mandatory field, keeps the form open and skips the cleanup below.
+        If _dtScheda.GetChanges IsNot Nothing OrElse StatoCampi(Me) <> _statoCampi Then
             Select Case MessageBox.Show("Si desidera salvare la scheda ?", "Richiesta salvataggio scheda", MessageBoxButtons.YesNoCancel, MessageBoxIcon.Question)
                 Case Windows.Forms.DialogResult.Yes
-                    SalvaScheda()
+                    BtnSave_Click(BtnSave, EventArgs.Empty)
+                    If _dtScheda.GetChanges IsNot Nothing OrElse StatoCampi(Me) <> _statoCampi Then
+                        e.Cancel = True
+                        Exit Sub
+                    End If
                 Case Windows.Forms.DialogResult.Cancel
                     e.Cancel = True
                     Exit Sub
@@ -307,6 +333,8 @@ Public Class FrmScheda
     Private Sub ComboBox_DrawItem(ByVal sender As System.Object, ByVal e As System.Windows.Forms.DrawItemEventArgs) Handles CmbPeriodi.DrawItem, CmbSottocategoria.DrawItem, CmbPeriodiDettagli.DrawItem
 
         e.DrawBackground()
+
+        If e.Index < 0 Then Exit Sub
 
         ' Tag segment 1 is the pairing Tipo and segment 2 is the parent combo's name. An item is
         ' drawn bold and blue when Voci already pairs it with the parent's current text, e.g. a
@@ -548,6 +576,8 @@ Public Class FrmScheda
         ' line.
         _salvataggioInCorso = False
 
+        _statoCampi = StatoCampi(Me)
+
         Me.Enabled = True
 
     End Sub
@@ -637,6 +667,7 @@ Public Class FrmScheda
         'alla combo serie così da evitare eccezzioni
         EventiGestione.SchedaEliminata(_rowScheda("ID"))
 
+        _statoCampi = StatoCampi(Me)
         Close()
 
     End Sub
@@ -698,6 +729,7 @@ Public Class FrmScheda
         '*** Forzati l'aggioramento della griglia
         EventiGestione.SchedaSalvata(_rowScheda("ID"))
 
+        _statoCampi = StatoCampi(Me)
         Close()
 
     End Sub

@@ -310,6 +310,26 @@ Public Class SchedaTests
         ' Once saved, it closes without asking.
         ApriScheda(Db.ExecuteCmd("Select ID from Intestazioni", True), Sub(s) s.Close())
         Assert.Equal(3, testi.Count)
+        ' Edited, it asks again; a new card without its title is not saved and stays open.
+        ApriScheda(Db.ExecuteCmd("Select ID from Intestazioni", True), Sub(s)
+                                                                             s.TxtTitolo.Text = "Falco pellegrino"
+                                                                             Using Dialoghi(Risposta(DialogResult.Yes, testi))
+                                                                                 s.Close()
+                                                                             End Using
+                                                                         End Sub)
+        Using s As New FrmScheda(True, New Visualizzatore(), -1)
+            s.Show()
+            s.CmbNazione.Text = "Italia"
+            Using Dialoghi(Risposta(DialogResult.Yes, testi))
+                s.Close()
+            End Using
+            Assert.True(s.Visible)
+            Using Dialoghi(Risposta(DialogResult.No, testi))
+                s.Close()
+            End Using
+        End Using
+        Assert.Equal(6, testi.Count)
+        Assert.Equal({"Falco pellegrino|Italia"}, Righe("Select Titolo, Nazione from Intestazioni"))
     End Sub
 
     <Fact>
@@ -477,10 +497,12 @@ Public Class SchedaTests
                            Using Dialoghi(Risposta(DialogResult.OK, testi))
                                Clic(s.LinkSerie)
                            End Using
-                           s.Close()
+                           Using Dialoghi(Risposta(DialogResult.No, testi))
+                               s.Close()
+                           End Using
                        End Sub)
         Assert.Equal({"Serie Aquile", "2 francobolli", "Le aquile", "€ 0,00", "€ 1,00", "€ 5,50"}, serie)
-        Assert.Equal({"Il francobollo non risulta appartenere ad alcuna serie"}, testi)
+        Assert.Equal({"Il francobollo non risulta appartenere ad alcuna serie", "Si desidera salvare la scheda ?"}, testi)
     End Sub
 
     ''' <summary>A mouse click in the middle of the link's text, where the label draws it (blue on grey).</summary>
