@@ -73,6 +73,7 @@ Public Class FrmSincronizzazione
         Call WS.P013Async(PwdWs, Ck, _situazioneClient, RdbFrancobollino.Checked, Guid.NewGuid())
     End Sub
     Private Sub Ws_P013Completed(ByVal sender As Object, ByVal e As GarraTix.WebReference.P013CompletedEventArgs)
+        Dim ErroreRisposta As Boolean = e.Error IsNot Nothing
         If e.Error Is Nothing Then
             If e.Result = "" Then
 
@@ -92,8 +93,8 @@ Public Class FrmSincronizzazione
                     Dim NodoTutto As TreeNode = TvDati.AddTreeNode(TvDati.Nodes, "Tutto", 0, CheckBoxState.Unchecked)
                     NodoTutto.Tag = 0
                     For Each xNode As XmlNode In xmlDoc.FirstChild
-                        ' A missing attribute or a non-numeric Numero throws into the empty Catch.
-                        ' Nodes already added stay in the tree and the remaining rows are skipped.
+                        ' A missing attribute or a non-numeric Numero throws into the Catch, which
+                        ' clears the tree and reports the error.
                         Nazione = xNode.Attributes("Nazione").Value
                         Dim Periodo As String = xNode.Attributes("Periodo").Value
                         Dim PeriodoDettaglio As String = xNode.Attributes("PeriodoDettaglio").Value
@@ -155,16 +156,20 @@ Public Class FrmSincronizzazione
                     FormattaTotali(NodoTutto)
                     NodoTutto.ExpandAll()
                 Catch ex As Exception
-
+                    TvDati.Nodes.Clear()
+                    ErroreRisposta = True
+                    MessageBox.Show("Risposta del server non valida: " & ex.Message)
                 End Try
             End If
+        Else
+            MessageBox.Show("Errore durante il controllo aggiornamenti: " & e.Error.Message)
         End If
 
         RdbFrancobollino.Enabled = True
         RdbUtenti.Enabled = True
         BtnControllaAggiornamenti.Enabled = True
         LblControlloAggiornamenti.Visible = False
-        LblNessunAggiornamento.Visible = (TvDati.Nodes.Count = 0)
+        LblNessunAggiornamento.Visible = (TvDati.Nodes.Count = 0) AndAlso Not ErroreRisposta
         BtnSincronizza.Enabled = TvDati.Nodes.Count > 0
         TvDati.Enabled = True
         If TvDati.Nodes.Count > 0 Then
