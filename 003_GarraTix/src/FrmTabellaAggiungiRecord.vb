@@ -112,7 +112,7 @@ Public Class FrmTabellaAggiungiRecord
         Else
             ' For "Visualizza come predefinito", SottoVoce is left out of the lookup, so a
             ' matching Tipo and Voce alone counts as an existing record.
-            If Dbl.ExecuteCmd("Select count(*) from Voci where Tipo =" & Dbl.FixSql(CStr(_row("Tipo")), False, False) & " and Voce = " & Dbl.FixSql(CStr(_row("Voce")), False, False) + IIf(_campo2 = "Visualizza come predefinito", "", " and SottoVoce =" & Dbl.FixSql(CStr(_row("SottoVoce")), False, False)), True) = 1 Then
+            If Dbl.ExecuteCmd("Select count(*) from Voci where Tipo =" & Dbl.FixSql(CStr(_row("Tipo")), False, False) & " and Voce = " & Dbl.FixSql(CStr(_row("Voce")), False, False) + IIf(_campo2 = "Visualizza come predefinito", "", " and SottoVoce =" & Dbl.FixSql(CStr(_row("SottoVoce")), False, False)), True) >= 1 Then
 
                 MessageBox.Show("Non è stato possibile salvare i dati, record già esistente!", "Avviso", MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
 
