@@ -126,6 +126,7 @@ Partial Public Class FrmXRayC
 
         Catch ex As Exception
             MessageBox.Show(ex.Message)
+            Throw
         End Try
 
 
@@ -136,8 +137,10 @@ Partial Public Class FrmXRayC
 
         ' Each row updates at most one slot, checking them in order 1, 2, 3. A new best replaces
         ' Cpt1 without moving the previous best down to Cpt2.
-        If e.UserState.item("Voto") > Cpt1.Tag Then
-            Dim f As Image = ResizeImage(CurImage, 120, 113)
+        If e.UserState.IsNull("Foto") Then
+            ' A row without a photo is left out of the ranking, so it takes no slot.
+        ElseIf e.UserState.item("Voto") > Cpt1.Tag Then
+            Dim f As Image = ResizeImage(Image.FromStream(New IO.MemoryStream(CType(e.UserState.item("Foto"), Byte()))), 120, 113)
             Cpt1.Size = f.Size
             Dim wx As Integer = 120 - f.Width
             Dim hx As Integer = 113 - f.Height
@@ -148,7 +151,7 @@ Partial Public Class FrmXRayC
             Cpt1.Image = f
             Cpt1.Tag = e.UserState.item("Voto")
         ElseIf e.UserState.item("Voto") > Cpt2.Tag Then
-            Dim f As Image = ResizeImage(CurImage, 107, 100)
+            Dim f As Image = ResizeImage(Image.FromStream(New IO.MemoryStream(CType(e.UserState.item("Foto"), Byte()))), 107, 100)
             Cpt2.Size = f.Size
             Dim wx As Integer = 107 - f.Width
             Dim hx As Integer = 100 - f.Height
@@ -156,7 +159,7 @@ Partial Public Class FrmXRayC
             Cpt2.Image = f
             Cpt2.Tag = e.UserState.item("Voto")
         ElseIf e.UserState.item("Voto") > Cpt3.Tag Then
-            Dim f As Image = ResizeImage(CurImage, 107, 100)
+            Dim f As Image = ResizeImage(Image.FromStream(New IO.MemoryStream(CType(e.UserState.item("Foto"), Byte()))), 107, 100)
             Cpt3.Size = f.Size
             Dim wx As Integer = 107 - f.Width
             Dim hx As Integer = 100 - f.Height
@@ -169,7 +172,7 @@ Partial Public Class FrmXRayC
     End Sub
 
     Private Sub Bw1_RunWorkerCompleted(ByVal sender As Object, ByVal e As System.ComponentModel.RunWorkerCompletedEventArgs) Handles Bw1.RunWorkerCompleted
-        If DtRicercheRisultati.Rows.Count > 0 Then
+        If e.Error Is Nothing AndAlso DtRicercheRisultati.Rows.Count > 0 Then
             Dim curid As Integer = 0
             Dim BestRow As DataRow = Nothing
             Dim massimo As Double
