@@ -237,7 +237,7 @@ Partial Public Class FrmXRayC
         For Each cl As iGCell In GrdDati.Cols("ID").Cells
             ' Only the first matching cell is refreshed. Clearing AuxValue and invalidating that
             ' cell makes it redraw.
-            If cl.Value = IdArchivioBasiFoto Then
+            If cl.Value IsNot DBNull.Value AndAlso cl.Value = IdArchivioBasiFoto Then
                 cl.Row.Cells("Foto").AuxValue = Nothing
                 GrdDati.Invalidate(cl.GetBounds(True))
                 Exit For
@@ -292,7 +292,7 @@ Partial Public Class FrmXRayC
     Private Sub FrancobolliRaccoglitoreFotoScollegate(Francobolli As List(Of record))
         For Each f As record In Francobolli
             For Each cl As iGCell In GrdDati.Cols("ID").Cells
-                If cl.Value = f.IdArchivioBasiFoto Then
+                If cl.Value IsNot DBNull.Value AndAlso cl.Value = f.IdArchivioBasiFoto Then
                     cl.Row.Cells("Posseduti").Value = Dbl.ExecuteCmd("Select count(*) from ArchivioBasiFotoRaccoglitori where IdArchivioBasiFoto = " & f.IdArchivioBasiFoto.ToString & " and Posseduto = -1", True)
                     Exit For
                 End If
