@@ -352,9 +352,10 @@ Partial Public Class FrmXRayC
         If BsPaginazione.Current Is Nothing Then Exit Sub
         _PageIndex = CType(BsPaginazione.Position, Int16)
 
-        ' The filter is rebuilt from what the controls show now, not from the last search.
-        ' IdRaccoglitori and NoFiltro, however, keep the values set by the last Ricerca.
-        ObjFiltro = New Filtro(
+        ' The filter of the last search is kept, so every page uses the same filter as the
+        ' totals and page list. It is built from the controls only when no filter exists yet.
+        If ObjFiltro Is Nothing Then
+            ObjFiltro = New Filtro(
        TxtRicercaLibera.Text,
        TxtValore.Text,
        CmbColore.Text,
@@ -376,6 +377,7 @@ Partial Public Class FrmXRayC
        CmbTag.Text,
        CmbValuta.Text,
        ChkCondivisione.Checked, CmbUtente.Text)
+        End If
 
         If Not _noLoad Then
             RaiseEvent Cerca(ObjFiltro, False)
