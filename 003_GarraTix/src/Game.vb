@@ -18,13 +18,15 @@ Public Class Game
             "\QuizGame\sound\points.wav", AudioPlayMode.BackgroundLoop)
 
         Dim target As Object = Me._fQuiz.LblPunti.Tag + Punteggio
-        ' Steps by 2, so an odd score overshoots by one: Tag 0 plus 5 stops at 6. DoEvents
-        ' repaints each step.
+        ' Steps by 2; the exact target is set after the loop, so an odd score does not
+        ' overshoot. DoEvents repaints each step.
         Do While Me._fQuiz.LblPunti.Tag < target
             Me._fQuiz.LblPunti.Tag += 2
             Me._fQuiz.LblPunti.Text = Format(Me._fQuiz.LblPunti.Tag, "n0") & " punti"
             Application.DoEvents()
         Loop
+        Me._fQuiz.LblPunti.Tag = target
+        Me._fQuiz.LblPunti.Text = Format(Me._fQuiz.LblPunti.Tag, "n0") & " punti"
 
         My.Computer.Audio.Stop()
     End Sub
