@@ -142,7 +142,7 @@ Public Class PicPlus
         If e.KeyCode = Keys.Enter Then
 
             ' Clamps to 10–500 percent. For example, "750" becomes 500 and calls Zoom(5.0).
-            If TxtZoom.Text < 10 Then TxtZoom.Text = 10
+            If Val(TxtZoom.Text) < 10 Then TxtZoom.Text = 10
             If TxtZoom.Text > 500 Then TxtZoom.Text = 500
             Pic.Zoom(TxtZoom.Text / 100, p)
             AbilitazionePulsantiZoom()
@@ -183,8 +183,8 @@ Public Class PicPlus
 
     Private Sub BtnSfondoColore_Paint(ByVal sender As Object, ByVal e As System.Windows.Forms.PaintEventArgs) Handles BtnSfondoColore.Paint
         e.Graphics.FillRectangle(BSfondoColore, e.ClipRectangle)
-        ' Drawing at Width-2 and Height-2 keeps the right and bottom border edges inside the clip.
-        e.Graphics.DrawRectangle(Pens.Black, 0, 0, e.ClipRectangle.Width - 2, e.ClipRectangle.Height - 2)
+        ' Drawing at Width-2 and Height-2 keeps the right and bottom border edges inside the button.
+        e.Graphics.DrawRectangle(Pens.Black, 0, 0, BtnSfondoColore.Width - 2, BtnSfondoColore.Height - 2)
     End Sub
 
 #End Region
