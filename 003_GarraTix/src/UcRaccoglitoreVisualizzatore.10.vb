@@ -8,6 +8,10 @@ Partial Public Class UcRaccoglitoreVisualizzatore
 
     Partial Public Class Avanzate
 
+        Private Declare Function DestroyIcon Lib "user32" (ByVal hIcon As IntPtr) As Boolean
+        Private _hIconCursore As IntPtr
+        Private _cursoreTrascinamento As Cursor
+
         Private Sub Pic_mouseDown(sender As Object, e As System.Windows.Forms.MouseEventArgs)
             If _objPic.BtnMuovi.Checked Then Return ' Ok
             Dim premutoFoto As Boolean = False
@@ -84,6 +88,7 @@ Partial Public Class UcRaccoglitoreVisualizzatore
                             r.Rettangolo = New Rectangle(r.Rettangolo.X - minX, r.Rettangolo.Y - minY, r.Rettangolo.Width, r.Rettangolo.Height)
                             g.DrawImage(_container.GetImg(r.IdArchivioBasiFotoRaccoglitore), r.Rettangolo.X, r.Rettangolo.Y, r.Rettangolo.Width, r.Rettangolo.Height)
                         Next
+                        g.Dispose()
 
                         ' CShort throws OverflowException if the zoomed size exceeds 32767.
                         _bmCursore = Obj.ResizeimageClassico(b, CShort(b.Width * _zoom), CShort(b.Height * _zoom))
@@ -102,7 +107,9 @@ Partial Public Class UcRaccoglitoreVisualizzatore
                         Cursor.Position = p
                         _locSpostamentoIniziale = Cursor.Position
 
-                        _objPic.Cursor = New Cursor(_bmCursore.GetHicon)
+                        _hIconCursore = _bmCursore.GetHicon
+                        _cursoreTrascinamento = New Cursor(_hIconCursore)
+                        _objPic.Cursor = _cursoreTrascinamento
 
                         ' Restored in Pic_mouseUp when the drag ends.
                         _oldClip = Cursor.Clip
@@ -130,6 +137,7 @@ Partial Public Class UcRaccoglitoreVisualizzatore
 
                         Dim rClip As New Rectangle(p1, s)
                         Cursor.Clip = rClip
+                        If _bmCursore IsNot b Then b.Dispose()
                     End If
                 End If
                 If Not Spostamento Then
@@ -234,6 +242,18 @@ Partial Public Class UcRaccoglitoreVisualizzatore
                     End If
                 Next
                 _objPic.Cursor = Cursors.Default
+                If _cursoreTrascinamento IsNot Nothing Then
+                    _cursoreTrascinamento.Dispose()
+                    _cursoreTrascinamento = Nothing
+                End If
+                If _hIconCursore <> IntPtr.Zero Then
+                    ' Without user32 (Mono) the handle stays.
+                    Try
+                        DestroyIcon(_hIconCursore)
+                    Catch ex As Exception
+                    End Try
+                    _hIconCursore = IntPtr.Zero
+                End If
                 Cursor.Clip = _oldClip
                 ' Cleared before DisegnaPagina so the redraw is not treated as part of a drag.
                 Spostamento = False
