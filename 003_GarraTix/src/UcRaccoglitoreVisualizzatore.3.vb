@@ -68,15 +68,20 @@ Partial Public Class UcRaccoglitoreVisualizzatore
                     ' colours and for zero. A positive stored value, meaning alpha below 128,
                     ' leaves the right half transparent.
                     If Not RowRaccoglitore("CopertinaSfondoColore") > 0 Then
-                        Dim brsCopertinaEstesa As New SolidBrush(Color.FromArgb(RowRaccoglitore("CopertinaSfondoColore")))
-                        Gr.FillRectangle(brsCopertinaEstesa, New Rectangle((Img.Width / 2), 0, (Img.Width / 2), Img.Height))
+                        Using brsCopertinaEstesa As New SolidBrush(Color.FromArgb(RowRaccoglitore("CopertinaSfondoColore")))
+                            Gr.FillRectangle(brsCopertinaEstesa, New Rectangle((Img.Width / 2), 0, (Img.Width / 2), Img.Height))
+                        End Using
                     End If
                 Else
-                    Gr.DrawImage(Image.FromStream(New System.IO.MemoryStream(CType(RowRaccoglitore("Copertina"), Byte()))), New Rectangle((Img.Width / 2), 0, (Img.Width / 2), Img.Height))
+                    Using Copertina As Image = Image.FromStream(New System.IO.MemoryStream(CType(RowRaccoglitore("Copertina"), Byte())))
+                        Gr.DrawImage(Copertina, New Rectangle((Img.Width / 2), 0, (Img.Width / 2), Img.Height))
+                    End Using
                 End If
                 ' -> Titolo
                 If RowRaccoglitore("StampaTitolo") Then
-                    Gr.DrawString(RowRaccoglitore("Raccoglitore"), New Font("Arial", 46), Brushes.White, New Rectangle((Img.Width / 2), Img.Height - 150, (Img.Width / 2), 150), _dfCenter)
+                    Using fntCopertina As New Font("Arial", 46)
+                        Gr.DrawString(RowRaccoglitore("Raccoglitore"), fntCopertina, Brushes.White, New Rectangle((Img.Width / 2), Img.Height - 150, (Img.Width / 2), 150), _dfCenter)
+                    End Using
                 End If
                 ' The cover skips inner backgrounds and reports but still draws photos, frames and
                 ' titles.
@@ -109,13 +114,14 @@ Partial Public Class UcRaccoglitoreVisualizzatore
 
             If RowRaccoglitore("Interno") Is DBNull.Value Then
                 If Not RowRaccoglitore("InternoSfondoColore") > 0 Then
-                    Dim brsInternoEstesa As New SolidBrush(Color.FromArgb(RowRaccoglitore("InternoSfondoColore")))
-                    ' The left half gets the background except on page 2 when the chart report
-                    ' covers it.
-                    If paginaNumero <> 2 Or Not RowRaccoglitore("ReportGraficiVisibile") Or riempbrush Then
-                        Gr.FillRectangle(brsInternoEstesa, New Rectangle(0, 0, (Img.Width / 2), Img.Height))
-                    End If
-                    If NeedSfondoElenco Then Gr.FillRectangle(brsInternoEstesa, New Rectangle((Img.Width / 2), 0, (Img.Width / 2), Img.Height))
+                    Using brsInternoEstesa As New SolidBrush(Color.FromArgb(RowRaccoglitore("InternoSfondoColore")))
+                        ' The left half gets the background except on page 2 when the chart report
+                        ' covers it.
+                        If paginaNumero <> 2 Or Not RowRaccoglitore("ReportGraficiVisibile") Or riempbrush Then
+                            Gr.FillRectangle(brsInternoEstesa, New Rectangle(0, 0, (Img.Width / 2), Img.Height))
+                        End If
+                        If NeedSfondoElenco Then Gr.FillRectangle(brsInternoEstesa, New Rectangle((Img.Width / 2), 0, (Img.Width / 2), Img.Height))
+                    End Using
                 End If
             Else
                 Using Interno As Image = Image.FromStream(New System.IO.MemoryStream(CType(RowRaccoglitore("Interno"), Byte())))
