@@ -81,6 +81,7 @@ Partial Public Class UcRaccoglitoreVisualizzatore
             oldID = _rowOver("IdArchivioBasiFoto")
         Else
             Tlt.SetToolTip(Pp.Pic, "")
+            oldID = Nothing
         End If
 
     End Sub
@@ -173,8 +174,8 @@ Partial Public Class UcRaccoglitoreVisualizzatore
                                 Dbl.ExecuteCmd("Update ArchivioBasiFotoRaccoglitori set OffY = " & Y.ToString & " where ID = " & RigRac("IdArchivioBasiFotoRaccoglitore").ToString, False)
                             End If
                             _dtRaccoglitoriPagine.Select("IdArchivioBasiFotoRaccoglitore = " & RigRac("IdArchivioBasiFotoRaccoglitore").ToString)(0)("OffY") = Y
+                            RigRac("Percentuale") = Percentuale
                         End If
-                        RigRac("Percentuale") = Percentuale
                         RigRac("Esaminata") = True
                     Next
                 Case Else
@@ -195,8 +196,8 @@ Partial Public Class UcRaccoglitoreVisualizzatore
                                 Dbl.ExecuteCmd("Update ArchivioBasiFotoRaccoglitori set OffX = " & X.ToString & " where ID = " & RigRac("IdArchivioBasiFotoRaccoglitore").ToString, False)
                             End If
                             _dtRaccoglitoriPagine.Select("IdArchivioBasiFotoRaccoglitore = " & RigRac("IdArchivioBasiFotoRaccoglitore").ToString)(0)("OffX") = X
+                            RigRac("Percentuale") = Percentuale
                         End If
-                        RigRac("Percentuale") = Percentuale
                         RigRac("Esaminata") = True
                     Next
             End Select
@@ -211,25 +212,28 @@ Partial Public Class UcRaccoglitoreVisualizzatore
     End Sub
 
     Private Sub Pic_DisponiPaginaSx(ByVal sender As Object, ByVal e As System.EventArgs)
-        Dim f As New FrmDisponi
-        If f.ShowDialog = Windows.Forms.DialogResult.OK Then
-            DisponiPagina(Bs.Position - 2, f.Ris, f.OrdinaPerAnno)
-        End If
+        Using f As New FrmDisponi
+            If f.ShowDialog = Windows.Forms.DialogResult.OK Then
+                DisponiPagina(Bs.Position - 2, f.Ris, f.OrdinaPerAnno)
+            End If
+        End Using
     End Sub
 
     Private Sub Pic_DisponiPaginaDx(ByVal sender As Object, ByVal e As System.EventArgs)
-        Dim f As New FrmDisponi
-        If f.ShowDialog = Windows.Forms.DialogResult.OK Then
-            DisponiPagina(Bs.Position - 1, f.Ris, f.OrdinaPerAnno)
-        End If
+        Using f As New FrmDisponi
+            If f.ShowDialog = Windows.Forms.DialogResult.OK Then
+                DisponiPagina(Bs.Position - 1, f.Ris, f.OrdinaPerAnno)
+            End If
+        End Using
     End Sub
     Private Sub Pic_DisponiPaginaEntrambi(ByVal sender As Object, ByVal e As System.EventArgs)
-        Dim f As New FrmDisponi
-        If f.ShowDialog = Windows.Forms.DialogResult.OK Then
-            ' Both pages of the spread are laid out with the same dialog choices.
-            DisponiPagina(Bs.Position - 2, f.Ris, f.OrdinaPerAnno)
-            DisponiPagina(Bs.Position - 1, f.Ris, f.OrdinaPerAnno)
-        End If
+        Using f As New FrmDisponi
+            If f.ShowDialog = Windows.Forms.DialogResult.OK Then
+                ' Both pages of the spread are laid out with the same dialog choices.
+                DisponiPagina(Bs.Position - 2, f.Ris, f.OrdinaPerAnno)
+                DisponiPagina(Bs.Position - 1, f.Ris, f.OrdinaPerAnno)
+            End If
+        End Using
 
     End Sub
 
