@@ -44,6 +44,7 @@ Partial Public Class UcRaccoglitoreVisualizzatore
                     r = DtRaccoglitoriPagine.Rows.Add
                     ' Copies by column position, so DtFrancobolliTagliati and DtRaccoglitoriPagine
                     ' must have their columns in the same order.
+                    p = 0
                     For Each item In row.ItemArray
                         r.Item(p) = item
                         p += 1
@@ -60,6 +61,7 @@ Partial Public Class UcRaccoglitoreVisualizzatore
                             r("Altezza") = CByte(40)
                             r("Base") = r("Altezza") * r("Rapporto")
                         End If
+                        i.Dispose()
                         row("Altezza") = r("Altezza")
                         row("Base") = r("Base")
                     End If
@@ -86,6 +88,7 @@ Partial Public Class UcRaccoglitoreVisualizzatore
                         row("Altezza") = CByte(40)
                         row("Base") = row("Altezza") * row("Rapporto")
                     End If
+                    i.Dispose()
                     'fine carica dimensioni
                 End If
             Else
