@@ -132,22 +132,30 @@ Partial Public Class UcRaccoglitoreVisualizzatore
             Img = Image.FromStream(ms)
             Dim Base As Int16 = Img.Width
             Dim Altezza As Int16 = Img.Width / PxMm
+            Img.Dispose()
             Img = New Bitmap(Base, Altezza)
             Dim Gr As Graphics = Graphics.FromImage(Img)
             ' Redraws the cover stretched into the binder's proportions before the icons are made.
-            Gr.DrawImage(Image.FromStream(ms), New Rectangle(0, 0, Base, Altezza))
+            Using Src As Image = Image.FromStream(ms)
+                Gr.DrawImage(Src, New Rectangle(0, 0, Base, Altezza))
+            End Using
+            Gr.Dispose()
             Me.ImgGrandi.Images.Add(Row("ID").ToString, Mod1.ResizeImageContorno(Img, Me.ImgGrandi.ImageSize.Width, Me.ImgGrandi.ImageSize.Height, False))
             Me.ImgPiccole.Images.Add(Row("ID").ToString, Mod1.ResizeImageContorno(Img, Me.ImgPiccole.ImageSize.Width, Me.ImgPiccole.ImageSize.Height, False))
             itm.ImageKey = Row("ID").ToString
+            Img.Dispose()
+            ms.Dispose()
         Else
             ' With no cover, a plain bitmap of the binder size is filled with the stored
             ' background colour.
             Img = New Bitmap(CInt(Row("Base")), CInt(Row("Altezza")))
             Dim Gr As Graphics = Graphics.FromImage(Img)
             Gr.Clear(Color.FromArgb(Row("CopertinaSfondoColore")))
+            Gr.Dispose()
             Me.ImgGrandi.Images.Add(Row("ID").ToString, Mod1.ResizeImageContorno(Img, Me.ImgGrandi.ImageSize.Width, Me.ImgGrandi.ImageSize.Height, False))
             Me.ImgPiccole.Images.Add(Row("ID").ToString, Mod1.ResizeImageContorno(Img, Me.ImgPiccole.ImageSize.Width, Me.ImgPiccole.ImageSize.Height, False))
             itm.ImageKey = Row("ID").ToString
+            Img.Dispose()
         End If
         Lst.Items.Add(itm)
         Lst.Invalidate()
@@ -391,8 +399,11 @@ Partial Public Class UcRaccoglitoreVisualizzatore
         RowRaccoglitore("Copertina") = Mod1.LeggiFoto(Mod1.PercorsoRaccoglitori & "\Grandi\Copertina\" & _idRaccoglitore.ToString, False)
         RowRaccoglitore("Interno") = Mod1.LeggiFoto(Mod1.PercorsoRaccoglitori & "\Grandi\Interno\" & _idRaccoglitore.ToString, False)
 
-        ' Zero base or height only produces a warning. The method then carries on.
-        If RowRaccoglitore("Base") = 0 Or RowRaccoglitore("Altezza") = 0 Then MessageBox.Show("Le impostazioni del raccoglitore non consentono di disegnarlo!", "Avviso", MessageBoxButtons.OK, MessageBoxIcon.Warning)
+        ' Zero base or height produces a warning and the image is not built.
+        If RowRaccoglitore("Base") = 0 Or RowRaccoglitore("Altezza") = 0 Then
+            MessageBox.Show("Le impostazioni del raccoglitore non consentono di disegnarlo!", "Avviso", MessageBoxButtons.OK, MessageBoxIcon.Warning)
+            Exit Sub
+        End If
 
         Base = 1680
         Altezza = 1050
