@@ -4,6 +4,7 @@ Imports GarraTix.Mod1
 Public Class UploadToServer
 
     Public Shared elaborazioneInCorso As Boolean
+    Private Shared InizioLettura As Date
 
     Public Shared Sub Avvia()
         elaborazioneInCorso = True
@@ -20,6 +21,7 @@ Public Class UploadToServer
 
         ' A row is pending while UltimaModifica is later than UltimoInvio. A null UltimoInvio
         ' counts as 01/01/2000, so rows never sent are included.
+        InizioLettura = Now.AddSeconds(-1)
         Dt = Dbl.ExecuteDa("Select II.ID, II.IdIntestazioneWeb, II.Titolo, II.Descrizione, II.Emissione, II.EmissioneAnno, " & _
           "II.Valore, II.Valuta, II.Colore, II.Nazione, II.Serie, II.Dentellatura, II.DentellaturaTipo, " & _
           "II.Filigrana, II.TipoStampa, II.FogliDa, II.Disegnatore, II.Tiratura, II.Scadenza, II.Categoria, " & _
@@ -34,6 +36,7 @@ Public Class UploadToServer
         InvioDati(Dt, "Intestazioni", 0)
 
         Dt.Reset()
+        InizioLettura = Now.AddSeconds(-1)
         Dt = Dbl.ExecuteDa("Select IQ.ID, IQ.IdIntestazioneWeb, II.IdIntestazioneWeb as IdIntestazione, IQ.FonteQuotazione, IQ.Quotazione, " & _
             "IQ.Valuta, IQ.StatoUso, IQ.Data, iif(IQ.Cancellazione,1,0) as Cancellazione, IQ.Annotazioni " & _
             "from Intestazioni as II " & _
@@ -44,6 +47,7 @@ Public Class UploadToServer
 
 
         Dt.Reset()
+        InizioLettura = Now.AddSeconds(-1)
         Dt = Dbl.ExecuteDa("Select IC.ID, IC.IdIntestazioneWeb, II.IdIntestazioneWeb as IdIntestazione, IC.Catalogo, " & _
                            "IC.Numero, iif(IC.Cancellazione,1,0) as Cancellazione " & _
                            "from Intestazioni as II " & _
@@ -54,6 +58,7 @@ Public Class UploadToServer
 
         Dt.Reset()
 
+        InizioLettura = Now.AddSeconds(-1)
         Dt = Dbl.ExecuteDa("Select ABF.ID, ABF.IdIntestazioneWeb, II.IdIntestazioneWeb as IdIntestazione, iif(ABF.Principale,1,0) as Principale, " & _
             "ABF.Base, ABF.Altezza, ABF.DpiW, ABF.DpiH,  ABF.Rapporto, " & _
             "iif(ABF.Cancellazione,1,0) as Cancellazione " & _
@@ -160,11 +165,11 @@ Public Class UploadToServer
                         If Dr("Cancellazione") = 1 Then
                             Dbl.ExecuteCmd("Delete from " & TabellaNome & " where ID = " & Dr("ID").ToString, False)
                         Else
-                            ' Setting UltimoInvio to now drops the row from the next run until it
-                            ' is modified again. The server's IdSrv is stored as
+                            ' Setting UltimoInvio to the time the rows were read drops the row
+                            ' from the next run until it is modified again. The server's IdSrv is stored as
                             ' IdIntestazioneWeb, which later deletions and child rows use as the
                             ' key.
-                            Dbl.ExecuteCmd("Update " & TabellaNome & " set UltimoInvio = " & Format(Now, "#yyyy/MM/dd HH:mm:ss#") & _
+                            Dbl.ExecuteCmd("Update " & TabellaNome & " set UltimoInvio = " & Format(InizioLettura, "#yyyy/MM/dd HH:mm:ss#") & _
                                             ", IdIntestazioneWeb = " & Tws.IdSrv.ToString & " where ID = " & Dr("ID").ToString, False)
                         End If
                     End If
