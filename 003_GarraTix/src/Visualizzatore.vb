@@ -111,15 +111,21 @@ Public Class Visualizzatore
         ' 64x40 image, it is drawn 8 px in and 20 px down.
         Sz = ImmagineAdatta(Img, New Size(e.Bounds.Width - 16, e.Bounds.Height - 16))
         e.Graphics.DrawImage(Img, e.Bounds.X + CInt(e.Bounds.Width / 2 - Sz.Width / 2), e.Bounds.Y + CInt(e.Bounds.Height / 2 - Sz.Height / 2), Sz.Width, Sz.Height)
+        Img.Dispose()
+        Mem.Dispose()
         If Row("Principale") Then
             e.Graphics.DrawImage(My.Resources.coccarda, e.Bounds.X + 5, e.Bounds.Y + 5)
         End If
 
         ' The border is drawn after the image so it stays on top. Selection adds a darker border
         ' over it.
-        e.Graphics.DrawPolygon(New Pen(Color.SkyBlue, 4), New Point() {New Point(e.Bounds.X + 2, e.Bounds.Y + 2), New Point(e.Bounds.Width + e.Bounds.X - 4, e.Bounds.Y + 2), New Point(e.Bounds.Width + e.Bounds.X - 4, e.Bounds.Height + e.Bounds.Y - 4), New Point(e.Bounds.X + 2, e.Bounds.Height + e.Bounds.Y - 4)})
+        Using PenBordo As New Pen(Color.SkyBlue, 4)
+            e.Graphics.DrawPolygon(PenBordo, New Point() {New Point(e.Bounds.X + 2, e.Bounds.Y + 2), New Point(e.Bounds.Width + e.Bounds.X - 4, e.Bounds.Y + 2), New Point(e.Bounds.Width + e.Bounds.X - 4, e.Bounds.Height + e.Bounds.Y - 4), New Point(e.Bounds.X + 2, e.Bounds.Height + e.Bounds.Y - 4)})
+        End Using
         If e.Item.Selected Then
-            e.Graphics.DrawPolygon(New Pen(Color.Blue, 4), New Point() {New Point(e.Bounds.X + 2, e.Bounds.Y + 2), New Point(e.Bounds.Width + e.Bounds.X - 4, e.Bounds.Y + 2), New Point(e.Bounds.Width + e.Bounds.X - 4, e.Bounds.Height + e.Bounds.Y - 4), New Point(e.Bounds.X + 2, e.Bounds.Height + e.Bounds.Y - 4)})
+            Using PenSelezione As New Pen(Color.Blue, 4)
+                e.Graphics.DrawPolygon(PenSelezione, New Point() {New Point(e.Bounds.X + 2, e.Bounds.Y + 2), New Point(e.Bounds.Width + e.Bounds.X - 4, e.Bounds.Y + 2), New Point(e.Bounds.Width + e.Bounds.X - 4, e.Bounds.Height + e.Bounds.Y - 4), New Point(e.Bounds.X + 2, e.Bounds.Height + e.Bounds.Y - 4)})
+            End Using
         End If
     End Sub
     Public Sub ImpostaSelezione(IdIntestazione As Long)
@@ -211,6 +217,7 @@ Public Class Visualizzatore
         Dim Frm As New FrmXRayC(Dt, Doppioni)
         Frm.WindowState = FormWindowState.Maximized
         Frm.ShowDialog()
+        Frm.Dispose()
 
     End Sub
     Private Sub BtnLocalizzazione_Click(sender As Object, e As EventArgs) Handles BtnLocalizzazione.Click
@@ -232,14 +239,15 @@ Public Class Visualizzatore
         Dim ErrMsg As Boolean
         If Ofd.ShowDialog() = Windows.Forms.DialogResult.OK Then
             Try
-                Dim Img As Image = Image.FromFile(Ofd.FileName)
-                ' The real image format is checked, not only the extension. A load failure and a
-                ' non-JPEG file give the same warning.
-                If Img.RawFormat.Equals(Imaging.ImageFormat.Jpeg) Then
-                    PreparaImmagine(Img, Ofd.FileName)
-                Else
-                    ErrMsg = True
-                End If
+                Using Img As Image = Image.FromFile(Ofd.FileName)
+                    ' The real image format is checked, not only the extension. A load failure and a
+                    ' non-JPEG file give the same warning.
+                    If Img.RawFormat.Equals(Imaging.ImageFormat.Jpeg) Then
+                        PreparaImmagine(Img, Ofd.FileName)
+                    Else
+                        ErrMsg = True
+                    End If
+                End Using
             Catch ex As Exception
                 ErrMsg = True
             End Try
@@ -353,6 +361,8 @@ Public Class Visualizzatore
     ''' </summary>
     Private Sub FrancobolloFotoEliminataScollegata(ByVal IdIntestazione As Integer, ByVal IdArchivioBasiFoto As Integer, ByVal IdArchivioBasiFotoPrincipale As Integer)
         Dim Riga1 As DataRow = Nothing
+        ' Events for photos not listed in this panel are ignored.
+        If Lst.Items(IdArchivioBasiFoto.ToString) Is Nothing Then Exit Sub
         If DtArchivioBasiFoto.Select("ID = " & IdArchivioBasiFotoPrincipale.ToString).Length = 1 Then
             Riga1 = DtArchivioBasiFoto.Select("ID = " & IdArchivioBasiFotoPrincipale.ToString)(0)
         End If
