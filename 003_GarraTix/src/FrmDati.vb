@@ -222,9 +222,9 @@ Public Class FrmDati
     End Sub
 
     Private Sub GrdDati_TextBoxFilterChar(ByVal sender As Object, ByVal e As TenTec.Windows.iGridLib.iGTextBoxFilterCharEventArgs) Handles GrdDati.TextBoxFilterChar
-        ' Once the text box holds more than 255 characters, further typed characters are dropped.
+        ' Once the text box holds 255 characters, further typed characters are dropped.
         ' BeforeCommitEdit still checks the final length.
-        e.Char = IIf(GrdDati.TextBox.Text.Length > 255, Nothing, e.Char)
+        e.Char = IIf(Not Char.IsControl(e.Char) AndAlso GrdDati.TextBox.Text.Length >= 255, Nothing, e.Char)
     End Sub
 
     Private Sub BtnSalva_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BtnSalva.Click
