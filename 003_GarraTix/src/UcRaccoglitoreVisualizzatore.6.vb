@@ -158,6 +158,7 @@ Partial Public Class UcRaccoglitoreVisualizzatore
 
         Dim F As New FrmXRayC(xray, Doppioni)
         F.ShowDialog()
+        F.Dispose()
         DisegnaPagina(Bs.Position, , , True)
     End Sub
 
