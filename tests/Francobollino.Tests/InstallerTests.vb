@@ -118,7 +118,7 @@ Public Class InstallerTests
         Assert.True(File.Exists(Path.Combine(_dati, "Raccoglitori", "vecchio.txt")))
     End Sub
 
-    ' A service pack as inventory-E §5 describes it: a card, its quote, catalogue number and photo.
+    ' A service pack as the update reads it: a card, its quote, catalogue number and photo.
     Private Sub ScriviServicePack()
         Dim jpg = Function(w As Integer, h As Integer)
                       Using b As New Bitmap(w, h), g = Graphics.FromImage(b), ms As New MemoryStream
