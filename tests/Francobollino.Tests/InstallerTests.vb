@@ -15,7 +15,7 @@ Public Class InstallerTests
         ' A copy of the installer's payload, as its build makes it, with the bootstrapper stand-in but
         ' not the program (so it starts nothing).
         Dim bin = AppDomain.CurrentDomain.BaseDirectory
-        Dim build = Path.GetFullPath(Path.Combine(bin, "..", "..", "..", "..", "..", "002_FrancobollinoSetup", "src", "bin", New DirectoryInfo(bin).Parent.Name, "net48", "Data"))
+        Dim build = Path.GetFullPath(Path.Combine(bin, "..", "..", "..", "..", "..", "FrancobollinoSetup", "src", "bin", New DirectoryInfo(bin).Parent.Name, "net48", "Data"))
         FileIO.FileSystem.CopyDirectory(Path.Combine(build, "Francobollino"), Path.Combine(_setup, "Data", "Francobollino"))
         FileIO.FileSystem.CopyFile(Path.Combine(build, "Programma", "Setup.exe"), Path.Combine(_setup, "Data", "Programma", "Setup.exe"))
     End Sub
