@@ -1,4 +1,0 @@
-Partial Class FrmXRayC
-    Inherits System.Windows.Forms.Form
-
-End Class

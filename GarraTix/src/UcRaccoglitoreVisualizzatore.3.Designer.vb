@@ -1,4 +1,0 @@
-Partial Class UcRaccoglitoreVisualizzatore
-    Inherits System.Windows.Forms.UserControl
-
-End Class
