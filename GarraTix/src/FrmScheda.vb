@@ -221,6 +221,10 @@ Public Class FrmScheda
         Return stato
     End Function
 
+    Private Function SchedaModificata() As Boolean
+        Return _dtScheda.GetChanges IsNot Nothing OrElse StatoCampi(Me) <> _statoCampi
+    End Function
+
     Private Sub FrmScheda_Load(ByVal sender As Object, ByVal e As EventArgs) Handles MyBase.Load
 
 
@@ -246,11 +250,11 @@ Public Class FrmScheda
 
         ' Changes to _dtScheda and to the field values are checked. Answering Cancel, or a save
         ' stopped by a missing mandatory field, keeps the form open and skips the cleanup below.
-        If _dtScheda.GetChanges IsNot Nothing OrElse StatoCampi(Me) <> _statoCampi Then
+        If SchedaModificata() Then
             Select Case MessageBox.Show("Si desidera salvare la scheda ?", "Richiesta salvataggio scheda", MessageBoxButtons.YesNoCancel, MessageBoxIcon.Question)
                 Case Windows.Forms.DialogResult.Yes
                     BtnSave_Click(BtnSave, EventArgs.Empty)
-                    If _dtScheda.GetChanges IsNot Nothing OrElse StatoCampi(Me) <> _statoCampi Then
+                    If SchedaModificata() Then
                         e.Cancel = True
                         Exit Sub
                     End If
