@@ -402,8 +402,10 @@ Public Class FrmDati
 
         EventiGestione.DtVociAcceptChanges()
 
-        ' The queue is cleared so a later save or close does not run the same statements again.
+        ' The queues are cleared so a later save or close does not run the same statements or
+        ' remove the same rows again.
         Comandi.Clear()
+        Rows.Clear()
 
     End Sub
 

@@ -104,6 +104,8 @@ Public Class SchedaTabelleTests
                         Mouse(d.GrdDati, 0, "Cancella")
                     End Using
                     Assert.Equal({"Rosso"}, Colonna(d, "Voce"))
+                    ' Saved twice: the second save has nothing left to remove.
+                    d.BtnSalva.PerformClick()
                     d.BtnSalva.PerformClick()
                     d.Close()
                 End Sub)
