@@ -410,14 +410,21 @@ Public Class PictureBoxPlus
         End If
         MyBase.OnParentChanged(e)
     End Sub
+    ' The tools' cursors are made once: each GetHicon makes an icon handle that nothing frees, and
+    ' a held key repeats KeyDown.
+    Private Shared ReadOnly _cursoreZoomIn As New Cursor(My.Resources.Resources.ZoomIn.GetHicon)
+    Private Shared ReadOnly _cursoreZoomOut As New Cursor(My.Resources.Resources.ZoomOut.GetHicon)
+    Private Shared ReadOnly _cursoreMano As New Cursor(My.Resources.Resources.hand.GetHicon)
+    Private Shared ReadOnly _cursoreManoChiusa As New Cursor(My.Resources.Resources.handClose.GetHicon)
+    Private Shared ReadOnly _cursoreRotazione As New Cursor(My.Resources.Resources.Gest9.GetHicon)
     Private Sub Pic_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs)
         If _zoomOn Then
             ' Holding Ctrl switches a click to zoom out; releasing any key switches back.
             If e.Control Then
-                Me.Cursor = New Cursor(My.Resources.Resources.ZoomOut.GetHicon)
+                Me.Cursor = _cursoreZoomOut
                 _zoomOut = True
             Else
-                Me.Cursor = New Cursor(My.Resources.Resources.ZoomIn.GetHicon)
+                Me.Cursor = _cursoreZoomIn
                 _zoomOut = False
             End If
         End If
@@ -425,7 +432,7 @@ Public Class PictureBoxPlus
     End Sub
     Private Sub Pic_KeyUp(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs)
         If _zoomOn Then
-            Me.Cursor = New Cursor(My.Resources.Resources.ZoomIn.GetHicon)
+            Me.Cursor = _cursoreZoomIn
             _zoomOut = False
         End If
         MyBase.OnKeyUp(e)
@@ -468,7 +475,7 @@ Public Class PictureBoxPlus
             _oldPoint.Y = e.Y
             _oldPointScroll = Me.AutoScrollPosition
             puntoInizialeMoveImmagine = _PMove
-            Me.Cursor = New Cursor(My.Resources.Resources.handClose.GetHicon)
+            Me.Cursor = _cursoreManoChiusa
             ' Removing before adding keeps exactly one subscription. RemoveHandler with a new
             ' delegate for the same method and instance removes the attached one, and does nothing
             ' if none is attached.
@@ -478,10 +485,9 @@ Public Class PictureBoxPlus
         End If
         If _gommaOn Then
             _startGomma = True
-            ' The state is saved before the first dab, so its file holds the image as it was
-            ' before this stroke. The whole stroke, up to mouse up, is drawn onto _imgCorrente
-            ' through _grc.
-            AddStato(_zoomCorrente, _imgStati(_posizione).SfondoColore)
+            ' The whole stroke, up to mouse up, is drawn onto _imgCorrente through _grc. The state
+            ' is saved at mouse up, so its file holds the image after this stroke and Undo goes
+            ' back to the one before it.
             DisegnaGomma(_PMove.X, _PMove.Y)
             RemoveHandler Me.MouseMove, New MouseEventHandler(AddressOf gomma_Move)
 
@@ -526,11 +532,12 @@ Public Class PictureBoxPlus
             Exit Sub
         End If
         If _muoviOn Then
-            Me.Cursor = New Cursor(My.Resources.Resources.hand.GetHicon)
+            Me.Cursor = _cursoreMano
             RemoveHandler Me.MouseMove, New MouseEventHandler(AddressOf muoviImmagine_Move)
         End If
         If _startGomma Then
             _startGomma = False
+            AddStato(_zoomCorrente, _imgStati(_posizione).SfondoColore)
             Me.Invalidate()
             RemoveHandler Me.MouseMove, New MouseEventHandler(AddressOf gomma_Move)
         End If
@@ -845,7 +852,7 @@ Public Class PictureBoxPlus
         ResetStrumenti(False)
         _zoomOn = True
         TheCrop.Attivo = False
-        Me.Cursor = New Cursor(My.Resources.Resources.ZoomIn.GetHicon)
+        Me.Cursor = _cursoreZoomIn
     End Sub
     Public Sub ResetZoom()
         Me.Zoom(getResetZoom() / 100)
@@ -964,7 +971,7 @@ Public Class PictureBoxPlus
     Public Sub Muovi()
         ResetStrumenti(False)
         _muoviOn = True
-        Me.Cursor = New Cursor(My.Resources.Resources.hand.GetHicon)
+        Me.Cursor = _cursoreMano
         TheCrop.Attivo = False
     End Sub
     Private _statoRotazioneLibera As Boolean
@@ -972,13 +979,13 @@ Public Class PictureBoxPlus
     Public Sub RotazioneLibera()
         ResetStrumenti(False)
         _statoRotazioneLibera = True
-        Me.Cursor = New Cursor(My.Resources.Resources.Gest9.GetHicon)
+        Me.Cursor = _cursoreRotazione
         TheCrop.Attivo = False
     End Sub
     Private _statoAlign As Boolean
     Private _startAlign As Boolean
     Private _puntoAlignFirst As Point
-    Private _p1Align As Object
+    Private _p1Align As Point
     Private _p2Align As Point
     Private _puntoCentrale As Point
     Private _rotationFreeCurrent As Double

@@ -214,9 +214,14 @@ Public Class PhotoEditorTests
     <Fact>
     Sub Raddrizza_LungoUnaLinea()
         Pp.BtnAlign.PerformClick()
+        Dim a = 5.71 * Math.PI / 180
+        ' A steep line, 10 across in 100 down, is made vertical: the image turns by 5.71.
+        Trascina(Punto(100, 100), Punto(110, 200))
+        Assert.Equal(400 * Math.Cos(a) + 300 * Math.Sin(a), Pic.ImgCorrente.Width, 0)
+        Pp.BtnUndo.PerformClick()
+        Pp.BtnUndo.PerformClick()
         ' A line rising 10 in 100 (5.71 degrees) is made level: the image turns by -5.71.
         Trascina(Punto(100, 200), Punto(200, 190))
-        Dim a = 5.71 * Math.PI / 180
         Assert.Equal(400 * Math.Cos(a) + 300 * Math.Sin(a), Pic.ImgCorrente.Width, 0)
         Assert.Equal(400 * Math.Sin(a) + 300 * Math.Cos(a), Pic.ImgCorrente.Height, 0)
         ' Turned anticlockwise: the top-left corner opened up, the left edge of the red quarter
@@ -291,6 +296,13 @@ Public Class PhotoEditorTests
         Simile(Color.Blue, Pic.ImgCorrente.GetPixel(100 + r \ 2, 75))
         Simile(Color.Red, Pic.ImgCorrente.GetPixel(100 + r + 3, 75))
         Simile(Color.Blue, Schermo().GetPixel(Punto(100, 75).X, Punto(100, 75).Y))
+        ' A second stroke: Undo takes back that one only, then the first.
+        Mouse("Down", Punto(150, 75))
+        Mouse("Up", Punto(150, 75))
+        Simile(Color.Blue, Pic.ImgCorrente.GetPixel(150, 75))
+        Pp.BtnUndo.PerformClick()
+        Simile(Color.Red, Pic.ImgCorrente.GetPixel(150, 75))
+        Simile(Color.Blue, Pic.ImgCorrente.GetPixel(100, 75))
         Pp.BtnUndo.PerformClick()
         Simile(Color.Red, Pic.ImgCorrente.GetPixel(100, 75))
     End Sub
