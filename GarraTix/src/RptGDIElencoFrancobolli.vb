@@ -239,6 +239,8 @@ Public Class RptGDIElencoFrancobolli
             G.DrawLine(PenBordo, 0, CShort(Newy + RowHeight), W, CShort(Newy + RowHeight))
             Newy = CShort(Newy + RowHeight)
         Next
+        DR.Close()
+        Con.Dispose()
 
 
         ' Adds a 1/14 margin and centres the table in it: 1050 x 760 becomes 1125 x 814, drawn at
@@ -359,7 +361,7 @@ Public Class RptGDIElencoFrancobolli
         sqlTxt = ""
         ' Here Posseduto is 1/0 rather than -1/0, so Sum(Posseduto) below gives the owned count
         ' directly.
-        sqlTxt &= "Select" & vbTab & vbTab & "(iif(IdIntestazione2 is null, iif((Select count(ID) from ArchivioBasiFotoRaccoglitori as ABFR2 WHERE ABFR2.IdArchivioBasiFoto = IdArchivioBasiFoto and ABFR2.Posseduto=-1 and ABFR2.StatoUso = StatoUso)>0,1,0), iif((Select count(ABFR.ID) from ArchivioBasiFotoRaccoglitori as ABFR inner join ArchivioBasiFoto as ABF on ABF.ID = ABFR.IdArchivioBasiFoto where ABF.IdIntestazione = IdIntestazione2 and ABFR.Posseduto =-1 and ABFR.StatoUso = StatoUso)>0,1,0))) as Posseduto from    " & _
+        sqlTxt &= "Select" & vbTab & vbTab & "(iif(IdIntestazione2 is null, iif((Select count(ID) from ArchivioBasiFotoRaccoglitori as ABFR2 WHERE ABFR2.IdArchivioBasiFoto = sub.IdArchivioBasiFoto and ABFR2.Posseduto=-1 and ABFR2.StatoUso = sub.StatoUso)>0,1,0), iif((Select count(ABFR.ID) from ArchivioBasiFotoRaccoglitori as ABFR inner join ArchivioBasiFoto as ABF on ABF.ID = ABFR.IdArchivioBasiFoto where ABF.IdIntestazione = sub.IdIntestazione2 and ABFR.Posseduto =-1 and ABFR.StatoUso = sub.StatoUso)>0,1,0))) as Posseduto from    " & _
                     vbTab & "(" & _
                     vbTab & vbTab & vbTab & vbTab & "Select" & vbTab & vbTab & "iif(isnull(Intestazioni.ID), ArchivioBasiFoto.ID, Intestazioni.ID) as IdIntestazione, " & _
                     vbTab & vbTab & vbTab & vbTab & vbTab & vbTab & vbTab & "ArchivioBasiFotoRaccoglitori.StatoUso, " & _
@@ -367,7 +369,7 @@ Public Class RptGDIElencoFrancobolli
                     vbTab & vbTab & vbTab & vbTab & vbTab & vbTab & vbTab & "ArchivioBasiFoto.IdIntestazione as IdIntestazione2" & _
                     vbTab & vbTab & vbTab & vbTab & "FROM       (Intestazioni RIGHT OUTER JOIN (ArchivioBasiFoto RIGHT OUTER JOIN ArchivioBasiFotoRaccoglitori ON ArchivioBasiFoto.ID = ArchivioBasiFotoRaccoglitori.IdArchivioBasiFoto) ON Intestazioni.ID = ArchivioBasiFoto.IdIntestazione) " & _
                     vbTab & vbTab & vbTab & vbTab & "WHERE      (ArchivioBasiFotoRaccoglitori.IdRaccoglitore = " & IdRaccoglitore.ToString & ") " & _
-                    vbTab & vbTab & vbTab & ")"
+                    vbTab & vbTab & vbTab & ") as sub"
 
         'carico datatable
         dt = Dbl.ExecuteDa(sqlTxt)

@@ -37,6 +37,12 @@ Partial Public Class UcRaccoglitoreVisualizzatore
             If RicaricaDati Then _dtRaccoglitoriPagine = Mod1.Dbl.GetRaccoglitorePagine(_idRaccoglitore, paginaNumero - 2, paginaNumero - 1)
 
             ' -> Pulisco lista immagini
+            ' The previous spread's photos are released, and the canvas lets go of the one it
+            ' highlights.
+            Pp.Pic.ImpostaSelezioneImmagine(Nothing)
+            For Each i As Image In _immagini
+                i.Dispose()
+            Next
             _immagini.Clear()
 
             For Each z As DataRow In _dtRaccoglitoriPagine.Rows

@@ -119,7 +119,7 @@ Partial Public Class UcRaccoglitoreVisualizzatore
         End If
     End Sub
     Private Sub MnuModificaImmagine_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MnuModificaImmagine.Click
-        Dim tmpFilenames() As String = System.IO.Directory.GetFiles(PercorsoRaccoglitori & "\Grandi\Interno\", _idRaccoglitore.ToString & "_" & PaginaCorrente.ToString & "*")
+        Dim tmpFilenames() As String = System.IO.Directory.GetFiles(PercorsoRaccoglitori & "\Grandi\Interno\", _idRaccoglitore.ToString & "_" & PaginaCorrente.ToString & ".*")
         Dim i As Integer = 0
         While i < tmpFilenames.Length
             Dim tmpFilename As String = CType(tmpFilenames(i), String)
@@ -135,7 +135,7 @@ Partial Public Class UcRaccoglitoreVisualizzatore
                 CancellaFoto(PercorsoRaccoglitori & "\Piccole\Copertina\" & _idRaccoglitore.ToString & ".jpg")
                 EventiGestione.RaccoglitoreSalvataggio(_idRaccoglitore, False)
             Else
-                Dim tmpFilenames() As String = System.IO.Directory.GetFiles(PercorsoRaccoglitori & "\Grandi\Interno\", _idRaccoglitore.ToString & "_" & PaginaCorrente.ToString & "*")
+                Dim tmpFilenames() As String = System.IO.Directory.GetFiles(PercorsoRaccoglitori & "\Grandi\Interno\", _idRaccoglitore.ToString & "_" & PaginaCorrente.ToString & ".*")
                 For Each tmpFilename As String In tmpFilenames
                     System.IO.File.Delete(tmpFilename)
                 Next
@@ -198,9 +198,11 @@ Partial Public Class UcRaccoglitoreVisualizzatore
         ' Odd page numbers are the right-hand page of a spread, so their X is shifted by one full
         ' page width (Base).
         Math.DivRem(PaginaNumero, 2, ValRight)
-        MargineX = RowRaccoglitore("margineLeft") + IIf(ValRight > 0, RowRaccoglitore("Base"), 0)
 
         For ix As Short = 1 To IndiceColonna
+            ' The left margin is reset for every row, so centring a single stamp never carries
+            ' over to the next row.
+            MargineX = RowRaccoglitore("margineLeft") + IIf(ValRight > 0, RowRaccoglitore("Base"), 0)
             TotaleColValue = _dtRaccoglitoriPagine.Select("Pagina =" & PaginaNumero.ToString & " and OffX = " & ix.ToString, "OffY").Length
             If TotaleColValue > 1 Then  'Caso in cui nella stessa colonna ci sia na foto singola(non posso spostarne un'altra)
                 ' Spreads the stamps edge to edge across the usable width: with LarghezzaColonna

@@ -158,6 +158,10 @@ Namespace Global.System.Data.OleDb
                 Return _dt.Rows(_riga)(name)
             End Get
         End Property
+
+        ' The rows are already read into a table, so closing holds nothing to release.
+        Public Sub Close()
+        End Sub
     End Class
 
 End Namespace

@@ -172,8 +172,12 @@ Public Class AlbumViewerTests
         Assert.Equal("11 pagine", uc.LblPosizione.Text)
         uc.BtnNext.PerformClick()
         Assert.Equal("0-1 di 11 pagine", uc.LblPosizione.Text)
+        Dim foto = CType(GetType(UcRaccoglitoreVisualizzatore).GetField("_immagini", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(uc), List(Of Image)).ToArray
         uc.BtnLast.PerformClick()
         Assert.Equal("10-11 di 11 pagine", uc.LblPosizione.Text)
+        ' The photos of the spread left are released.
+        Assert.Equal(3, foto.Length)
+        Assert.Throws(Of ArgumentException)(Function() foto(0).Width)
         uc.TxtPagine.Text = "5"
         Evento(uc.TxtPagine.TextBox, "OnKeyDown", New KeyEventArgs(Keys.Enter))
         Assert.Equal("4-5 di 11 pagine", uc.LblPosizione.Text)
@@ -209,6 +213,13 @@ Public Class AlbumViewerTests
         ' The last spread: page 10 and the list page, its header row grey.
         uc.BtnLast.PerformClick()
         Assert.Equal(Color.LightGray.ToArgb, Pixel(uc, 1100, 45).ToArgb)
+        ' The chart: with the photo with no card not owned, two of the four entries are owned, and
+        ' the pie's upper left quarter has the colour of those not owned (the chart has a margin of
+        ' 38 x 27).
+        Dbl.ExecuteCmd("Update ArchivioBasiFotoRaccoglitori set Posseduto = 0 where ID = " & _posa(3))
+        Using grafico As Bitmap = RptGDIElencoFrancobolli.GetImgReportGraph(_album)
+            Assert.Equal(Color.LightBlue.ToArgb, grafico.GetPixel(38 + 114, 27 + 122).ToArgb)
+        End Using
     End Sub
 
     <Fact>
@@ -509,6 +520,14 @@ Public Class AlbumViewerTests
         Menu(uc, uc.MnuSfondoRimuovi)
         Assert.False(File.Exists(PercorsoRaccoglitori & "/Grandi/Interno/" & _album & "_2.png"))
         Assert.Equal(Color.White.ToArgb, Pixel(uc, 300, 800).ToArgb)
+        ' Page 1's background goes, page 10's stays.
+        File.Copy(sfondo, PercorsoRaccoglitori & "/Grandi/Interno/" & _album & "_1.png")
+        File.Copy(sfondo, PercorsoRaccoglitori & "/Grandi/Interno/" & _album & "_10.png")
+        uc.BtnPrevious.PerformClick()
+        Sopra(uc, 1300, 800)
+        Menu(uc, uc.MnuSfondoRimuovi)
+        Assert.False(File.Exists(PercorsoRaccoglitori & "/Grandi/Interno/" & _album & "_1.png"))
+        Assert.True(File.Exists(PercorsoRaccoglitori & "/Grandi/Interno/" & _album & "_10.png"))
         ' The cover: the right half of the first spread.
         uc.BtnFirst.PerformClick()
         Sopra(uc, 1100, 500)
@@ -555,6 +574,14 @@ Public Class AlbumViewerTests
         Assert.Equal({"788,131", "1350,131", "1069,375"}, Pagina(1).Select(Function(r) r("OffX") & "," & r("OffY")))
         Dim grigio = Pixel(uc, 1120, 450)
         Assert.True(grigio.R < 60 AndAlso Math.Abs(CInt(grigio.R) - grigio.B) < 10, grigio.ToString)
+        ' One a row: each centred.
+        Using Dialoghi(Sub(f)
+                           CType(f, FrmDisponi).TxtNumero.Text = "1"
+                           CType(f, FrmDisponi).BtnOk.PerformClick()
+                       End Sub)
+            uc.Pp.MnuAllinea9.PerformClick()
+        End Using
+        Assert.Equal({1069, 1069, 1069}, Pagina(1).Select(Function(r) CInt(r("OffX"))))
     End Sub
 
     <Fact>
