@@ -683,9 +683,15 @@ Public Class FrmRaccoglitore
 
         If ChkModelloSalva.Checked Then
 
-            ' Clearing the ID makes the same row be stored again as a separate template under
-            ' TxtModelloNome. Its images are then saved under the new ID.
-            Row("ID") = DBNull.Value
+            ' The same row is stored again as a template under TxtModelloNome: over the template of
+            ' that name, whose overwrite was confirmed above, or else as a new one. Its images are
+            ' then saved under the template's ID. The album's ID comes back afterwards, for the PDF
+            ' import below.
+            Dim IdRaccoglitore As Object = Row("ID")
+            Using Cmd As New OleDb.OleDbCommand("Select ID from Raccoglitori where IsModello = -1 and Raccoglitore = @Nome", Mod1.Dbl.OleConn)
+                Cmd.Parameters.AddWithValue("@Nome", TxtModelloNome.Text)
+                Row("ID") = If(Cmd.ExecuteScalar, DBNull.Value)
+            End Using
 
             Row("IsModello") = True
             Row("Raccoglitore") = TxtModelloNome.Text
@@ -701,6 +707,7 @@ Public Class FrmRaccoglitore
             End If
 
             EventiGestione.RaccoglitoreSalvataggio(Row.Item("ID"), True)
+            Row("ID") = IdRaccoglitore
 
         End If
 

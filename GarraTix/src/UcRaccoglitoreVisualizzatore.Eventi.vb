@@ -108,6 +108,7 @@ Partial Public Class UcRaccoglitoreVisualizzatore
                 g.DrawImage(Image.FromStream(ms), r)
                 ImgGrandi.Images.RemoveByKey(rDest("ID").ToString)
                 ImgGrandi.Images.Add(rDest("ID").ToString, ResizeImageContorno(foto, ImgGrandi.ImageSize.Width, ImgGrandi.ImageSize.Height, False))
+                ImgPiccole.Images.RemoveByKey(rDest("ID").ToString)
                 ImgPiccole.Images.Add(rDest("ID").ToString, ResizeImageContorno(foto, ImgPiccole.ImageSize.Width, ImgPiccole.ImageSize.Height, False))
                 Lst.Items(IdRaccoglitore.ToString).ImageKey = rDest("ID").ToString
             Else
@@ -118,6 +119,7 @@ Partial Public Class UcRaccoglitoreVisualizzatore
                 g.Clear(Color.FromArgb(rDest("CopertinaSfondoColore")))
                 ImgGrandi.Images.RemoveByKey(rDest("ID").ToString)
                 ImgGrandi.Images.Add(rDest("ID").ToString, ResizeImageContorno(foto, ImgGrandi.ImageSize.Width, ImgGrandi.ImageSize.Height, False))
+                ImgPiccole.Images.RemoveByKey(rDest("ID").ToString)
                 ImgPiccole.Images.Add(rDest("ID").ToString, ResizeImageContorno(foto, ImgPiccole.ImageSize.Width, ImgPiccole.ImageSize.Height, False))
                 Lst.Items(IdRaccoglitore.ToString).ImageKey = rDest("ID").ToString
             End If

@@ -276,6 +276,19 @@ Public Class AlbumTests
         For Each x As DataRow In dt.Rows
             Assert.True(File.Exists(PercorsoRaccoglitori & "/Grandi/Copertina/" & x("ID").ToString & ".jpg"))
         Next
+        ' Saved again under that template's name: the overwrite, once confirmed, updates it.
+        r = New FrmRaccoglitore(0, False)
+        r.Show()
+        r.CmbModelli.SelectedValue = modello
+        r.BtnCaricaModello.PerformClick()
+        r.TxtTitolo.Text = "Spagna"
+        r.TxtPagine.Text = "30"
+        r.ChkModelloSalva.Checked = True
+        r.TxtModelloNome.Text = "Quaderno grande"
+        Using Dialoghi(Risposta(DialogResult.Yes))
+            r.BtnSalva.PerformClick()
+        End Using
+        Assert.Equal({"Quaderno grande|30"}, Righe("Select Raccoglitore, Pagine from Raccoglitori where Raccoglitore = 'Quaderno grande'"))
     End Sub
 
     ''' <summary>A PDF of red A4 pages, made by mutool.</summary>
@@ -301,6 +314,9 @@ Public Class AlbumTests
         ' Three A4 pages: four pages (even), 210x297 mm.
         Assert.Equal({"4", "210", "297", "7"}, {r.TxtPagine.Text, r.TxtBase.Text, r.TxtAltezza.Text, r.TxtRighe.Text})
         r.TxtTitolo.Text = "Dal PDF"
+        ' Also kept as a template: the pages still go to the album.
+        r.ChkModelloSalva.Checked = True
+        r.TxtModelloNome.Text = "Modello PDF"
         r.BtnSalva.PerformClick()
         Dim id As Integer = Dbl.ExecuteCmd("Select ID from Raccoglitori where Raccoglitore = 'Dal PDF'", True)
         Dim pagine = Directory.GetFiles(PercorsoRaccoglitori & "/Grandi/Interno", id & "_*").Select(Function(x) Path.GetFileName(x)).OrderBy(Function(x) x).ToArray
@@ -416,6 +432,8 @@ Public Class AlbumTests
             uc.BtnRaccoglitoreModifica.PerformClick()
         End Using
         Assert.Equal("Azzurro", uc.Lst.Items(verde.ToString).Text)
+        ' The small icon view holds one icon for it.
+        Assert.Equal(1, uc.ImgPiccole.Images.Keys.Cast(Of String).Count(Function(k) k = verde.ToString))
         uc.Lst.Items(blu.ToString).Selected = True
         Using Dialoghi(Risposta(DialogResult.Yes))
             uc.BtnRaccoglitoreDelete.PerformClick()
