@@ -89,11 +89,14 @@ Module Mod1
             Fs.Dispose()
             Fs = Nothing
 
-            fsDecrypted.Flush()
-            fsDecrypted.Close()
+            ' Only a pack decrypted by P001 has this writer.
+            fsDecrypted?.Flush()
+            fsDecrypted?.Close()
 
         Catch ex As Exception
-
+            ' A pack stopped by an error is not recorded as applied, so the next update applies it
+            ' again.
+            MessageBox.Show("Errore nell'applicazione del Service Pack: " & ex.Message, "Avviso", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
 
         Application.DoEvents()
@@ -278,7 +281,8 @@ Module Mod1
             End If
 
         Catch ex As Exception
-
+            ' A failed statement stops the service pack, whose caller reports it.
+            Throw
         End Try
 
         oleCmd.Dispose()

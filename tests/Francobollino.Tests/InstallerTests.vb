@@ -176,9 +176,16 @@ Public Class InstallerTests
         For n = 101 To 109
             File.WriteAllLines(Path.Combine(_setup, "Data", "SP", "SP" & n & ".spf"), {
                 "<SP ID=""" & n & """ Nome=""SP " & n & """ COUNT=""1"">",
-                "<R Tabella=""Intestazioni"" ID=""1001"" Titolo=""SP " & n & """ Utente=""Unificato""/>"})
+                "<R Tabella=""Intestazioni"" ID=""1001"" Titolo=""SP " & n & """ Serie="""" SerieDescrizione="""" Utente=""Unificato""/>"})
         Next
         Avvia("PnlAggiornamento", DialogResult.No, DialogResult.No)
         Assert.Equal(1L, Conta("select count(*) from Intestazioni where IdIntestazioneWeb = 1001 and Titolo = 'SP 109'"))
+        ' A pack with a record the database refuses is reported and not recorded as applied.
+        File.WriteAllLines(Path.Combine(_setup, "Data", "SP", "SP110.spf"), {
+            "<SP ID=""110"" Nome=""SP 110"" COUNT=""1"">",
+            "<R Tabella=""Intestazioni"" ID=""1001"" Serie="""" SerieDescrizione="""" EmissioneAnno=""mille""/>"})
+        Avvia("PnlAggiornamento", DialogResult.No, DialogResult.No, DialogResult.No)
+        Assert.Contains(_visti, Function(v) v.StartsWith("Errore nell'applicazione del Service Pack: "))
+        Assert.Equal(0L, Conta("select count(*) from Voci where Tipo = 'ServicePack' and Voce = '110'"))
     End Sub
 End Class
