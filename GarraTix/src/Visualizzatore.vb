@@ -240,15 +240,16 @@ Public Class Visualizzatore
         If Ofd.ShowDialog() = Windows.Forms.DialogResult.OK Then
             Try
                 Using Img As Image = Image.FromFile(Ofd.FileName)
-                    ' The real image format is checked, not only the extension. A load failure and a
-                    ' non-JPEG file give the same warning.
+                    ' The real image format is checked, not only the extension. A file GDI+ cannot
+                    ' read (OutOfMemoryException) and a non-JPEG file give the same warning; any
+                    ' other error is not taken for a bad format.
                     If Img.RawFormat.Equals(Imaging.ImageFormat.Jpeg) Then
                         PreparaImmagine(Img, Ofd.FileName)
                     Else
                         ErrMsg = True
                     End If
                 End Using
-            Catch ex As Exception
+            Catch ex As OutOfMemoryException
                 ErrMsg = True
             End Try
             If ErrMsg Then
