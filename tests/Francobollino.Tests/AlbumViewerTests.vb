@@ -564,23 +564,21 @@ Public Class AlbumViewerTests
     Public Sub Disponi()
         Dim uc = Apri()
         uc.BtnNext.PerformClick()
-        Using Dialoghi(Sub(f)
-                           CType(f, FrmDisponi).TxtNumero.Text = "2"
-                           CType(f, FrmDisponi).BtnOk.PerformClick()
-                       End Sub)
-            uc.Pp.MnuAllinea9.PerformClick()
-        End Using
+        Dim disponi = Sub(quanti As String)
+                          Using Dialoghi(Sub(f)
+                                             CType(f, FrmDisponi).TxtNumero.Text = quanti
+                                             CType(f, FrmDisponi).BtnOk.PerformClick()
+                                         End Sub)
+                              uc.Pp.MnuAllinea9.PerformClick()
+                          End Using
+                      End Sub
+        disponi("2")
         ' Two a row on rows of 65 mm under a 10 mm margin, each stamp on its row's bottom line.
         Assert.Equal({"788,131", "1350,131", "1069,375"}, Pagina(1).Select(Function(r) r("OffX") & "," & r("OffY")))
         Dim grigio = Pixel(uc, 1120, 450)
         Assert.True(grigio.R < 60 AndAlso Math.Abs(CInt(grigio.R) - grigio.B) < 10, grigio.ToString)
         ' One a row: each centred.
-        Using Dialoghi(Sub(f)
-                           CType(f, FrmDisponi).TxtNumero.Text = "1"
-                           CType(f, FrmDisponi).BtnOk.PerformClick()
-                       End Sub)
-            uc.Pp.MnuAllinea9.PerformClick()
-        End Using
+        disponi("1")
         Assert.Equal({1069, 1069, 1069}, Pagina(1).Select(Function(r) CInt(r("OffX"))))
     End Sub
 
